@@ -1,0 +1,4 @@
+Partial Public Class SendSMSTmp
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,224 @@
+Imports System.Data.SqlClient
+Partial Public Class exampanel
+    Inherits System.Windows.Forms.Form
+
+    Public Sub Excel2Local64()
+        Dim frBotStock As New System.Windows.Forms.Form
+        With frBotStock
+            .Size = New System.Drawing.Size(500, 500)
+            .Location = New Point(600, 100)
+            .Name = "Sample2"
+            .Text = "Moving Data to Local"
+            .StartPosition = FormStartPosition.CenterScreen
+            .WindowState = FormWindowState.Maximized
+            .Opacity = 0.5
+            ' Without a control box the progress form cannot be closed by the user while a step is
+            ' running.
+            .ControlBox = False
+        End With
+        Dim str1 As New Label
+        str1.AutoSize = False
+        str1.Location = New Point(500, 400)
+        str1.Size = New System.Drawing.Size(500, 100)
+
+        Dim MyLabelFont As String = "Microsoft Sans Serif"
+        Dim MyLabelSize As Integer = 10
+
+        Dim MyFont As New System.Drawing.Font(MyLabelFont, MyLabelSize, FontStyle.Bold)
+        str1.Font = MyFont
+        Dim btnClose As New Button
+        btnClose.Text = "Close"
+        AddHandler btnClose.Click, AddressOf closebtn_Click
+        str1.Text = "Moving Excel Data to solrenor_azure"
+        frBotStock.Controls.Add(str1)
+        frBotStock.Show()
+        str1.Refresh()
+        frBotStock.Refresh()
+        ' DoEvents lets the label paint before the long synchronous SQL calls block the UI thread.
+        System.Windows.Forms.Application.DoEvents()
+        Try
+            tempsqlL("TRUNCATE TABLE TestTest64", "tr1")
+            ' Single quotes in the file name are doubled because the path is placed inside a T-SQL
+            ' string literal. Files named .xlsx go through the ACE provider and all others through
+            ' Jet, and both read Sheet1$.
+            eerrormessage = "" : If InStr(strFilename, ".xlsx") > 0 Then tempsqlL("INSERT INTO TestTest64 select *  FROM OpenDataSource( 'Microsoft.ACE.OLEDB.12.0', 'Data Source=" & Replace(strFilename, "'", "''") & ";User ID=Admin;Password=;Extended properties=Excel 8.0')...Sheet1$", "sh1") Else tempsqlL("INSERT INTO [TestTest64] SELECT * FROM OpenDataSource( 'Microsoft.Jet.OLEDB.4.0', 'Data Source=" & Replace(strFilename, "'", "''") & ";User ID=Admin;Password=;Extended properties=Excel 8.0')...Sheet1$", "sh1")
+            ' eerrormessage is cleared just before the import, so a non-empty value here ends the
+            ' run before verification and upload.
+            If eerrormessage <> "" Then MsgBox("Terminating the Process due to " & eerrormessage) : eerrormessage = "" : frBotStock.Close() : Exit Sub
+            str1.Text = "Excel Data is moved to Local"
+            str1.Refresh()
+            frBotStock.Refresh()
+            System.Windows.Forms.Application.DoEvents()
+            frBotStock.Close()
+
+            ' ErrInvalid is emptied before the check, so the count below reflects only this run.
+            tempsqlL("TRUNCATE TABLE  ErrInvalid", "E1")
+            str1.Text = "Verifying Data ...."
+            str1.Refresh()
+            frBotStock.Refresh()
+            System.Windows.Forms.Application.DoEvents()
+
+            Dim ccon3 As New SqlConnection(CN3)
+            Dim ccmd3 As New SqlCommand
+            ccmd3.CommandType = CommandType.StoredProcedure
+            ccmd3.CommandText = "Invalidcheck64"
+            ccmd3.Connection = ccon3
+            ccon3.Open()
+            ccmd3.ExecuteNonQuery()
+            ccon3.Close()
+            str1.Text = "verification Completed. "
+            str1.Refresh()
+            frBotStock.Refresh()
+            System.Windows.Forms.Application.DoEvents()
+
+            tempsqlL("Select count(*) from ErrInvalid ", "s1")
+            ' Invalid registration numbers are removed from TestTest64 before any upload, and
+            ' Button5 is shown so they can be seen.
+            If dsMasterL.Tables(0).Rows(0).Item(0) > 0 Then tempsqlL("DELETE FROM TestTest64 where regno in (Select regno from ErrInvalid)", "E2") : Button5.Visible = True
+            frBotStock.Close()
+        Catch ex As Exception
+            ' Math.Min caps the message at 150 characters without throwing on shorter messages.
+            MsgBox("Error in Moving Excel Data to Local " & ex.Message.ToString.Substring(0, Math.Min(150, ex.Message.Length)))
+            frBotStock.Close()
+        End Try
+
+        ' This runs after the Try block whether it finished or the Catch handled an exception.
+        ' Only the early Exit Sub on eerrormessage skips the upload.
+        Local2sovereign()
+
+    End Sub
+
+    Public Sub Local2sovereign()
+        Dim frBotStock As New System.Windows.Forms.Form
+        With frBotStock
+            .Size = New System.Drawing.Size(500, 500)
+            .Location = New Point(600, 100)
+            .Name = "Sample2"
+            .Text = "Moving Data to solrenor_azure "
+            .StartPosition = FormStartPosition.CenterScreen
+            .WindowState = FormWindowState.Maximized
+            .Opacity = 0.5
+            .ControlBox = False
+        End With
+        Dim str1 As New Label
+        str1.AutoSize = False
+        str1.Location = New Point(10, 400)
+        str1.Size = New System.Drawing.Size(500, 600)
+
+        Dim MyLabelFont As String = "Microsoft Sans Serif"
+        Dim MyLabelSize As Integer = 10
+
+        Dim MyFont As New System.Drawing.Font(MyLabelFont, MyLabelSize, FontStyle.Bold)
+        str1.Font = MyFont
+        Dim btnClose As New Button
+        btnClose.Text = "Close"
+        AddHandler btnClose.Click, AddressOf closebtn_Click
+        str1.Text = "Initiating data move to solrenor_azure"
+        frBotStock.Controls.Add(str1)
+        frBotStock.Show()
+        str1.Refresh()
+        frBotStock.Refresh()
+        System.Windows.Forms.Application.DoEvents()
+        Try
+
+            tempsql164("TRUNCATE TABLE [testtest]", "E1")
+            tempsqlL("Select count(*) from testtest64v", "t1")
+
+            Dim rec1 = 0, rec2 = 100, reccount1 = dsMasterL.Tables("t1").Rows(0).Item(0), fields
+            fields = "regno,Name,subjects,outof,scores,status,scorecardheader,scorecardfooter,progoffheader,progofffooter,programsoffered,programfooter,waiverheads,centresoffered,validtillA,centresA1,waiversA1,centresA2,waiversA2,centresA3,waiversA3,validtillB,centresB1,waiversB1,centresB2,waiversB2,centresB3,waiversB3,validtillC,centresC1,waiversC1,centresC2,waiversC2,centresC3,waiversC3,hostelwaiver,cash,remark,reportfooter,joined,fremark,fcat,sp,reattempt,testdate"
+
+            ' Each pass copies one batch of 100 ranks, RANK > rec1 and <= rec2. With 250 rows the
+            ' passes cover 1-100, 101-200, 201-300 and 301-400, and the loop stops when rec1
+            ' reaches 400, past 250 + 100.
+            Do While rec1 <= reccount1 + 100
+                eerrormessage = ""
+
+                ' The target gets no column list, so the values in fields land by position and
+                ' must match the column order and count of the destination testtest.
+                tempsqlL("INSERT INTO [solrenor165.database.example].[solrenor_azure].[dbo].[testtest] SELECT " & fields & " FROM [TestTest64v] WHERE RANK>" & rec1 & " AND RANK<=" & rec2, "xx")
+
+                If eerrormessage <> "" Then MsgBox("Terminating the Process due to " & eerrormessage) : eerrormessage = "" : frBotStock.Close() : Exit Sub
+
+                rec1 = rec2
+                rec2 = rec2 + 100
+                ' rec1 can end up above reccount1 (for example "400 of 250"), because the last
+                ' passes run past the last rank.
+                str1.Text = "Moving Data to Central Server (Approx. 0-500 records./Min.). Records copied so far .... " & rec1.ToString & " of " & reccount1
+                str1.Refresh()
+                frBotStock.Refresh()
+                System.Windows.Forms.Application.DoEvents()
+            Loop
+
+            str1.Text = "Completed moving data to solrenor_azure "
+            str1.Refresh()
+            frBotStock.Refresh()
+            System.Windows.Forms.Application.DoEvents()
+            frBotStock.Close()
+
+            Dim pcon115 As New SqlConnection(CN5)
+            Dim pcmd115 As New SqlCommand
+            pcmd115.CommandType = CommandType.StoredProcedure
+            pcmd115.CommandText = "testresultnewupt"
+            pcmd115.Connection = pcon115
+
+            Dim ppartest = New SqlParameter("@testdate", SqlDbType.[VarChar])
+            pcmd115.Parameters.Clear()
+            pcmd115.Parameters.Add(ppartest)
+            ' Convert.ToDateTime parses ctest.Text with the current culture. Text it cannot read
+            ' throws and is reported by the Catch, but only after all batches have been copied.
+            ppartest.Value = Convert.ToDateTime(Trim(ctest.Text)).ToString("yyyy-MM-dd")
+
+            pcon115.Open()
+            pcmd115.ExecuteNonQuery()
+            pcon115.Close()
+
+            MsgBox("Completed Moving the Data to solrenor_azure.")
+            Me.Cursor = Cursors.Default
+        Catch ex As Exception
+            MsgBox("Error in moving data to solrenor_azure" & ex.Message.ToString.Substring(0, Math.Min(150, ex.Message.Length)))
+            frBotStock.Close()
+        End Try
+    End Sub
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+    End Sub
+End Class
+
+Module GlobalCls
+    Public ConStr = "Server=solrenor165.database.example;UID=sqladmin;PWD=<password>;Database=solrenor_azure", ConStr166 = "Server=203.0.113.166,21443;UID=sqladmin;PWD=<password>;Database=master"
+
+    Public ccmd As New SqlCommand
+    Public ssqlCon As New SqlConnection
+    Public dda As New SqlDataAdapter
+
+    ''' <summary>
+    ''' Every exception is swallowed, so failure returns an empty or partly filled table that looks
+    ''' like "no rows". Each call also replaces the shared module-level command, connection and
+    ''' adapter.
+    ''' </summary>
+    Public Function Function1(ByVal ProcName) As DataTable
+
+        Dim dt As New DataTable
+        ssqlCon = New SqlConnection(ConStr)
+        ccmd = New SqlCommand(ProcName, ssqlCon)
+        ccmd.CommandType = CommandType.StoredProcedure
+        Try
+            ssqlCon.Open()
+
+            dda = New SqlDataAdapter(ccmd)
+            dda.Fill(dt)
+
+        Catch ex As Exception
+
+        Finally
+            ssqlCon.Close()
+            ssqlCon.Dispose()
+            ccmd.Dispose()
+            dda.Dispose()
+
+        End Try
+
+        Return dt
+
+    End Function
+End Module
