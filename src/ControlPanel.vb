@@ -56,7 +56,7 @@ Public Class ControlPanel
 
     Private Sub UserMnagementToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UserMnagementToolStripMenuItem.Click
         If user_level = "L3" Then
-            UserMgmt1.Show()
+            usermgmt.Show()
         Else
             MsgBox("Sorry! You are not Authorised.")
         End If

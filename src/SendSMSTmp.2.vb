@@ -1,4 +1,0 @@
-Partial Public Class SendSMSTmp
-    Inherits System.Windows.Forms.Form
-
-End Class
