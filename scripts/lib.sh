@@ -1,0 +1,78 @@
+#!/usr/bin/env bash
+# Shared by the scripts: paths, installing what the machine lacks, and starting the services the
+# program needs on this machine. A service that is already running is left alone; the ones
+# started here are stopped again by stop_started (called on exit).
+set -euo pipefail
+ROOT="$(cd "$(dirname "${BASH_SOURCE[0]}")/.." && pwd)"
+RUN="$ROOT/run"
+PGPORT=5433
+PGDB=quaravik
+export PGHOST=127.0.0.1 PGPORT PGUSER=postgres
+export MONO_IOMAP=all MONO_REGISTRY_PATH="$ROOT/registry"
+export DOTNET_CLI_TELEMETRY_OPTOUT=1 DOTNET_NOLOGO=1
+STARTED=()
+mkdir -p "$RUN/log" "$RUN/outbox" "$RUN/ftp"
+
+log() { echo "[scripts] $*" >&2; }
+listening() { (echo > "/dev/tcp/127.0.0.1/$1") 2>/dev/null; }
+wait_port() { for _ in $(seq 1 150); do listening "$1" && return 0; sleep 0.2; done; log "port $1 did not open"; return 1; }
+
+install_packages() {
+  local want=(mono-complete xvfb xauth postgresql cups printer-driver-cups-pdf openssl ca-certificates) missing=()
+  for p in "${want[@]}"; do dpkg -s "$p" >/dev/null 2>&1 || missing+=("$p"); done
+  if [ ${#missing[@]} -gt 0 ]; then
+    log "installing ${missing[*]}"
+    apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq "${missing[@]}" >"$RUN/log/apt.log"
+  fi
+}
+
+start_display() {
+  if [ -z "${DISPLAY:-}" ]; then
+    export DISPLAY=:97
+    if [ ! -e /tmp/.X11-unix/X97 ]; then
+      Xvfb :97 -screen 0 1024x768x24 -nolisten tcp >"$RUN/log/xvfb.log" 2>&1 & STARTED+=($!)
+      for _ in $(seq 1 50); do [ -e /tmp/.X11-unix/X97 ] && break; sleep 0.1; done
+    fi
+  fi
+}
+
+start_postgres() {
+  local bin; bin="$(ls -d /usr/lib/postgresql/*/bin | sort -V | tail -n 1)"
+  if [ ! -f "$RUN/pg/PG_VERSION" ]; then
+    mkdir -p "$RUN/pg" && chown postgres "$RUN/pg"
+    runuser -u postgres -- "$bin/initdb" -D "$RUN/pg" -U postgres --auth=trust -E UTF8 >"$RUN/log/initdb.log"
+  fi
+  if ! listening "$PGPORT"; then
+    chown -R postgres "$RUN/pg"
+    runuser -u postgres -- "$bin/pg_ctl" -D "$RUN/pg" -l "$RUN/pg/postgres.log" -w \
+      -o "-p $PGPORT -k /tmp -c listen_addresses=127.0.0.1" start >/dev/null
+    STARTED+=("pg:$bin")
+  fi
+}
+
+# The program's database, made fresh from db/schema.sql.
+create_database() {
+  psql -q -d postgres -c "DROP DATABASE IF EXISTS $PGDB WITH (FORCE)" -c "CREATE DATABASE $PGDB"
+  psql -q -v ON_ERROR_STOP=1 -d "$PGDB" -f "$ROOT/db/schema.sql" >"$RUN/log/schema.log"
+}
+
+build() {
+  dotnet build "$ROOT/tests/QuaraVik.Tests/QuaraVik.Tests.vbproj" -nologo -v q -clp:ErrorsOnly
+}
+
+start_services() {
+  install_packages
+  start_display
+  start_postgres
+  create_database
+}
+
+stop_started() {
+  for s in "${STARTED[@]}"; do
+    case "$s" in
+      pg:*) runuser -u postgres -- "${s#pg:}/pg_ctl" -D "$RUN/pg" -m fast stop >/dev/null || true ;;
+      *) kill "$s" 2>/dev/null || true ;;
+    esac
+  done
+}
+trap stop_started EXIT

@@ -1,0 +1,61 @@
+Imports System.Reflection
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs a test body on a thread of its own, as the program's UI thread: the program's default
+''' form instances (My.Forms) belong to that thread, so each test starts with fresh forms.
+''' Message boxes the body opens are recorded and closed by a timer on that thread.
+''' </summary>
+Public Class UI
+    ''' <summary>The texts of the message boxes shown so far, in order.</summary>
+    Public ReadOnly Messages As New List(Of String)
+    ''' <summary>Button to press for a message box whose text contains the key (default: close it).</summary>
+    Public ReadOnly Answers As New Dictionary(Of String, String)
+
+    Public Shared Function Run(ByVal body As Action(Of UI), Optional ByVal seconds As Integer = 120) As UI
+        Dim ui As New UI
+        Dim failure As Exception = Nothing
+        Dim t As New Thread(Sub()
+                                Dim timer As New Windows.Forms.Timer With {.Interval = 100}
+                                AddHandler timer.Tick, Sub() ui.CloseMessageBoxes()
+                                timer.Start()
+                                Try
+                                    body(ui)
+                                Catch ex As Exception
+                                    failure = ex
+                                Finally
+                                    timer.Stop()
+                                    For Each f In Application.OpenForms.Cast(Of Form).ToList()
+                                        f.Dispose()
+                                    Next
+                                End Try
+                            End Sub)
+        t.SetApartmentState(ApartmentState.STA)
+        t.Start()
+        If Not t.Join(seconds * 1000) Then Throw New TimeoutException("The screen did not finish in time. Messages: " & String.Join(" | ", ui.Messages))
+        If failure IsNot Nothing Then Throw New Exception("Failed after messages: " & String.Join(" | ", ui.Messages), failure)
+        Return ui
+    End Function
+
+    Private Sub CloseMessageBoxes()
+        For Each f In Application.OpenForms.Cast(Of Form).ToList()
+            If f.GetType().Name <> "MessageBoxForm" Then Continue For
+            Dim text = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+            Messages.Add(text)
+            Dim answer = Answers.FirstOrDefault(Function(a) text.Contains(a.Key)).Value
+            Dim button = If(answer Is Nothing, Nothing, f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = answer))
+            If button IsNot Nothing Then button.PerformClick() Else f.Close()
+        Next
+    End Sub
+
+    ''' <summary>Lets the form's pending events and timers run for a while.</summary>
+    Public Shared Sub Pump(Optional ByVal milliseconds As Integer = 300)
+        Dim until = DateTime.Now.AddMilliseconds(milliseconds)
+        While DateTime.Now < until
+            Application.DoEvents()
+            Thread.Sleep(10)
+        End While
+    End Sub
+End Class
