@@ -2,7 +2,7 @@ Imports System.Data.OleDb
 Imports System.Data
 Imports System.Data.SqlClient
 Public Class ControlPanel
-    Public CN5 = "Server=sqlhost.example;Database=institute_db;Uid=<user>; Pwd=<password>;"
+    Public CN5 = My.Settings.institute_db
     Private Sub ControlPanel_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If Me.Width <> 1024 Then
             Change_Resolution(Me, True)
@@ -153,7 +153,7 @@ Public Class ControlPanel
         Dim rr1 As Object
         Dim maxfollw As Object
         lastdate = ""
-        sqlstr = "Provider=SQLOLEDB;Server=sqlhost.example;Database=institute_db;Uid=<user>; Pwd=<password>;"
+        sqlstr = "Provider=SQLOLEDB;" & My.Settings.institute_db
         Con = New OleDbConnection(sqlstr)
         DS = New DataSet
         DA = New OleDbDataAdapter("Select max(sourcedate) from sendsms where msgtype='Pdcdue' ", sqlstr)
@@ -190,7 +190,7 @@ Public Class ControlPanel
             Dim sqlc As SqlCommand
             Dim Con1 As SqlConnection
             Con1 = New SqlConnection
-            Con1.ConnectionString = "Server=sqlhost.example;Database=institute_db;Uid=<user>; Pwd=<password>;"
+            Con1.ConnectionString = My.Settings.institute_db
             Con1.Open()
             Dim sdp As New SqlDataAdapter
             For i = 0 To DS.Tables("fd3").Rows.Count - 1

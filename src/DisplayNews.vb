@@ -37,7 +37,7 @@ Public Class DisplayNews
 
 #End Region
 
-    Dim Conn As String = "Server=newsdb.example;DataBase=campus_db;UID=<user>;PWD=<password>"
+    Dim Conn As String = My.Settings.campus_db
 
 
 #Region "DisplayControls"

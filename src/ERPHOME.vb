@@ -19,10 +19,10 @@ Public Class ERPHOME
     Public daMasterR As New SqlDataAdapter
     Public sqlMasterR As New SqlCommand
     Public dsMasterR As New DataSet
-    Public CN3 = "Server=.\sqlexpress;Database=CentralDb;User ID=admin;Password=<password>;Trusted_connection=False;"
-    Public CN2 = "Server=sqlserver.example;UID=sqladmin;PWD=<password>;Database=CentralDb"
-    Public CN1 = "Provider=SQLOLEDB;Server=sqlserver.example;UID=sqladmin;PWD=<password>;Database=CentralDb"
-    Public CN4 = "Server=sqlserver.example;UID=sqladmin;PWD=<password>;Database=CentralDb"
+    Public CN3 = My.Settings.LocalCentralDb
+    Public CN2 = My.Settings.CentralDb
+    Public CN1 = "Provider=SQLOLEDB;" & My.Settings.CentralDb
+    Public CN4 = My.Settings.CentralDb
     Public Const CS_NOCLOSE As Integer = &H200
     Public Shared softname = ""
     Public Shared sts = 0

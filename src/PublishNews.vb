@@ -10,7 +10,7 @@ Public Class PublishNews
     Dim i As Integer
 
     Dim sqlCon As New SqlConnection
-    Dim Conn As String = "Server=sqlserver.example;DataBase=newsdb;UID=appuser;PWD=<password>"
+    Dim Conn As String = My.Settings.newsdb
 
     Private Sub Button21_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button21.Click
         Me.Close()

@@ -15,7 +15,7 @@ Public Class SearchNews
     Dim panel1 As Panel
     Dim Bold1, Bold2, Bold3 As Font
     Dim LNK As LinkLabel
-    Dim Conn As String = "Server=solrenor165.database.windows.net;DataBase=solrenor_azure;UID=sqladmin;PWD=<password>"
+    Dim Conn As String = My.Settings.solrenor_azure
     Private Sub SearchNews_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim x As Integer
         Dim y As Integer

@@ -46,7 +46,7 @@ Public Class SendSMSCorporate
     Dim c1, c2, c3, c4, c5, c6, c7, c8, c9, c10 As String
     Dim ConstMsg, ConstMsgP As String
     Dim cst1, cst2, cst3, cst4, cst5, cst6, cst7, cst8, cst9, cst10 As Boolean
-    Dim Conn1 As String = "Server=sqlserver.example;Database=erp_db;Uid=<user>;Pwd=<password>;"
+    Dim Conn1 As String = My.Settings.erp_db
     Dim myConnect As New SqlClient.SqlConnection
     Dim com1 As New SqlClient.SqlCommand
     Dim MachineType As String
@@ -445,7 +445,7 @@ Public Class SendSMSCorporate
         ' The first five characters of the login name are the user id sent to the procedure. A
         ' shorter name throws here, before the Try.
         Dim User As String = Login.UsernameTextBox.Text.ToString.Substring(0, 5)
-        myConnect = New SqlClient.SqlConnection("Server=sqlserver.example;Database=erp_db;Uid=<user>;Pwd=<password>;")
+        myConnect = New SqlClient.SqlConnection(My.Settings.erp_db)
 
         com1 = New SqlClient.SqlCommand("sp_SMSCorp_GetCentCode", myConnect)
         com1.CommandType = CommandType.StoredProcedure

@@ -154,7 +154,7 @@ Partial Public Class SendSMSTmp
                 ' "*" lists every centre except these five codes.
                 finalSQL = "select studycentrecode+'-'+ShortName As CentCode from studycentres where (studycentrecode<>'00' and studycentrecode<>'06'and studycentrecode<>'08' and studycentrecode<>'09' and studycentrecode<>'99')"
             End If
-            myConnect = New SqlConnection("Server=sqlserver.example;Database=erp_db;Uid=<user>; Pwd=<password>;")
+            myConnect = New SqlConnection(My.Settings.erp_db)
             com1 = New SqlCommand(finalSQL, myConnect)
             myConnect.Open()
             dtr1 = com1.ExecuteReader

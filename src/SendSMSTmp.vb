@@ -192,7 +192,7 @@ Partial Public Class SendSMSTmp
     Dim cst1, cst2, cst3, cst4, cst5, cst6, cst7, cst8, cst9, cst10 As Boolean
 
 
-    Private Conn1 As String = "Server=sqlserver.example;Database=erp_azure;Uid=sqladmin; Pwd=<password>;"
+    Private Conn1 As String = My.Settings.erp_azure
     ''' <summary>
     ''' This starts with no connection string, so ConnectionString must be set before Open is called
     ''' or Open throws.

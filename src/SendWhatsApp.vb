@@ -20,14 +20,14 @@ Public Class SendWhatsApp
     Dim ds As DataSet
     Dim da As New SqlDataAdapter
     Dim dr As SqlDataReader
-    Dim Conn1 As String = "Server=erpsql01.database.example;Database=erp_main;Uid=<db-user>; Pwd=<db-password>;"
+    Dim Conn1 As String = My.Settings.erp_main
     Dim myConnect As New SqlConnection
     Dim com1 As New SqlCommand
 
     'For Send
     Dim MachineType As String
     Dim TemplateID As String
-    Dim Conn As String = "Server=erpsql01.database.example,1433;DataBase=erp_main;UID=<db-user>;PWD=<db-password>"
+    Dim Conn As String = My.Settings.erp_main
     Dim template_name As String
     Dim channel As String
     Dim mobile As String

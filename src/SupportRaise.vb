@@ -39,7 +39,7 @@ Public Class SupportRaise
     Dim ToMailID As String
     Dim SenderName As String
     '=====MAIL DEFINITION======
-    Dim Conn As String = "Server=sqlserver.example;DataBase=erp_db;UID=<db-user>;PWD=<db-password>"
+    Dim Conn As String = My.Settings.erp_db
     ''' <summary>
     ''' Each lookup list is loaded on its own connection with DISTINCT, so duplicates never reach a
     ''' combo. An empty table leaves its combo blank, and submit then fails validation, since a

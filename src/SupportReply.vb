@@ -28,7 +28,7 @@ Public Class SupportReply
     Dim Status As String
     Dim ToMailIDs As String
 
-    Dim Conn As String = "Server=dbserver.example;DataBase=erp_db;UID=sqladmin;PWD=<password>"
+    Dim Conn As String = My.Settings.erp_db
 
     Private Sub Button21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button21.Click
         Me.Close()

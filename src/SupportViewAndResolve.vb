@@ -8,7 +8,7 @@ Public Class SupportViewAndResolve
     Public SendDat As Date
     Dim ds As DataSet
 
-    Dim Conn As String = "Server=dbserver.example;DataBase=erp_db;UID=sqladmin;PWD=<password>"
+    Dim Conn As String = My.Settings.erp_db
 
     Private Sub SupportViewAndResolve_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ERPHOME.Change_Resolution(Me, True)

@@ -17,7 +17,7 @@ Public Class TutorialUpload
     Dim da As New SqlClient.SqlDataAdapter
     Dim sqlCon As SqlConnection
     Dim i As Integer
-    Dim Conn As String = "Server=sqlserver.example;DataBase=tutorial_db;UID=sqladmin;PWD=<DB_PASSWORD>"
+    Dim Conn As String = My.Settings.tutorial_db
     ''' <summary>
     ''' Module, topic and keywords are required; the link and both files are optional. The row is
     ''' inserted first because its TID names the FTP folders. Each link column is updated only after

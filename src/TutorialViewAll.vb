@@ -22,7 +22,7 @@ Public Class TutorialViewAll
     Dim LnkDownload, LnkYouTube, LnkPDF As LinkLabel, TopicTxt As TextBox
     Dim Str As String, i, Y1, X1, X2, X3, YY1, YY2, YY3 As Integer, Bold1, Bold2, Bold3 As Font
     Dim FldrBrowserDialog1 As FolderBrowserDialog
-    Dim Conn As String = "Server=tutorialdb.example;DataBase=tutorial_db;UID=<db-user>;PWD=<db-password>"
+    Dim Conn As String = My.Settings.tutorial_db
     Private Sub TutorialViewAll_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ProgressBar1.Visible = False : Panel1.Visible = False
         sqlCon = New SqlConnection

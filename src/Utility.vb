@@ -60,7 +60,7 @@ Public Class Utility
     Private Sub Utility_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Corporate SMS is hidden on every load, and nothing in this form shows it again.
         CorporateToolStripMenuItem.Visible = False
-        Dim connString As Object = "Server=dbserver.example;Database=Solrenor_azure;User ID=<db-user>;Password=<db-password>;Trusted_connection=false;"
+        Dim connString As Object = My.Settings.solrenor_azure
         Dim DtGrid As DataTable = New DataTable
         Dim myComm As SqlCommand = New SqlCommand
         Dim conn As SqlConnection = New SqlConnection(connString)

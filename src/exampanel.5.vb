@@ -141,7 +141,7 @@ Partial Public Class exampanel
         Try
             tdate = Convert.ToDateTime(Trim(ctest.Text)).ToString("yyyy-MM-dd")
             mailsend = ""
-            Path = "Provider=SQLOLEDB;" & "Server=examdb.example;" & "Database=solrenor_azure;" & "Uid=<user>; Pwd=<password>;"
+            Path = "Provider=SQLOLEDB;" & My.Settings.solrenor_azure
             connection = New OleDbConnection(Path)
             ds1 = New DataSet
             dataadp = New OleDbDataAdapter("Select regno from testresultlogincontrol where testdate=? and  mailsenton is null and active=1 ", Path)
@@ -259,7 +259,7 @@ Partial Public Class exampanel
         Dim j
         Try
             tdate = Convert.ToDateTime(Trim(ctest.Text)).ToString("yyyy-MM-dd")
-            Path = "Provider=SQLOLEDB;" & "Server=examdb.example;" & "Database=solrenor_azure;" & "Uid=<user>; Pwd=<password>;"
+            Path = "Provider=SQLOLEDB;" & My.Settings.solrenor_azure
             connection = New OleDbConnection(Path)
             ds1 = New DataSet
             dataadp = New OleDbDataAdapter("Select regno from testresultlogincontrol where testdate=? and  mailsenton is null and active=1 ", Path)

@@ -185,7 +185,7 @@ Partial Public Class exampanel
 End Class
 
 Module GlobalCls
-    Public ConStr = "Server=solrenor165.database.example;UID=sqladmin;PWD=<password>;Database=solrenor_azure", ConStr166 = "Server=203.0.113.166,21443;UID=sqladmin;PWD=<password>;Database=master"
+    Public ConStr = My.Settings.solrenor_azure, ConStr166 = My.Settings.master
 
     Public ccmd As New SqlCommand
     Public ssqlCon As New SqlConnection

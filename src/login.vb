@@ -74,7 +74,7 @@ Public Class Login
         Dim adap10 As New SqlDataAdapter
         Dim ret As String
         Dim con10 As New SqlConnection
-        ret = "Server=dbserver.example;DataBase=erp_azure;UID=sqladmin;PWD=<password>"
+        ret = My.Settings.erp_azure
         If conedit.State = ConnectionState.Open Then conedit.Close()
         conedit.ConnectionString = CN5
         conedit.Open()
@@ -146,7 +146,7 @@ Public Class Login
         Dim con1 As New SqlConnection
         Dim ds As DataSet
 
-        ret1 = "Server=dbserver.example;DataBase=erp_azure;UID=sqladmin;PWD=<password>"
+        ret1 = My.Settings.erp_azure
 
 
         If ftext() = True Then
@@ -359,8 +359,8 @@ Public Class Login
             Panel2.Visible = False
             Me.Height = 197
             Dim svlocations As New webreference.Service
-            CN5 = "Server=dbserver.example;Database=erp_azure;Uid=sqladmin; Pwd=<password>;"
-            CN3 = "Server=dbserver.example;Database=erp_azure;Uid=sqladmin; Pwd=<password>;"
+            CN5 = My.Settings.erp_azure
+            CN3 = My.Settings.erp_azure
         Catch ex As Exception
             MsgBox("Error in connecting to central server1." & ex.Message.ToString)
 

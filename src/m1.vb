@@ -35,10 +35,10 @@ Module m1
     Public CN12 = ""
     Public CN13 = ""
     Public CN14 = ""
-    Public CN15 = "Server=erpdb.example;UID=sqladmin;PWD=<DB_PASSWORD>;Database=erp_azure"
+    Public CN15 = My.Settings.erp_azure
 
     Public user_level As Object
-    Public CN15S = "Server=erpdb.example;UID=sqladmin;PWD=<DB_PASSWORD>;Database=erp_azure"
+    Public CN15S = My.Settings.erp_azure
 
     Public usr2 As Object = ""
     Public pas2 As Object = ""

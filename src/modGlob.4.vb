@@ -210,7 +210,7 @@ Partial Module modGlob
             If conMstse.State = ConnectionState.Open Then
                 conMstse.Close()
             End If
-            conMstse.ConnectionString = "Data Source=203.0.113.10,1533;Initial Catalog=mstse;User Id=app_user; Password=<password>;"
+            conMstse.ConnectionString = My.Settings.mstse
             conMstse.Open()
             If conMstse.State = ConnectionState.Open Then
                 SERVERALIVE = True

@@ -166,7 +166,7 @@ Public Class Usermgmt
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         ' A blank or all-space code does nothing and shows no message.
         If Not Trim(empcodeT.Text) = "" Then
-            Dim conn As SqlConnection = New SqlConnection("Server=solrenor165.database.windows.net;DataBase=solrenor_azure;UID=sqladmin;PWD=<password>;")
+            Dim conn As SqlConnection = New SqlConnection(My.Settings.solrenor_azure)
             Dim cmd As SqlCommand = New SqlCommand
             cmd.CommandType = CommandType.StoredProcedure
             cmd.CommandText = "sprowcount_table"
@@ -189,7 +189,7 @@ Public Class Usermgmt
             ' against 0.
             If pcount > 0 Then
 
-                Dim oledbconnstr As String = "Provider=SQLOLEDB;Server=solrenor165.database.windows.net;Database=solrenor_azure;Uid=sqladmin; Pwd=<password>;"
+                Dim oledbconnstr As String = "Provider=SQLOLEDB;" & My.Settings.solrenor_azure
 
                 Dim oledbconnstring As OleDbConnection = New OleDbConnection(oledbconnstr)
                 Dim cds As New DataSet

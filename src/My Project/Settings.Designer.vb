@@ -53,6 +53,126 @@ Namespace My
                 Return CType(Me("Sovereign2012_com_solrenor_sovereign_Service"), String)
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),
+         Global.System.Configuration.DefaultSettingValueAttribute("Server=127.0.0.1;Database=erp_azure;UID=quaravik;PWD=quaravik")>
+        Public ReadOnly Property erp_azure() As String
+            Get
+                Return CType(Me("erp_azure"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),
+         Global.System.Configuration.DefaultSettingValueAttribute("Server=127.0.0.1;Database=erp_db;UID=quaravik;PWD=quaravik")>
+        Public ReadOnly Property erp_db() As String
+            Get
+                Return CType(Me("erp_db"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),
+         Global.System.Configuration.DefaultSettingValueAttribute("Server=127.0.0.1;Database=erp_main;UID=quaravik;PWD=quaravik")>
+        Public ReadOnly Property erp_main() As String
+            Get
+                Return CType(Me("erp_main"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),
+         Global.System.Configuration.DefaultSettingValueAttribute("Server=127.0.0.1;Database=institute_db;UID=quaravik;PWD=quaravik")>
+        Public ReadOnly Property institute_db() As String
+            Get
+                Return CType(Me("institute_db"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),
+         Global.System.Configuration.DefaultSettingValueAttribute("Server=127.0.0.1;Database=CentralDb;UID=quaravik;PWD=quaravik")>
+        Public ReadOnly Property CentralDb() As String
+            Get
+                Return CType(Me("CentralDb"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),
+         Global.System.Configuration.DefaultSettingValueAttribute("Server=127.0.0.1;Database=LocalCentralDb;UID=quaravik;PWD=quaravik")>
+        Public ReadOnly Property LocalCentralDb() As String
+            Get
+                Return CType(Me("LocalCentralDb"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),
+         Global.System.Configuration.DefaultSettingValueAttribute("Server=127.0.0.1;Database=solrenor_azure;UID=quaravik;PWD=quaravik")>
+        Public ReadOnly Property solrenor_azure() As String
+            Get
+                Return CType(Me("solrenor_azure"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),
+         Global.System.Configuration.DefaultSettingValueAttribute("Server=127.0.0.1;Database=tutorial_db;UID=quaravik;PWD=quaravik")>
+        Public ReadOnly Property tutorial_db() As String
+            Get
+                Return CType(Me("tutorial_db"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),
+         Global.System.Configuration.DefaultSettingValueAttribute("Server=127.0.0.1;Database=campus_db;UID=quaravik;PWD=quaravik")>
+        Public ReadOnly Property campus_db() As String
+            Get
+                Return CType(Me("campus_db"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),
+         Global.System.Configuration.DefaultSettingValueAttribute("Server=127.0.0.1;Database=newsdb;UID=quaravik;PWD=quaravik")>
+        Public ReadOnly Property newsdb() As String
+            Get
+                Return CType(Me("newsdb"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),
+         Global.System.Configuration.DefaultSettingValueAttribute("Server=127.0.0.1;Database=mstse;UID=quaravik;PWD=quaravik")>
+        Public ReadOnly Property mstse() As String
+            Get
+                Return CType(Me("mstse"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),
+         Global.System.Configuration.DefaultSettingValueAttribute("Server=127.0.0.1;Database=master;UID=quaravik;PWD=quaravik")>
+        Public ReadOnly Property master() As String
+            Get
+                Return CType(Me("master"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 
