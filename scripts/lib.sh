@@ -57,14 +57,29 @@ create_database() {
 }
 
 build() {
-  dotnet build "$ROOT/tests/QuaraVik.Tests/QuaraVik.Tests.vbproj" -nologo -v q -clp:ErrorsOnly
+  for p in stubs/SmtpRelay stubs/FtpServer tests/QuaraVik.Tests; do
+    dotnet build "$ROOT/$p" -nologo -v q -clp:ErrorsOnly
+  done
+}
+
+# Runs a stand-in server in the background unless its port is already taken.
+start_server() { # port name dll args...
+  local port=$1 name=$2 dll=$3; shift 3
+  if ! listening "$port"; then
+    dotnet "$ROOT/$dll" "$@" >"$RUN/log/$name.log" 2>&1 & STARTED+=($!)
+    wait_port "$port"
+  fi
 }
 
 start_services() {
   install_packages
+  build
   start_display
   start_postgres
   create_database
+  "$ROOT/scripts/cert.sh" "$RUN/cert" >/dev/null
+  start_server 587 smtp stubs/SmtpRelay/bin/Debug/net10.0/SmtpRelay.dll --outbox "$RUN/outbox" --cert "$RUN/cert/localhost.crt" --key "$RUN/cert/localhost.key"
+  start_server 21 ftp stubs/FtpServer/bin/Debug/net10.0/FtpServer.dll --root "$RUN/ftp"
 }
 
 stop_started() {
