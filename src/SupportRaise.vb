@@ -250,7 +250,7 @@ Public Class SupportRaise
                     cmdBrowse.Enabled = False
                     txtFile.Text = ""
                 End If
-                SendEMail("support.admin@helpdesk.example", "SMTP.sendgrid.net", RaiserMailIDs, "Support Required on " & cmbModule.Text, msg)
+                SendEMail("support.admin@helpdesk.example", My.Settings.SMTPServer, RaiserMailIDs, "Support Required on " & cmbModule.Text, msg)
             End If
             MsgBox("Successfully Raised Your Ticket. Your Ticket Number is " & TicketNo, , "Raising Your Support Ticket")
             txtDesc.Text = ""
@@ -319,7 +319,7 @@ Public Class SupportRaise
             For idx = 0 To UBound(result)
                 If idx = UBound(result) Then
                     FileName = result(idx)
-                    FilePath = "ftp://ftp.support.example/SupportFiles/Support/" & TicketNo & "/" & FileName
+                    FilePath = My.Settings.SupportFtpServer & "/SupportFiles/Support/" & TicketNo & "/" & FileName
                 End If
             Next
         Else
@@ -348,14 +348,14 @@ Err_Renamed:
         Dim UploadedOK As Boolean = False
         Dim ftpRequest2 As FtpWebRequest = Nothing
         Dim ftpStream As Stream = Nothing
-        FTPServer = "ftp://ftp.support.example/SupportFiles/Support/" & TicketNo
+        FTPServer = My.Settings.SupportFtpServer & "/SupportFiles/Support/" & TicketNo
         Dim FTPRequest As Object = CType(FtpWebRequest.Create(FTPServer), FtpWebRequest)
         FTPRequest.Credentials = New NetworkCredential("<ftp-user>", "<ftp-password>")
         FTPRequest.Method = WebRequestMethods.Ftp.ListDirectory
         Try
             Dim ftpResponse As FtpWebResponse
             'Create Directory
-            ftpRequest2 = DirectCast(FtpWebRequest.Create(New Uri("ftp://ftp.support.example/SupportFiles/Support/" & TicketNo)), FtpWebRequest)
+            ftpRequest2 = DirectCast(FtpWebRequest.Create(New Uri(My.Settings.SupportFtpServer & "/SupportFiles/Support/" & TicketNo)), FtpWebRequest)
             ftpRequest2.Method = WebRequestMethods.Ftp.MakeDirectory
             ftpRequest2.UseBinary = True
             ftpRequest2.Credentials = New NetworkCredential("<ftp-user>", "<ftp-password>")
@@ -374,7 +374,7 @@ Err_Renamed:
         Dim ftpStream1 As Stream = Nothing
         Dim strNewFile As String
         Dim newFTPRequest2 As Object
-        strNewFile = "ftp://ftp.support.example/SupportFiles/Support/" & TicketNo
+        strNewFile = My.Settings.SupportFtpServer & "/SupportFiles/Support/" & TicketNo
         newFTPRequest2 = CType(FtpWebRequest.Create(strNewFile), FtpWebRequest)
         newFTPRequest2.Credentials = New NetworkCredential("<ftp-user>", "<ftp-password>")
         newFTPRequest2.Method = WebRequestMethods.Ftp.ListDirectory
@@ -389,7 +389,7 @@ Err_Renamed:
                 Try
                     Dim dirResponse As FtpWebResponse
                     'Create Directory
-                    newFtpRequest = DirectCast(FtpWebRequest.Create(New Uri("ftp://ftp.support.example/SupportFiles/Support/" & TicketNo)), FtpWebRequest)
+                    newFtpRequest = DirectCast(FtpWebRequest.Create(New Uri(My.Settings.SupportFtpServer & "/SupportFiles/Support/" & TicketNo)), FtpWebRequest)
                     newFtpRequest.Method = WebRequestMethods.Ftp.MakeDirectory
                     newFtpRequest.UseBinary = True
                     newFtpRequest.Credentials = New NetworkCredential("<ftp-user>", "<ftp-password>")
@@ -410,7 +410,7 @@ Err_Renamed:
         ' FileName is the last file name chosen in cmdBrowse_Click.
         foundfile = FileName
 
-        DestPath = "ftp://ftp.support.example/SupportFiles/Support/" & TicketNo & "/" & foundfile
+        DestPath = My.Settings.SupportFtpServer & "/SupportFiles/Support/" & TicketNo & "/" & foundfile
         reqFTP = FtpWebRequest.Create(DestPath)
         reqFTP.Credentials = New NetworkCredential("<ftp-user>", "<ftp-password>")
         reqFTP.Method = WebRequestMethods.Ftp.UploadFile

@@ -125,7 +125,7 @@ Public Class TutorialUpload
         Dim chkd As FtpWebRequest = Nothing
         Dim FtpFiles As System.IO.Stream = Nothing
 
-        Dim tempFolder As String = "ftp://203.0.113.10/Tutorial/PDF/" & TID
+        Dim tempFolder As String = My.Settings.TutorialFtpServer & "/Tutorial/PDF/" & TID
         Dim request As FtpWebRequest = WebRequest.Create(tempFolder)
         request.Credentials = New System.Net.NetworkCredential("<FTP_USER>", "<FTP_PASSWORD>")
         request.Method = "NLST"
@@ -134,7 +134,7 @@ Public Class TutorialUpload
         Try
             ' First attempt to create the folder. Any failure, such as the folder already
             ' existing, is swallowed.
-            chkd = DirectCast(WebRequest.Create(New Uri("ftp://203.0.113.10/Tutorial/PDF/" & TID)), FtpWebRequest)
+            chkd = DirectCast(WebRequest.Create(New Uri(My.Settings.TutorialFtpServer & "/Tutorial/PDF/" & TID)), FtpWebRequest)
             chkd.Method = WebRequestMethods.Ftp.MakeDirectory
             chkd.UseBinary = True
             chkd.Credentials = New NetworkCredential("<FTP_USER>", "<FTP_PASSWORD>")
@@ -156,7 +156,7 @@ Public Class TutorialUpload
 
         Dim FtpFolders As System.IO.Stream = Nothing
 
-        Dim checkFolderfolder As String = "ftp://203.0.113.10/Tutorial/PDF/" & TID
+        Dim checkFolderfolder As String = My.Settings.TutorialFtpServer & "/Tutorial/PDF/" & TID
 
         Dim requestFolder As FtpWebRequest = WebRequest.Create(checkFolderfolder)
 
@@ -174,7 +174,7 @@ Public Class TutorialUpload
             Dim response1 As FtpWebResponse = DirectCast(ex.Response, FtpWebResponse)
             If response1.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
                 Try
-                    chkdFolder = DirectCast(WebRequest.Create(New Uri("ftp://203.0.113.10/Tutorial/PDF/" & TID)), FtpWebRequest)
+                    chkdFolder = DirectCast(WebRequest.Create(New Uri(My.Settings.TutorialFtpServer & "/Tutorial/PDF/" & TID)), FtpWebRequest)
                     chkdFolder.Method = WebRequestMethods.Ftp.MakeDirectory
                     chkdFolder.UseBinary = True
                     chkdFolder.Credentials = New NetworkCredential("<FTP_USER>", "<FTP_PASSWORD>")
@@ -197,7 +197,7 @@ Public Class TutorialUpload
         ' process's current directory. The last file dialog leaves that directory at the dialog's
         ' folder, which is why lblNote asks for the video and PDF to be kept in one folder.
         FoundFile = FileName
-        DestPath = "ftp://203.0.113.10/Tutorial/PDF/" & TID & "/" & FoundFile
+        DestPath = My.Settings.TutorialFtpServer & "/Tutorial/PDF/" & TID & "/" & FoundFile
         toUploadFTP = DirectCast(FtpWebRequest.Create(DestPath), Net.FtpWebRequest)
         toUploadFTP.Credentials = New NetworkCredential("<FTP_USER>", "<FTP_PASSWORD>")
         toUploadFTP.Method = Net.WebRequestMethods.Ftp.UploadFile
@@ -346,7 +346,7 @@ Open_Error:
         Dim chkd As FtpWebRequest = Nothing
         Dim FtpFiles As System.IO.Stream = Nothing
 
-        Dim tempFolder As String = "ftp://203.0.113.10/Tutorial/Video/" & TID
+        Dim tempFolder As String = My.Settings.TutorialFtpServer & "/Tutorial/Video/" & TID
         Dim request As FtpWebRequest = WebRequest.Create(tempFolder)
         request.Credentials = New System.Net.NetworkCredential("<FTP_USER>", "<FTP_PASSWORD>")
         request.Method = "NLST"
@@ -354,7 +354,7 @@ Open_Error:
 
         Try
             PB1.Visible = True
-            chkd = DirectCast(WebRequest.Create(New Uri("ftp://203.0.113.10/Tutorial/Video/" & TID)), FtpWebRequest)
+            chkd = DirectCast(WebRequest.Create(New Uri(My.Settings.TutorialFtpServer & "/Tutorial/Video/" & TID)), FtpWebRequest)
             chkd.Method = WebRequestMethods.Ftp.MakeDirectory
             chkd.UseBinary = True
             chkd.Credentials = New NetworkCredential("<FTP_USER>", "<FTP_PASSWORD>")
@@ -375,7 +375,7 @@ Open_Error:
 
         Dim FtpFolders As System.IO.Stream = Nothing
 
-        Dim checkFolderfolder As String = "ftp://203.0.113.10/Tutorial/Video/" & TID
+        Dim checkFolderfolder As String = My.Settings.TutorialFtpServer & "/Tutorial/Video/" & TID
 
         Dim requestFolder As FtpWebRequest = WebRequest.Create(checkFolderfolder)
 
@@ -391,7 +391,7 @@ Open_Error:
             Dim response1 As FtpWebResponse = DirectCast(ex.Response, FtpWebResponse)
             If response1.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
                 Try
-                    chkdFolder = DirectCast(WebRequest.Create(New Uri("ftp://203.0.113.10/Tutorial/Video/" & TID)), FtpWebRequest)
+                    chkdFolder = DirectCast(WebRequest.Create(New Uri(My.Settings.TutorialFtpServer & "/Tutorial/Video/" & TID)), FtpWebRequest)
                     chkdFolder.Method = WebRequestMethods.Ftp.MakeDirectory
                     chkdFolder.UseBinary = True
                     chkdFolder.Credentials = New NetworkCredential("<FTP_USER>", "<FTP_PASSWORD>")
@@ -412,7 +412,7 @@ Open_Error:
         End Try
         ' A name-only path is resolved against the current directory, as in UploadPdf.
         FoundFile = FileName1
-        DestPathVideo = "ftp://203.0.113.10/Tutorial/Video/" & TID & "/" & FoundFile
+        DestPathVideo = My.Settings.TutorialFtpServer & "/Tutorial/Video/" & TID & "/" & FoundFile
         toUploadFTP = DirectCast(FtpWebRequest.Create(DestPathVideo), Net.FtpWebRequest)
         toUploadFTP.Credentials = New NetworkCredential("<FTP_USER>", "<FTP_PASSWORD>")
         toUploadFTP.Method = Net.WebRequestMethods.Ftp.UploadFile

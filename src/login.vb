@@ -662,7 +662,7 @@ Public Class Login
                     Subj = rdr.Item(1).ToString
                     Msg = rdr.Item(2).ToString
                     If Not String.IsNullOrEmpty(otpread) Then
-                        SendEMail("admin.sovereign@erp.example", "SMTP.sendgrid.net", cmail, Subj, Msg, "Soverign-Login Send OTP")
+                        SendEMail("admin.sovereign@erp.example", My.Settings.SMTPServer, cmail, Subj, Msg, "Soverign-Login Send OTP")
                         retval = 4
                     Else
                         retval = 1
@@ -847,7 +847,7 @@ Public Class Login
                         Msg = rdr.Item(2).ToString
                         otpread = rdr.Item(3).ToString
                         If Not String.IsNullOrEmpty(otpread) Then
-                            SendEMail("admin.sovereign@erp.example", "SMTP.sendgrid.net", cmail, Subj, Msg, "Soverign-Login ReSend OTP")
+                            SendEMail("admin.sovereign@erp.example", My.Settings.SMTPServer, cmail, Subj, Msg, "Soverign-Login ReSend OTP")
                             retval = 2
                         Else
                             retval = 1

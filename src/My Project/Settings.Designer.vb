@@ -173,6 +173,33 @@ Namespace My
                 Return CType(Me("master"), String)
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("localhost")>
+        Public ReadOnly Property SMTPServer() As String
+            Get
+                Return CType(Me("SMTPServer"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("ftp://127.0.0.1")>
+        Public ReadOnly Property SupportFtpServer() As String
+            Get
+                Return CType(Me("SupportFtpServer"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("ftp://127.0.0.1")>
+        Public ReadOnly Property TutorialFtpServer() As String
+            Get
+                Return CType(Me("TutorialFtpServer"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 
