@@ -144,7 +144,6 @@ Public Module Translator
                     Exit Do
                 End If
                 e += 1
-
             Loop
             parts.Add(cur)
             If cur Is Nothing OrElse (parts.Count = 1 AndAlso cur.Kind = "w"c) Then
