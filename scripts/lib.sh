@@ -57,7 +57,7 @@ create_database() {
 }
 
 build() {
-  for p in stubs/SmtpRelay stubs/FtpServer tests/QuaraVik.Tests; do
+  for p in stubs/SqlServer stubs/SmtpRelay stubs/FtpServer tests/QuaraVik.Tests; do
     dotnet build "$ROOT/$p" -nologo -v q -clp:ErrorsOnly
   done
 }
@@ -77,6 +77,8 @@ start_services() {
   start_display
   start_postgres
   create_database
+  start_server 1433 sqlserver stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll --port 1433 \
+    --pg "Host=127.0.0.1;Port=$PGPORT;Username=postgres;Database=$PGDB"
   "$ROOT/scripts/cert.sh" "$RUN/cert" >/dev/null
   start_server 587 smtp stubs/SmtpRelay/bin/Debug/net10.0/SmtpRelay.dll --outbox "$RUN/outbox" --cert "$RUN/cert/localhost.crt" --key "$RUN/cert/localhost.key"
   start_server 21 ftp stubs/FtpServer/bin/Debug/net10.0/FtpServer.dll --root "$RUN/ftp"
