@@ -59,3 +59,14 @@ Public Class UI
         End While
     End Sub
 End Class
+
+''' <summary>Runs a job of the program in a child process (tests/ScreenHost), for jobs that end the process.</summary>
+Public Module Child
+    Public Function Run(ByVal ParamArray args As String()) As Integer
+        Dim exe = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../ScreenHost/bin/Debug/net48/ScreenHost.exe"))
+        Using p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("mono", """" & exe & """ " & String.Join(" ", args)) With {.UseShellExecute = False})
+            If Not p.WaitForExit(60000) Then p.Kill() : Return -1
+            Return p.ExitCode
+        End Using
+    End Function
+End Module
