@@ -203,3 +203,12 @@ CREATE FUNCTION sp_updatelogin1("user" citext, machineid citext)
 RETURNS void LANGUAGE sql AS $$
     INSERT INTO loginlog (userid, machineid, action) VALUES ($1, $2, 'logout')
 $$;
+
+-- ===================================================================== Home screen (CentralDb)
+
+-- The released versions of the main program (softname Sovereign) and of each module program.
+CREATE TABLE release (
+    softname       citext PRIMARY KEY,
+    criticalver    citext,
+    noncriticalver citext
+);

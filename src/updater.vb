@@ -7,7 +7,7 @@ Public Class updater
         Else
             variable = "32"
         End If
-        If ERPHOME.softname = "sovereign" Then
+        If ERPHOME.softname = "Sovereign" Then
             If variable = "64" Then
                 Process.Start("https://updates.example/updates/64/sovereign2012.rar")
             Else

@@ -174,6 +174,6 @@ End Class
 Public Class LoginCancelTests
     <Fact>
     Public Sub CancelEndsTheProgram()
-        Assert.Equal(0, Child.Run("cancel"))
+        Assert.Equal(0, Child.Run("", Nothing, "cancel"))
     End Sub
 End Class

@@ -50,6 +50,11 @@ Public Class UI
         Next
     End Sub
 
+    ''' <summary>Clicks a control that has no PerformClick (a picture box), as a mouse click would.</summary>
+    Public Shared Sub Click(ByVal c As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
     ''' <summary>Lets the form's pending events and timers run for a while.</summary>
     Public Shared Sub Pump(Optional ByVal milliseconds As Integer = 300)
         Dim until = DateTime.Now.AddMilliseconds(milliseconds)
@@ -62,11 +67,47 @@ End Class
 
 ''' <summary>Runs a job of the program in a child process (tests/ScreenHost), for jobs that end the process.</summary>
 Public Module Child
-    Public Function Run(ByVal ParamArray args As String()) As Integer
+    ''' <summary>Output is what the child printed; the exit code is 0 when the program ended itself.</summary>
+    Public Function Run(ByRef output As String, ByVal env As Dictionary(Of String, String), ByVal ParamArray args As String()) As Integer
         Dim exe = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../ScreenHost/bin/Debug/net48/ScreenHost.exe"))
-        Using p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("mono", """" & exe & """ " & String.Join(" ", args)) With {.UseShellExecute = False})
+        Dim info As New Diagnostics.ProcessStartInfo("mono", """" & exe & """ " & String.Join(" ", args)) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
+        If env IsNot Nothing Then
+            For Each v In env
+                info.EnvironmentVariables(v.Key) = v.Value
+            Next
+        End If
+        Dim text As New Text.StringBuilder
+        Using p As New Diagnostics.Process With {.StartInfo = info}
+            ' Read as it comes: a program the child starts keeps the pipe open after the child ends.
+            Dim add = Sub(s As Object, e As Diagnostics.DataReceivedEventArgs)
+                          SyncLock text
+                              text.AppendLine(e.Data)
+                          End SyncLock
+                      End Sub
+            AddHandler p.OutputDataReceived, add
+            AddHandler p.ErrorDataReceived, add
+            p.Start()
+            p.BeginOutputReadLine()
+            p.BeginErrorReadLine()
             If Not p.WaitForExit(60000) Then p.Kill() : Return -1
+            Threading.Thread.Sleep(200)
+            SyncLock text
+                output = text.ToString()
+            End SyncLock
             Return p.ExitCode
         End Using
+    End Function
+
+    ''' <summary>The command lines of the running processes that contain the text.</summary>
+    Public Function Started(ByVal text As String) As Dictionary(Of Integer, String)
+        Dim found As New Dictionary(Of Integer, String)
+        For Each p In Diagnostics.Process.GetProcesses()
+            Try
+                Dim cmd = IO.File.ReadAllText("/proc/" & p.Id & "/cmdline").Replace(ChrW(0), " ")
+                If cmd.Contains(text) Then found(p.Id) = cmd
+            Catch ex As Exception
+            End Try
+        Next
+        Return found
     End Function
 End Module
