@@ -75,6 +75,7 @@ start_services() {
   install_packages
   build
   start_display
+  start_printer
   start_postgres
   create_database
   start_server 1433 sqlserver stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll --port 1433 \
@@ -82,6 +83,20 @@ start_services() {
   "$ROOT/scripts/cert.sh" "$RUN/cert" >/dev/null
   start_server 587 smtp stubs/SmtpRelay/bin/Debug/net10.0/SmtpRelay.dll --outbox "$RUN/outbox" --cert "$RUN/cert/localhost.crt" --key "$RUN/cert/localhost.key"
   start_server 21 ftp stubs/FtpServer/bin/Debug/net10.0/FtpServer.dll --root "$RUN/ftp"
+}
+
+# A PDF printer (cups-pdf) as the default printer; the printed pages land in ~/PDF. Its PPD is
+# Debian's without the custom page size, which Mono would list as the printer's first paper (0x0).
+start_printer() {
+  if ! lpstat -r 2>/dev/null | grep -q 'is running'; then
+    mkdir -p /run/cups
+    /usr/sbin/cupsd -f & STARTED+=($!)
+    for _ in $(seq 1 50); do lpstat -r 2>/dev/null | grep -q 'is running' && break; sleep 0.2; done
+  fi
+  if ! lpstat -d 2>/dev/null | grep -q ': PDF$'; then
+    sed '/^\*CustomPageSize True/,/^\*End/d; /CustomPageSize/d' /usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd >"$RUN/PDF.ppd"
+    lpadmin -p PDF -v cups-pdf:/ -P "$RUN/PDF.ppd" -E 2>/dev/null && lpadmin -d PDF
+  fi
 }
 
 stop_started() {

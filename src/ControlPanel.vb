@@ -33,7 +33,7 @@ Public Class ControlPanel
     Private Sub AdmissionTestsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AdmissionTestsToolStripMenuItem.Click
         Dim sqlstr As String
         Dim cmd As String
-        sqlstr = ERPHOME.CN1
+        sqlstr = ERPHOME.CN2
         Dim Con As New SqlConnection(sqlstr)
         Dim DS As New DataSet
         Dim DA As New SqlDataAdapter
@@ -205,7 +205,7 @@ Public Class ControlPanel
                     sqlc.Parameters.AddWithValue("@smsmsg", Replace(DS.Tables(0).Rows(i).Item(0), Chr(39), ""))
                     ' The cheque's own date is stored as sourcedate, and the next run resumes
                     ' after max(sourcedate).
-                    sqlc.Parameters.AddWithValue("@sourcedate", fuldate.ToString("yyyy-MM-dd HH:mm"))
+                    sqlc.Parameters.AddWithValue("@sourcedate", CDate(fuldate).ToString("yyyy-MM-dd HH:mm"))
                     sdp.InsertCommand = sqlc
                     sdp.InsertCommand.ExecuteNonQuery()
                 End If

@@ -121,7 +121,7 @@ Public Class Usermgmt
             strRep = "Admissions"
         End If
         If checktime.Checked = True Then
-            If strRep = "" Then strRep = strRep & "Admissions" Else strRep = strRep & ",Admissions"
+            If strRep = "" Then strRep = strRep & "Timetable" Else strRep = strRep & ",Timetable"
         End If
         If checkexam.Checked = True Then
             If strRep = "" Then strRep = strRep & "Examinations" Else strRep = strRep & ",Examinations"
@@ -222,10 +222,10 @@ Public Class Usermgmt
 
                     ComboBox1.Text = cds.Tables(0).Rows(0).Item("actype")
 
-                    ' The dates go into the pickers as text. PrintPage parses them back with
+                    ' The dates go into the pickers as values. PrintPage parses their text back with
                     ' Convert.ToDateTime under the current culture.
-                    DateTimePicker1.Text = Convert.ToDateTime(cds.Tables(0).Rows(0).Item("dobr")).ToString("dd-MMM-yyyy")
-                    DateTimePicker2.Text = Convert.ToDateTime(cds.Tables(0).Rows(0).Item("doba")).ToString("dd-MMM-yyyy")
+                    DateTimePicker1.Value = Convert.ToDateTime(cds.Tables(0).Rows(0).Item("dobr"))
+                    DateTimePicker2.Value = Convert.ToDateTime(cds.Tables(0).Rows(0).Item("doba"))
                     tsname.Text = cds.Tables(0).Rows(0).Item("sname")
                     If cds.Tables(0).Rows(0).Item("admissions") = True Then
                         checkadmin.Checked = True
@@ -325,6 +325,8 @@ Public Class Usermgmt
             ' The page uses the printer's first listed paper size, replacing the A4 value built
             ' above.
             PrintUseractivation.DefaultPageSettings.PaperSize = PrintUseractivation.PrinterSettings.PaperSizes.Item(c1.SelectedIndex)
+            ' The preview leaves its own controller on the document; print to the printer.
+            PrintUseractivation.PrintController = New StandardPrintController()
             PrintUseractivation.Print()
         End If
     End Sub

@@ -13,6 +13,9 @@ Public Class UI
     Public ReadOnly Messages As New List(Of String)
     ''' <summary>Button to press for a message box whose text contains the key (default: close it).</summary>
     Public ReadOnly Answers As New Dictionary(Of String, String)
+    ''' <summary>What to do with a dialog (other than a message box) whose caption is the key.</summary>
+    Public ReadOnly Dialogs As New Dictionary(Of String, Action(Of Form))
+    Private ReadOnly handled As New HashSet(Of Form)
 
     Public Shared Function Run(ByVal body As Action(Of UI), Optional ByVal seconds As Integer = 120) As UI
         Dim ui As New UI
@@ -41,6 +44,7 @@ Public Class UI
 
     Private Sub CloseMessageBoxes()
         For Each f In Application.OpenForms.Cast(Of Form).ToList()
+            If Dialogs.ContainsKey(f.Text) AndAlso f.Visible AndAlso handled.Add(f) Then Dialogs(f.Text)(f)
             If f.GetType().Name <> "MessageBoxForm" Then Continue For
             Dim text = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
             Messages.Add(text)
