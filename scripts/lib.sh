@@ -45,7 +45,7 @@ start_postgres() {
   if ! listening "$PGPORT"; then
     chown -R postgres "$RUN/pg"
     runuser -u postgres -- "$bin/pg_ctl" -D "$RUN/pg" -l "$RUN/pg/postgres.log" -w \
-      -o "-p $PGPORT -k /tmp -c listen_addresses=127.0.0.1" start >/dev/null
+      -o "-p $PGPORT -k $RUN/pg -c listen_addresses=127.0.0.1" start >/dev/null
     STARTED+=("pg:$bin")
   fi
 }
