@@ -315,7 +315,7 @@ Public Class SupportRaise
             Dim result As String()
             Dim idx As Integer
             ' Only the last path segment is kept, so C:\Pics\a.jpg gives a.jpg.
-            result = Split(txtFile.Text, "\")
+            result = Split(txtFile.Text, IO.Path.DirectorySeparatorChar)
             For idx = 0 To UBound(result)
                 If idx = UBound(result) Then
                     FileName = result(idx)

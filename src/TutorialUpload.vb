@@ -193,16 +193,14 @@ Public Class TutorialUpload
                 End Try
             End If
         End Try
-        ' FileName holds only the name without its folder, so ReadAllBytes resolves it against the
-        ' process's current directory. The last file dialog leaves that directory at the dialog's
-        ' folder, which is why lblNote asks for the video and PDF to be kept in one folder.
+        ' FileName holds only the name without its folder; the file is read from the path chosen.
         FoundFile = FileName
         DestPath = My.Settings.TutorialFtpServer & "/Tutorial/PDF/" & TID & "/" & FoundFile
         toUploadFTP = DirectCast(FtpWebRequest.Create(DestPath), Net.FtpWebRequest)
         toUploadFTP.Credentials = New NetworkCredential("<FTP_USER>", "<FTP_PASSWORD>")
         toUploadFTP.Method = Net.WebRequestMethods.Ftp.UploadFile
         ' The whole file is read into memory before anything is sent.
-        LoadingByte = System.IO.File.ReadAllBytes(FoundFile)
+        LoadingByte = System.IO.File.ReadAllBytes(txtFile.Text)
         toUpload = toUploadFTP.GetRequestStream()
 
         ' The chunk count is Length / 1 MiB rounded to nearest by Convert.ToInt16, with ties to
@@ -257,7 +255,7 @@ Public Class TutorialUpload
         End With
         txtFile.Text = OpenFileDialog1.FileName
         If txtFile.Text <> "" Then
-            Dim filestring As String() = Split(txtFile.Text, "\")
+            Dim filestring As String() = Split(txtFile.Text, IO.Path.DirectorySeparatorChar)
             Dim Position As Integer
             For Position = 0 To UBound(filestring)
                 If Position = UBound(filestring) Then
@@ -317,7 +315,7 @@ Open_Error:
         lblNote.Visible = True
 
         If txtVideoFile.Text <> "" Then
-            Dim filestring As String() = Split(txtVideoFile.Text, "\")
+            Dim filestring As String() = Split(txtVideoFile.Text, IO.Path.DirectorySeparatorChar)
             Dim Position As Integer
             For Position = 0 To UBound(filestring)
                 If Position = UBound(filestring) Then
@@ -410,13 +408,12 @@ Open_Error:
                 End Try
             End If
         End Try
-        ' A name-only path is resolved against the current directory, as in UploadPdf.
         FoundFile = FileName1
         DestPathVideo = My.Settings.TutorialFtpServer & "/Tutorial/Video/" & TID & "/" & FoundFile
         toUploadFTP = DirectCast(FtpWebRequest.Create(DestPathVideo), Net.FtpWebRequest)
         toUploadFTP.Credentials = New NetworkCredential("<FTP_USER>", "<FTP_PASSWORD>")
         toUploadFTP.Method = Net.WebRequestMethods.Ftp.UploadFile
-        LoadingByte = System.IO.File.ReadAllBytes(FoundFile)
+        LoadingByte = System.IO.File.ReadAllBytes(txtVideoFile.Text)
         toUpload = toUploadFTP.GetRequestStream()
         If Convert.ToInt16(LoadingByte.Length / 1048576) > 0 Then
 

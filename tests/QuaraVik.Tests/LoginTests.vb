@@ -3,7 +3,7 @@ Imports QuaraVik
 
 ''' <summary>The Login screen's jobs, driven through its own controls against the stand-ins.</summary>
 Public Class LoginTests
-    Private Shared ReadOnly Outbox As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../run/outbox")
+    Private Shared ReadOnly Outbox As String = QuaraVik.Tests.UI.RunPath("outbox")
 
     ''' <summary>A fresh user of the installation's centre C001 (all modules, L3 unless told).</summary>
     Friend Shared Function NewUser(Optional ByVal centres As String = "C001", Optional ByVal active As Boolean = True,

@@ -59,6 +59,19 @@ Public Class UI
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
     End Sub
 
+    ''' <summary>Answers Mono's file dialog with the given path (its file name box, then Open).</summary>
+    Public Shared Function ChooseFile(ByVal path As String) As Action(Of Form)
+        Return Sub(f)
+                   f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                   f.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>A path in the folder of the program's runtime files (run/), shared with the stand-ins.</summary>
+    Public Shared Function RunPath(ByVal ParamArray parts As String()) As String
+        Return IO.Path.GetFullPath(IO.Path.Combine({AppDomain.CurrentDomain.BaseDirectory, "../../../../../run"}.Concat(parts).ToArray()))
+    End Function
+
     ''' <summary>Lets the form's pending events and timers run for a while.</summary>
     Public Shared Sub Pump(Optional ByVal milliseconds As Integer = 300)
         Dim until = DateTime.Now.AddMilliseconds(milliseconds)
