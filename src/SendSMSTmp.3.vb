@@ -169,7 +169,7 @@ Partial Public Class SendSMSTmp
         Else
             ' Exit Sub is needed because Close does not end Load; without it the credit and
             ' resolution setup would still run.
-            MsgBox("Sorry, you are not having enough rights to send SMS.") : Me.Close()
+            MsgBox("Sorry, you are not having enough rights to send SMS.") : Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
             Exit Sub
         End If
         ERPHOME.setobjects(sender, CP_Forecolor, "ControlPanel")
@@ -191,7 +191,7 @@ Partial Public Class SendSMSTmp
         ' login name shorter than five characters throws here and at the other Substring calls.
         ' Me.Close does not stop this handler, so the lines below still run after the message.
         If Val(Trim(tcr.Text)) <= 0 And Login.UsernameTextBox.Text.ToString.Substring(0, 5) <> "14044" Then
-            MsgBox("Sorry! No credits available. Please contact Ixretor Team.") : Me.Close()
+            MsgBox("Sorry! No credits available. Please contact Ixretor Team.") : Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
         End If
         lblCnt.Text = "0"
 
