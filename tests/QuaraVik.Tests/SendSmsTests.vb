@@ -97,13 +97,7 @@ Public Class SendSmsTests
     Public Sub ImportPutsTheSheetRowsInTemplateSmsAndTheLinkOpensTheSample()
         Given("*", 100)
         Dim t = Template("Fee", Fee)
-        ' Mono opens an address by running it as a program found on PATH: a recorder stands in for the browser.
-        Dim bin = IO.Path.Combine(IO.Path.GetTempPath(), "qv-browser-" & Guid.NewGuid().ToString("N"))
-        Dim recorder = bin & "/https://www.institute.example/SMS_TEMPLATES/RNo.xls"
-        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(recorder))
-        IO.File.WriteAllText(recorder, "#!/bin/sh" & vbLf & "echo ""$0"" >> """ & bin & "/opened""" & vbLf)
-        Diagnostics.Process.Start("chmod", "+x """ & recorder & """").WaitForExit()
-        Dim path = Environment.GetEnvironmentVariable("PATH")
+        Dim opened As String() = Nothing
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
                                            Dim f = Imported(t, "optRNo", "Empty.xlsx")
                                            Assert.True(f.GB5.Visible)
@@ -113,24 +107,36 @@ Public Class SendSmsTests
                                            Imported(t, "optRNo", "RNo.xlsx", f)
                                            Assert.Equal("2", f.lblImportCnt.Text)
                                            Assert.True(f.lblImportCnt.Visible And f.GB6.Visible And f.chkCM.Enabled)
-                                           Environment.SetEnvironmentVariable("PATH", bin & ":" & path)
-                                           Try
-                                               GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-                                                   Invoke(f.LinkLabel1, {New LinkLabelLinkClickedEventArgs(f.LinkLabel1.Links(0))})
-                                           Finally
-                                               Environment.SetEnvironmentVariable("PATH", path)
-                                           End Try
+                                           opened = Browsed("https://www.institute.example/SMS_TEMPLATES/RNo.xls", f.LinkLabel1)
                                        End Sub)
         Assert.Equal({"Template Message: " & Fee, "Sorry, No record is found in your Excel sheet.", "Please select an Excel File to be imported."}, ui.Messages)
         Dim rows = Db.Rows("select regno + '|' + eno + '|' + mobile + '|' + variable1 + '|' + variable2 + '|' + variable3 + '|' + variable10 + '|' + message + '|' + templateid, senton from templatesms where logby = '" & user & "' order by regno")
         Assert.Equal({"QR1001|||Asha|5000|Term 1|||" & t.Split("_"c)(1), "QR1002|||Ravi|7500|Term 2|||" & t.Split("_"c)(1)}, rows.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()).ToArray())
         Assert.All(rows.Rows.Cast(Of DataRow), Sub(r) Assert.Equal(New Date(1900, 1, 1), r(1)))
+        Assert.Equal({"https://www.institute.example/SMS_TEMPLATES/RNo.xls"}, opened)
+    End Sub
+
+    ''' <summary>Clicks the link with a recorder of the address on PATH (Mono opens an address by running
+    ''' it as a program found on PATH); the addresses opened.</summary>
+    Friend Shared Function Browsed(ByVal address As String, ByVal link As LinkLabel) As String()
+        Dim bin = IO.Path.Combine(IO.Path.GetTempPath(), "qv-browser-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(bin & "/" & address))
+        IO.File.WriteAllText(bin & "/" & address, "#!/bin/sh" & vbLf & "echo ""$0"" >> """ & bin & "/opened""" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x """ & bin & "/" & address & """").WaitForExit()
+        Dim path = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", bin & ":" & path)
+        Try
+            GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))})
+        Finally
+            Environment.SetEnvironmentVariable("PATH", path)
+        End Try
         For i = 1 To 20
-            If IO.File.Exists(bin & "/opened") Then Exit For
+            If IO.File.Exists(bin & "/opened") Then Return IO.File.ReadAllLines(bin & "/opened").Select(Function(l) l.Substring(bin.Length + 1)).ToArray()
             Threading.Thread.Sleep(100)
         Next
-        Assert.Equal({recorder}, IO.File.ReadAllLines(bin & "/opened"))
-    End Sub
+        Return {}
+    End Function
 
     ''' <summary>Registrations QR1001/QR1002 and enrolments QE2001/QE2002 (the sheets' numbers) of students with mobile numbers.</summary>
     Private Sub Students()
