@@ -16,10 +16,10 @@ Partial Public Class exampanel
     Inherits System.Windows.Forms.Form
 
     Private eerrormessage As Object
-    Public CN2 As Object
-    Public CN3 As Object
-    Public CN4 As Object
-    Public CN5 As Object
+    Public CN2 As Object = My.Settings.CentralDb
+    Public CN3 As Object = My.Settings.LocalCentralDb
+    Public CN4 As Object = My.Settings.solrenor_azure
+    Public CN5 As Object = GlobalCls.ConStr
 
     ''' <summary>
     ''' Turns the 13-digit number in eno into a numeric code. Each digit is subtracted from a fixed
@@ -154,9 +154,9 @@ Partial Public Class exampanel
         Catch ee As Exception
         End Try
     End Sub
-    Public conMaster As System.Data.SqlClient.SqlConnection
-    Public daMaster As System.Data.SqlClient.SqlDataAdapter
-    Public dsMaster As DataSet
+    Public conMaster As New System.Data.SqlClient.SqlConnection
+    Public daMaster As New System.Data.SqlClient.SqlDataAdapter
+    Public dsMaster As New DataSet
     ''' <summary>
     ''' Runs sqlst against the database in CN3 and loads the result into table tn of dsMasterL.
     ''' </summary>
@@ -189,9 +189,9 @@ Partial Public Class exampanel
         Catch ee As Exception
         End Try
     End Sub
-    Public conMasterL As System.Data.SqlClient.SqlConnection
-    Public daMasterL As System.Data.SqlClient.SqlDataAdapter
-    Public dsMasterL As DataSet
+    Public conMasterL As New System.Data.SqlClient.SqlConnection
+    Public daMasterL As New System.Data.SqlClient.SqlDataAdapter
+    Public dsMasterL As New DataSet
     ''' <summary>
     ''' Runs sqlst against the database in CN2 and loads the result into table tn of dsMaster2.
     ''' </summary>
@@ -216,9 +216,9 @@ Partial Public Class exampanel
         Catch ee As Exception
         End Try
     End Sub
-    Public conMaster2 As System.Data.SqlClient.SqlConnection
-    Public daMaster2 As System.Data.SqlClient.SqlDataAdapter
-    Public dsMaster2 As DataSet
+    Public conMaster2 As New System.Data.SqlClient.SqlConnection
+    Public daMaster2 As New System.Data.SqlClient.SqlDataAdapter
+    Public dsMaster2 As New DataSet
 
 
     ''' <summary>
@@ -246,7 +246,7 @@ Partial Public Class exampanel
         End Try
     End Sub
 
-    Public conMaster164 As System.Data.SqlClient.SqlConnection
-    Public daMaster164 As System.Data.SqlClient.SqlDataAdapter
-    Public dsMaster164 As DataSet
+    Public conMaster164 As New System.Data.SqlClient.SqlConnection
+    Public daMaster164 As New System.Data.SqlClient.SqlDataAdapter
+    Public dsMaster164 As New DataSet
 End Class

@@ -5,7 +5,7 @@ Imports System.Data
 Partial Public Class exampanel
     Inherits System.Windows.Forms.Form
 
-    Dim passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize
+    Dim passPhrase = My.Settings.ResultPassPhrase, saltValue = My.Settings.ResultSaltValue, hashAlgorithm = My.Settings.ResultHashAlgorithm, passwordIterations = My.Settings.ResultPasswordIterations, initVector = My.Settings.ResultInitVector, keySize = My.Settings.ResultKeySize
 
     ''' <summary>
     ''' Runs the three publishing steps in a fixed chain: publish, then mailcomposer, then

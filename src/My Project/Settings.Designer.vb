@@ -200,6 +200,60 @@ Namespace My
                 Return CType(Me("TutorialFtpServer"), String)
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("placeholder-pass")>
+        Public ReadOnly Property ResultPassPhrase() As String
+            Get
+                Return CType(Me("ResultPassPhrase"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("placeholder-salt")>
+        Public ReadOnly Property ResultSaltValue() As String
+            Get
+                Return CType(Me("ResultSaltValue"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("SHA1")>
+        Public ReadOnly Property ResultHashAlgorithm() As String
+            Get
+                Return CType(Me("ResultHashAlgorithm"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("2")>
+        Public ReadOnly Property ResultPasswordIterations() As Integer
+            Get
+                Return CType(Me("ResultPasswordIterations"), Integer)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("placeholderiv016")>
+        Public ReadOnly Property ResultInitVector() As String
+            Get
+                Return CType(Me("ResultInitVector"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("256")>
+        Public ReadOnly Property ResultKeySize() As Integer
+            Get
+                Return CType(Me("ResultKeySize"), Integer)
+            End Get
+        End Property
     End Class
 End Namespace
 
