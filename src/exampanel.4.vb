@@ -149,7 +149,7 @@ Partial Public Class exampanel
             message.Refresh()
             myForm.Refresh()
             Application.DoEvents()
-            tempsqlP("TRUNCATE TABLE  ErrScores", "E1")
+            tempsqlP("TRUNCATE TABLE  ErrOffers", "E1")
 
             message.Text = "Verifying STEP 5 of 7"
             message.Refresh()
@@ -409,6 +409,7 @@ Partial Public Class exampanel
     ''' cell (0, 0) so that the row exists.
     ''' </summary>
     Private Sub fstatus()
+        DataGridView1.DataSource = Nothing
         DataGridView1.Columns.Clear()
         DataGridView1.Columns.Add("Column Name1", "Table Name")
         DataGridView1.Columns.Add("Column Name2", "Records for the given TestDate")
@@ -507,7 +508,7 @@ Partial Public Class exampanel
                 tempsqlP("Select count(*) from ErrScores ", "s1")
                 If dsMaster.Tables(0).Rows(0).Item(0) > 0 Then
 
-                    tempsqlL("Select * from ErrScores ", "s1")
+                    tempsqlP("Select * from ErrScores ", "s1")
                     DataGridView1.DataSource = dsMaster.Tables(0)
                     DataGridView1.Refresh()
                 Else
@@ -519,7 +520,7 @@ Partial Public Class exampanel
                 DataGridView1.Columns.Clear()
                 tempsqlP("Select count(*) from ErrOffers ", "s1")
                 If dsMaster.Tables(0).Rows(0).Item(0) > 0 Then
-                    tempsqlL("Select * from ErrOffers ", "s1")
+                    tempsqlP("Select * from ErrOffers ", "s1")
                     DataGridView1.DataSource = dsMaster.Tables(0)
                     DataGridView1.Refresh()
                 Else
@@ -531,7 +532,7 @@ Partial Public Class exampanel
                 DataGridView1.Columns.Clear()
                 tempsqlP("Select count(*) from ErrSchols ", "s1")
                 If dsMaster.Tables(0).Rows(0).Item(0) > 0 Then
-                    tempsqlL("Select * from ErrSchols ", "s1")
+                    tempsqlP("Select * from ErrSchols ", "s1")
                     DataGridView1.DataSource = dsMaster.Tables(0)
                     DataGridView1.Refresh()
                 Else

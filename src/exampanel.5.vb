@@ -478,6 +478,7 @@ Partial Public Class exampanel
                 lblstatus.Text = "The Column name in Excel Sheet is not in the required order."
                 Application.DoEvents()
                 DataGridView1.Visible = True
+                DataGridView1.DataSource = Nothing
                 DataGridView1.Columns.Clear()
                 DataGridView1.Columns.Add("Column Name", "Required Column Name")
                 DataGridView1.Columns.Add("Column Name1", "Column Name Present in Excel Sheet")
