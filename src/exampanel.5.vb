@@ -5,7 +5,7 @@ Imports System.Data
 Partial Public Class exampanel
     Inherits System.Windows.Forms.Form
 
-    Dim passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize
+    Dim passPhrase = My.Settings.ResultPassPhrase, saltValue = My.Settings.ResultSaltValue, hashAlgorithm = My.Settings.ResultHashAlgorithm, passwordIterations = My.Settings.ResultPasswordIterations, initVector = My.Settings.ResultInitVector, keySize = My.Settings.ResultKeySize
 
     ''' <summary>
     ''' Runs the three publishing steps in a fixed chain: publish, then mailcomposer, then
@@ -478,6 +478,7 @@ Partial Public Class exampanel
                 lblstatus.Text = "The Column name in Excel Sheet is not in the required order."
                 Application.DoEvents()
                 DataGridView1.Visible = True
+                DataGridView1.DataSource = Nothing
                 DataGridView1.Columns.Clear()
                 DataGridView1.Columns.Add("Column Name", "Required Column Name")
                 DataGridView1.Columns.Add("Column Name1", "Column Name Present in Excel Sheet")
