@@ -509,6 +509,8 @@ BEGIN
                      FROM sendwhatsapp_sov s WHERE s.sentremarks IS NULL ORDER BY s.id;
     END IF;
 END
+$$;
+
 -- ===================================================================== Admission tests panel (LocalCentralDb, solrenor_azure, CentralDb, master)
 
 -- The linked servers the panel checks for and copies through (both are this same database).
