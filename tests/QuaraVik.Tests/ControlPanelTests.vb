@@ -3,12 +3,6 @@ Imports QuaraVik
 
 ''' <summary>The Control Panel's jobs, opened from the home screen behind the licence check.</summary>
 Public Class ControlPanelTests
-    Private Shared ReadOnly Property Forms As QuaraVik.My.MyProject.MyForms
-        Get
-            Return QuaraVik.My.MyProject.Forms
-        End Get
-    End Property
-
     ''' <summary>A user with the given level and rights, signed in as Login.logins leaves it.</summary>
     Private Shared Function OpenPanel(ByVal level As String, ByVal ParamArray rights As String()) As ControlPanel
         Dim user = "cp" & Guid.NewGuid().ToString("N").Substring(0, 6)

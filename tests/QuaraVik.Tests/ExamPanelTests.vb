@@ -10,10 +10,6 @@ Imports QuaraVik
 Public Class ExamPanelTests
     Private Const TestDay As String = "05 Mar 2024"
 
-    Private Shared Function DataFile(ByVal name As String) As String
-        Return Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../Data", name))
-    End Function
-
     ''' <summary>Control Panel > Admission Tests for a user with the ATP right.</summary>
     Private Shared Function OpenExamPanel() As exampanel
         Dim user = "ep" & Guid.NewGuid().ToString("N").Substring(0, 6)
@@ -25,18 +21,6 @@ Public Class ExamPanelTests
         QuaraVik.Tests.UI.Pump()
         Return forms.exampanel
     End Function
-
-    ''' <summary>Answers the open-file dialog with the file, as a user typing its path. Mono's dialog
-    ''' opens in the folder it last used (per user, in ~/.mono/mwf_config) and makes thumbnails of the
-    ''' pictures there; closed while it does, it deadlocks. So it starts in the data folder.</summary>
-    Private Shared Sub Choose(ByVal u As UI, ByVal file As String)
-        GetType(Form).Assembly.GetType("System.Windows.Forms.MWFConfig").GetMethod("SetValue", BindingFlags.Public Or BindingFlags.Static).
-            Invoke(Nothing, {"FileDialog", "LastFolder", Path.GetDirectoryName(DataFile(file))})
-        u.Dialogs("Open") = Sub(f)
-                                f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = DataFile(file)
-                                f.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
-                            End Sub
-    End Sub
 
     Private Shared Function Column(ByVal grid As DataGridView, ByVal c As Integer) As String()
         Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells(c).Value)).ToArray()
@@ -70,7 +54,7 @@ Public Class ExamPanelTests
     Public Sub UploadMovesTheValidCandidatesThroughTheSevenSteps()
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
                                            Dim panel = OpenExamPanel()
-                                           Choose(u, "results.xlsx")
+                                           u.Dialogs("Open") = QuaraVik.Tests.UI.ChooseFile(QuaraVik.Tests.UI.DataFile("results.xlsx"))
                                            panel.ctest.Text = TestDay
                                            panel.Button4.PerformClick()
                                            Assert.Equal({"Total Candidates uploaded now", "2"}, {panel.DataGridView1(0, 0).Value, panel.DataGridView1(1, 0).Value})
@@ -90,7 +74,7 @@ Public Class ExamPanelTests
         Db.Exec("delete from testscores where testdate = '2024-03-05'")
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
                                            Dim panel = OpenExamPanel()
-                                           Choose(u, "results.xlsx")
+                                           u.Dialogs("Open") = QuaraVik.Tests.UI.ChooseFile(QuaraVik.Tests.UI.DataFile("results.xlsx"))
                                            panel.ctest.Text = TestDay
                                            panel.Button8.PerformClick()
                                        End Sub)
@@ -102,7 +86,7 @@ Public Class ExamPanelTests
     Public Sub AWorkbookWithAnotherHeaderIsListedAgainstTheRequiredOne()
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
                                            Dim panel = OpenExamPanel()
-                                           Choose(u, "wrongheader.xls")
+                                           u.Dialogs("Open") = QuaraVik.Tests.UI.ChooseFile(QuaraVik.Tests.UI.DataFile("wrongheader.xls"))
                                            panel.ctest.Text = TestDay
                                            panel.Button4.PerformClick()
                                            Assert.Equal("The Column name in Excel Sheet is not in the required order.", panel.lblstatus.Text)
@@ -148,7 +132,7 @@ Public Class ExamPanelTests
     Public Sub SearchFindsTheRowsOfTheDatesSheet()
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
                                            Dim panel = OpenExamPanel()
-                                           GetType(exampanel).GetField("strFilename", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(panel, DataFile("results.xlsx"))
+                                           GetType(exampanel).GetField("strFilename", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(panel, QuaraVik.Tests.UI.DataFile("results.xlsx"))
                                            panel.ctest.Text = TestDay
                                            panel.Button3.PerformClick()
                                            Assert.Equal("Displaying 3 records.", panel.Label3.Text)

@@ -7,10 +7,6 @@ Public Class SendSmsTests
     Private ReadOnly centre As String = "K" & Guid.NewGuid().ToString("N").Substring(0, 5)
     Private Const Fee As String = "Dear v1, fee Rs.v2 is due for v3."
 
-    Friend Shared Function Sheet(ByVal name As String) As String
-        Return IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../Data", name))
-    End Function
-
     ''' <summary>The SMS right for the given centres, and the centre's credits (none for 0).</summary>
     Private Sub Given(ByVal centres As String, ByVal credits As Integer)
         If centres IsNot Nothing Then Db.Exec("insert into security values ('" & user & "', 'SMS', '" & centres & "')")
@@ -40,7 +36,7 @@ Public Class SendSmsTests
             f.cmbTemp.SelectedItem = template
         End If
         CType(f.GB3.Controls(kind), RadioButton).Checked = True
-        f.txtFileName.Text = Sheet(file)
+        f.txtFileName.Text = QuaraVik.Tests.UI.DataFile(file)
         f.cmdImport.PerformClick()
         Return f
     End Function

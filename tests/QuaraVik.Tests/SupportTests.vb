@@ -3,12 +3,6 @@ Imports QuaraVik
 
 ''' <summary>The Utility menu and the support tickets, opened behind the licence check.</summary>
 Public Class SupportTests
-    Private Shared ReadOnly Property Forms As QuaraVik.My.MyProject.MyForms
-        Get
-            Return QuaraVik.My.MyProject.Forms
-        End Get
-    End Property
-
     ''' <summary>An employee who signs in under the login name, with a mail address.</summary>
     Friend Shared Function NewEmployee() As String
         Dim user = "s" & Guid.NewGuid().ToString("N").Substring(0, 7)

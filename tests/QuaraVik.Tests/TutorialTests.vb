@@ -4,12 +4,6 @@ Imports QuaraVik
 
 ''' <summary>Tutorial upload, search and download, opened from the Utility menu behind the licence check.</summary>
 Public Class TutorialTests
-    Private Shared ReadOnly Property Forms As QuaraVik.My.MyProject.MyForms
-        Get
-            Return QuaraVik.My.MyProject.Forms
-        End Get
-    End Property
-
     ''' <summary>A module of its own, and a PDF and a video file to upload.</summary>
     Private Shared Function NewModule(ByRef pdf As String, ByRef video As String) As String
         Dim name = "M" & Guid.NewGuid().ToString("N").Substring(0, 7)

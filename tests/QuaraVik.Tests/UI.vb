@@ -20,6 +20,11 @@ Public Class UI
     Public Shared Function Run(ByVal body As Action(Of UI), Optional ByVal seconds As Integer = 120) As UI
         Dim ui As New UI
         Dim failure As Exception = Nothing
+        ' Mono's file dialog opens in the folder it last used (~/.mono/mwf_config) and makes
+        ' thumbnails of the pictures there; closed while it does, it deadlocks. Start it in the
+        ' test data folder.
+        GetType(Form).Assembly.GetType("System.Windows.Forms.MWFConfig").GetMethod("SetValue", BindingFlags.Public Or BindingFlags.Static).
+            Invoke(Nothing, {"FileDialog", "LastFolder", DataFile("")})
         Dim t As New Thread(Sub()
                                 Dim timer As New Windows.Forms.Timer With {.Interval = 100}
                                 AddHandler timer.Tick, Sub() ui.CloseMessageBoxes()
@@ -63,8 +68,13 @@ Public Class UI
     Public Shared Function ChooseFile(ByVal path As String) As Action(Of Form)
         Return Sub(f)
                    f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
-                   f.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                   f.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
                End Sub
+    End Function
+
+    ''' <summary>A file of the tests' data folder (Data/).</summary>
+    Public Shared Function DataFile(ByVal name As String) As String
+        Return IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../Data", name))
     End Function
 
     ''' <summary>A path in the folder of the program's runtime files (run/), shared with the stand-ins.</summary>
@@ -127,4 +137,13 @@ Public Module Child
         Next
         Return found
     End Function
+End Module
+
+''' <summary>The program's default form instances, those of the calling thread.</summary>
+Friend Module Screens
+    Public ReadOnly Property Forms As QuaraVik.My.MyProject.MyForms
+        Get
+            Return QuaraVik.My.MyProject.Forms
+        End Get
+    End Property
 End Module

@@ -23,7 +23,7 @@ Public Class WhatsAppTests
     Private Function Imported(ByVal file As String) As SendWhatsApp
         Db.Exec("delete from sendwhatsapp_sov")
         Dim f = Open()
-        f.txtFileName.Text = If(file = "", "", SendSmsTests.Sheet(file))
+        f.txtFileName.Text = If(file = "", "", QuaraVik.Tests.UI.DataFile(file))
         f.cmdImport.PerformClick()
         Return f
     End Function
@@ -74,7 +74,7 @@ Public Class WhatsAppTests
 
     <Fact>
     Public Sub SendDeliversEachPendingMessageAndMarksItSent()
-        Dim outbox = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../run/outbox"))
+        Dim outbox = QuaraVik.Tests.UI.RunPath("outbox")
         Dim before = If(IO.Directory.Exists(outbox), IO.Directory.GetFiles(outbox, "whatsapp-*"), {})
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
                                            Dim f = Imported("WhatsApp.xlsx")
