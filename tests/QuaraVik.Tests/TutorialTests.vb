@@ -60,11 +60,13 @@ Public Class TutorialTests
         Assert.Equal({"Please select your module name", "Please Enter your Topic name", "Please enter your keywords"}, ui.Messages)
     End Sub
 
-    ''' <summary>Two tutorials of a new module: the first with PDF and video, the second with a PDF only.</summary>
-    Private Shared Function TwoTutorials(ByRef pdf As String, ByRef video As String) As String
+    ''' <summary>Two tutorials of a new module: the first with PDF and video, the second with a PDF only
+    ''' (tids: their numbers, in that order).</summary>
+    Private Shared Function TwoTutorials(ByRef pdf As String, ByRef video As String, ByRef tids As String()) As String
         Dim modul = NewModule(pdf, video)
         Upload(modul, "Fee Collection " & modul, "RECEIPT", pdf, video)
         Upload(modul, "Refunds", "CASH RECEIPT " & modul, pdf, Nothing)
+        tids = Db.Rows("select TID from TutorialT where Module = '" & modul & "' order by TID").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()).ToArray()
         Return modul
     End Function
 
@@ -76,8 +78,8 @@ Public Class TutorialTests
     <Fact>
     Public Sub SearchByModuleOrKeywordAndItsMessages()
         Dim pdf As String = Nothing, video As String = Nothing
-        Dim modul = TwoTutorials(pdf, video)
-        Dim tids = Db.Rows("select TID from TutorialT where Module = '" & modul & "' order by TID").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()).ToArray()
+        Dim tids As String() = Nothing
+        Dim modul = TwoTutorials(pdf, video, tids)
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
                                            Forms.TutorialViewAll.Show()
                                            Dim f = Forms.TutorialViewAll
@@ -106,8 +108,8 @@ Public Class TutorialTests
     <Fact>
     Public Sub DownloadThePdfAndTheVideo()
         Dim pdf As String = Nothing, video As String = Nothing
-        Dim modul = TwoTutorials(pdf, video)
-        Dim tids = Db.Rows("select TID from TutorialT where Module = '" & modul & "' order by TID").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()).ToArray()
+        Dim tids As String() = Nothing
+        Dim modul = TwoTutorials(pdf, video, tids)
         Dim target = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "qvdl" & modul)).FullName
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
                                            Forms.TutorialViewAll.Show()
