@@ -214,6 +214,9 @@ CREATE TABLE release (
     criticalver    citext,
     noncriticalver citext
 );
+-- The release this build is (the versions the program's code carries).
+INSERT INTO release VALUES ('Sovereign', '161224', '211111'), ('Admissions', '161224', '211111'),
+    ('Academics', '290823', '211111'), ('Examinations', '170423', '211111'), ('Feedback', '160724', '211111');
 
 -- ===================================================================== Control Panel (CentralDb, institute_db, solrenor_azure)
 

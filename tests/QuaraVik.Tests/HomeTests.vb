@@ -3,10 +3,9 @@ Imports QuaraVik
 
 ''' <summary>The home screen and the updater, opened behind the licence check as Login.logins would.</summary>
 Public Class HomeTests
-    ''' <summary>release rows equal to the program's own versions, with the given row changed.</summary>
+    ''' <summary>release rows put back to the program's own versions (as db/schema.sql has them), with the given row then changed.</summary>
     Friend Shared Sub Releases(Optional ByVal softname As String = "", Optional ByVal critical As String = Nothing, Optional ByVal noncritical As String = Nothing)
-        Db.Exec("delete from release",
-                "insert into release values ('Sovereign','161224','211111'),('Admissions','161224','211111'),('Academics','290823','211111'),('Examinations','170423','211111'),('Feedback','160724','211111')")
+        Db.Exec("update release set noncriticalver = '211111', criticalver = case softname when 'Academics' then '290823' when 'Examinations' then '170423' when 'Feedback' then '160724' else '161224' end")
         If softname <> "" Then
             Db.Exec("update release set criticalver = " & If(critical Is Nothing, "criticalver", "'" & critical & "'") &
                     ", noncriticalver = " & If(noncritical Is Nothing, "noncriticalver", If(noncritical = "NULL", "NULL", "'" & noncritical & "'")) &
@@ -51,6 +50,7 @@ Public Class HomeTests
                                   Assert.False(up.gpcritical.Visible)
                                   Assert.True(home.Visible)
                               End Sub)
+        Releases()
     End Sub
 
     <Fact>
@@ -74,6 +74,7 @@ Public Class HomeTests
         Child.Run(output, Nothing, "home", "tileuser2", "m", "PictureBox3")
         Assert.Contains("updater=True critical=False noncritical=True", output)
         Assert.Empty(Child.Started("times.exe tileuser2"))
+        Releases()
     End Sub
 
     <Fact>
@@ -132,12 +133,15 @@ Public Class HomeTests
 
     <Fact>
     Public Sub UpdateLaterStartsTheModuleProgram()
-        Dim output = ""
-        Child.Run(output, Nothing, "updater", "lateuser", "Academics", "later")
-        Assert.Contains("updater=False", output)
-        Dim started = Child.Started("times.exe lateuser pw")
-        Assert.Single(started)
-        Diagnostics.Process.GetProcessById(started.Keys.First()).Kill()
+        For Each m In {"Admissions NAVSovereign.exe", "Academics times.exe", "Examinations Examination.exe", "Feedback feedback.exe"}
+            Dim t = m.Split(" "c)
+            Dim output = ""
+            Assert.Equal(3, Child.Run(output, Nothing, "updater", "lateuser", t(0), "later"))
+            Assert.Contains("updater=False", output)
+            Dim started = Child.Started(t(1) & " lateuser pw")
+            Assert.Single(started)
+            Diagnostics.Process.GetProcessById(started.Keys.First()).Kill()
+        Next
     End Sub
 
     <Fact>
