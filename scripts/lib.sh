@@ -9,6 +9,8 @@ PGPORT=5433
 PGDB=quaravik
 export PGHOST=127.0.0.1 PGPORT PGUSER=postgres
 export MONO_IOMAP=all MONO_REGISTRY_PATH="$ROOT/registry"
+# The forms' font with Windows' metrics (Liberation Sans), so the forms keep their designed size.
+export FONTCONFIG_FILE="$ROOT/scripts/fonts.conf"
 export DOTNET_CLI_TELEMETRY_OPTOUT=1 DOTNET_NOLOGO=1
 STARTED=()
 mkdir -p "$RUN/log" "$RUN/outbox" "$RUN/ftp"
@@ -18,7 +20,7 @@ listening() { (echo > "/dev/tcp/127.0.0.1/$1") 2>/dev/null; }
 wait_port() { for _ in $(seq 1 150); do listening "$1" && return 0; sleep 0.2; done; log "port $1 did not open"; return 1; }
 
 install_packages() {
-  local want=(mono-complete xvfb xauth postgresql cups printer-driver-cups-pdf poppler-utils openssl ca-certificates) missing=()
+  local want=(mono-complete xvfb xauth postgresql cups printer-driver-cups-pdf poppler-utils openssl ca-certificates fonts-liberation) missing=()
   for p in "${want[@]}"; do dpkg -s "$p" >/dev/null 2>&1 || missing+=("$p"); done
   if [ ${#missing[@]} -gt 0 ]; then
     log "installing ${missing[*]}"
