@@ -13,10 +13,22 @@ Public Class SupportViewAndResolve
     Private Sub SupportViewAndResolve_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ERPHOME.Change_Resolution(Me, True)
         LogID = uname
+        ReadTickets()
+    End Sub
+
+    ''' <summary>
+    ''' Reads the tickets as they stand in SupportT, keeping the chosen one chosen.
+    ''' </summary>
+    Private Sub ReadTickets()
+        Dim chosen = txtTNo.Text
         Dim da As New SqlDataAdapter("Select TicketNo,FromLogid,LogByName,CentreName,DatOfRaise,Module,ProblemType,ProblemEffect,Priority,Status,Descriptions,ReplyMsg from SupportT order by TicketNo desc", Conn)
         ds = New DataSet
         da.Fill(ds, "SupportT")
         dgvTickets.DataSource = ds.Tables("SupportT")
+        For Each row As DataGridViewRow In dgvTickets.Rows
+            If row.Cells("TicketNo").Value.ToString = chosen Then dgvTickets.CurrentCell = row.Cells(0)
+        Next
+        dgvTickets_SelectionChanged(dgvTickets, EventArgs.Empty)
     End Sub
 
     ''' <summary>
@@ -37,6 +49,8 @@ Public Class SupportViewAndResolve
 
     Private Sub cmdReply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReply.Click, cmdUpdate.Click
         If txtTNo.Text = "" Then Exit Sub
+        ' SupportReply builds on the ticket's text as it stands now, with any reply sent since.
+        ReadTickets()
         SupportReply.Close()
         SupportReply.cmdRep.Text = sender.Text
         SupportReply.Show()

@@ -170,7 +170,7 @@ Public Class SupportTests
         Assert.Equal("Resolved", t("Status"))
         Assert.False(IsDBNull(t("ResolvedOn")))
         Assert.Equal("operator1", t("RepliedBy"))
-        Assert.Contains("Replied On:", t("ReplyMsg").ToString())
+        Assert.Matches("Replied On:[^|]*Fixed the printer settings[^|]*Replied On:[^|]*Also seen on the second counter$", t("ReplyMsg").ToString())
         Assert.StartsWith("Receipt is blank" & vbCrLf & "Appended On:", t("Descriptions").ToString())
         Assert.EndsWith(vbCrLf & "Also seen on the second counter", t("Descriptions").ToString())
         Dim mails = OutboxWith("To: " & raiser & "@mail.example,erp.admin@mail.example")
