@@ -7,7 +7,7 @@ Public Class ControlPanelTests
     Private Shared Function OpenPanel(ByVal level As String, ByVal ParamArray rights As String()) As ControlPanel
         Dim user = "cp" & Guid.NewGuid().ToString("N").Substring(0, 6)
         For Each r In rights
-            Db.Exec("insert into security (userid, rights) values ('" & user & "', '" & r & "')")
+            Db.Exec("insert into security (userid, rights) values (@p0, @p1)", user, r)
         Next
         uname = user : user_level = level : applicablecentres = "*"
         Forms.ControlPanel.Show()
@@ -37,7 +37,7 @@ Public Class ControlPanelTests
     Public Sub UserManagementLooksUpPreviewsZoomsAndPrints()
         Dim code = "E" & Guid.NewGuid().ToString("N").Substring(0, 6)
         Db.Exec("insert into passpass (username, password, sname, candidatemobile, candidatemailid, centres, admissions, timetable, actype, empcode, empname, centre, department, designation, dobr, doba) " &
-                "values ('" & code & "u', 'pw', 'Meera', '9000000001', 'meera@mail.example', 'C001', true, true, 'L2', '" & code & "', 'Meera Nair', 'C001', 'Accounts', 'Clerk', '1990-01-15', '1990-01-20')")
+                "values (@p0, 'pw', 'Meera', '9000000001', 'meera@mail.example', 'C001', true, true, 'L2', @p1, 'Meera Nair', 'C001', 'Accounts', 'Clerk', '1990-01-15', '1990-01-20')", code & "u", code)
         Dim pdfs = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
         Dim before = If(Directory.Exists(pdfs), Directory.GetFiles(pdfs, "*.pdf").Length, 0)
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
@@ -90,10 +90,12 @@ Public Class ControlPanelTests
 
     <Fact>
     Public Sub ProgramsAvailableReplacesTheCentresPrograms()
-        Db.Exec("delete from programs_available", "delete from studycentres", "delete from programs",
-                "insert into studycentres values ('C1', 'North Centre', 'N'), ('C2', 'South Centre', 'S')",
-                "insert into programs values ('P1', 'Maths', 'XII'), ('P2', 'Physics', 'XII'), ('P3', 'Arts', 'X')",
-                "insert into programs_available values ('C1', 'P1'), ('C2', 'P1')")
+        For Each statement In {"delete from programs_available", "delete from studycentres", "delete from programs",
+                         "insert into studycentres values ('C1', 'North Centre', 'N'), ('C2', 'South Centre', 'S')",
+                         "insert into programs values ('P1', 'Maths', 'XII'), ('P2', 'Physics', 'XII'), ('P3', 'Arts', 'X')",
+                         "insert into programs_available values ('C1', 'P1'), ('C2', 'P1')"}
+            Db.Exec(statement)
+        Next
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
                                            OpenPanel("L3").ProgramsAvailableToolStripMenuItem.PerformClick()
                                            Dim pa = Forms.ProgramAvailability
@@ -123,7 +125,7 @@ Public Class ControlPanelTests
     <Fact>
     Public Sub CancelRegistrationCancelsTheNumberEntered()
         Dim regno = "R" & Guid.NewGuid().ToString("N").Substring(0, 6)
-        Db.Exec("insert into registration (regno) values ('" & regno & "'), ('" & regno & "X')")
+        Db.Exec("insert into registration (regno) values (@p0), (@p1)", regno, regno & "X")
         Dim entries As New Queue(Of String)({"", "NOPE" & regno, regno})
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
                                            u.Dialogs("institute_db Cancellation") = Sub(f)
@@ -136,17 +138,18 @@ Public Class ControlPanelTests
                                            Next
                                        End Sub)
         Assert.Equal({"Sorry!!Rregistration Number Not found.", "institute_db  Cancelled."}, ui.Messages)
-        Assert.Equal({True, False}, Db.Rows("select cancelled from registration where regno like '" & regno & "%' order by regno").Rows.Cast(Of DataRow).Select(Function(r) CBool(r(0))).ToArray())
+        Assert.Equal({True, False}, Db.Rows("select cancelled from registration where regno like @p0 order by regno", regno & "%").Rows.Cast(Of DataRow).Select(Function(r) CBool(r(0))).ToArray())
     End Sub
 
     <Fact>
     Public Sub SendSmsPdcDueQueuesOneSmsPerDueCheque()
         Dim d = Function(days As Integer) Today.AddDays(days).ToString("yyyy-MM-dd")
-        Db.Exec("delete from sendsms where msgtype = 'Pdcdue'", "delete from instrfollow2",
-                "insert into instrfollow2 values ('E1', 'Asha Rao', 5000, '111111', 'State Bank of the North', '" & d(3) & "', '9000000011')," &
-                "('E2', 'Ravi Kumar', 7500.5, '222222', 'City Bank', '" & d(5) & "', '9000000012')," &
-                "('E3', 'Late Payer', 100, '333333', 'City Bank', '" & d(20) & "', '9000000013')," &
-                "('E4', 'Short Mobile', 100, '444444', 'City Bank', '" & d(2) & "', '900000001')")
+        Db.Exec("delete from sendsms where msgtype = 'Pdcdue'")
+        Db.Exec("delete from instrfollow2")
+        Db.Exec("insert into instrfollow2 values ('E1', 'Asha Rao', 5000, '111111', 'State Bank of the North', @p0, '9000000011')," &
+                "('E2', 'Ravi Kumar', 7500.5, '222222', 'City Bank', @p1, '9000000012')," &
+                "('E3', 'Late Payer', 100, '333333', 'City Bank', @p2, '9000000013')," &
+                "('E4', 'Short Mobile', 100, '444444', 'City Bank', @p3, '900000001')", d(3), d(5), d(20), d(2))
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
                                            Dim panel = OpenPanel("L3", "SOV")
                                            panel.SendSMSPDCDueToolStripMenuItem.PerformClick()

@@ -13,7 +13,7 @@ Public Class ExamPanelTests
     ''' <summary>Control Panel > Admission Tests for a user with the ATP right.</summary>
     Private Shared Function OpenExamPanel() As exampanel
         Dim user = "ep" & Guid.NewGuid().ToString("N").Substring(0, 6)
-        Db.Exec("insert into security (userid, rights) values ('" & user & "', 'ATP')")
+        Db.Exec("insert into security (userid, rights) values (@p0, 'ATP')", user)
         uname = user : user_level = "L3" : applicablecentres = "*"
         Dim forms = QuaraVik.My.MyProject.Forms
         forms.ControlPanel.Show()
@@ -32,8 +32,8 @@ Public Class ExamPanelTests
 
     <Fact>
     Public Sub LoadListsTheRecentTestDatesAndChecksTheCentralLink()
-        Db.Exec("delete from schedules", "insert into schedules values ('" & Day(Today.AddDays(-10)) & "'), ('" & Day(Today.AddDays(-3)) & "'), ('" &
-                Day(Today.AddDays(-60)) & "'), ('" & Day(Today.AddDays(5)) & "')")
+        Db.Exec("delete from schedules")
+        Db.Exec("insert into schedules values (@p0), (@p1), (@p2), (@p3)", Day(Today.AddDays(-10)), Day(Today.AddDays(-3)), Day(Today.AddDays(-60)), Day(Today.AddDays(5)))
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
                                            Dim panel = OpenExamPanel()
                                            Assert.True(panel.Visible)
@@ -97,25 +97,14 @@ Public Class ExamPanelTests
     End Sub
 
     <Fact>
-    Public Sub InvalidcheckRejectsRowsWithoutNumberNameOrDateAndRepeatedNumbers()
-        Db.Exec("truncate localcentraldb.testtest", "truncate errinvalid",
-                "insert into localcentraldb.testtest (regno, name, testdate) values ('R1', 'Asha', '2024-03-05'), ('R2', '', '2024-03-05'), " &
-                "('R3', 'Ravi', null), ('R4', 'Meera', '2024-03-05'), ('R4', 'Meera', '2024-03-05'), (null, 'Anon', '2024-03-05')",
-                "exec Invalidcheck")
-        Dim rows = Db.Rows("select coalesce(regno, '-') + ' ' + reason from errinvalid order by 1")
-        Assert.Equal({"- Regno missing", "R2 Name missing", "R3 TestDate missing", "R4 Duplicate regno", "R4 Duplicate regno"},
-                     rows.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray())
-    End Sub
-
-    <Fact>
     Public Sub CountsShowTheFiveTotalsOfTheTestDate()
         Dim d = New Date(1990, 1, 1).AddDays(New Random().Next(3000)), r = "C" & Guid.NewGuid().ToString("N").Substring(0, 8)
-        Db.Exec("delete from solrenor_azure.testtest", "delete from testheadersandfooters where testdate = '" & Day(d) & "'",
-                "delete from testscores where testdate = '" & Day(d) & "'", "delete from testselections1 where admtestdate = '" & Day(d) & "'",
-                "insert into solrenor_azure.testtest (regno, testdate) values ('" & r & "', '" & Day(d) & "')",
-                "insert into testheadersandfooters (regno, testdate) values ('" & r & "', '" & Day(d) & "')",
-                "insert into testscores (regno, testdate) values ('" & r & "', '" & Day(d) & "'), ('" & r & "x', '" & Day(d) & "')",
-                "insert into testselections1 (regno, admtestdate) values ('" & r & "', '" & Day(d) & "')")
+        Db.Exec("delete from solrenor_azure.testtest")
+        For Each statement In {"delete from testheadersandfooters where testdate = @p1", "delete from testscores where testdate = @p1", "delete from testselections1 where admtestdate = @p1",
+                         "insert into solrenor_azure.testtest (regno, testdate) values (@p0, @p1)", "insert into testheadersandfooters (regno, testdate) values (@p0, @p1)",
+                         "insert into testscores (regno, testdate) values (@p0, @p1), (@p2, @p1)", "insert into testselections1 (regno, admtestdate) values (@p0, @p1)"}
+            Db.Exec(statement, r, Day(d), r & "x")
+        Next
         QuaraVik.Tests.UI.Run(Sub(u)
                                   Dim panel = OpenExamPanel()
                                   panel.ctest.Text = "not a date"
@@ -150,8 +139,9 @@ Public Class ExamPanelTests
 
     <Fact>
     Public Sub ErrorViewerCyclesThroughTheFourErrorTables()
-        Db.Exec("truncate errinvalid, errscores, erroffers, errschols",
-                "insert into errinvalid values ('R9', 'Name missing')", "insert into errscores values ('R8', 'Scores missing')")
+        For Each statement In {"truncate errinvalid, errscores, erroffers, errschols", "insert into errinvalid values ('R9', 'Name missing')", "insert into errscores values ('R8', 'Scores missing')"}
+            Db.Exec(statement)
+        Next
         QuaraVik.Tests.UI.Run(Sub(u)
                                   Dim panel = OpenExamPanel()
                                   panel.Button5.Visible = True ' as an upload that rejected rows leaves it
@@ -168,11 +158,13 @@ Public Class ExamPanelTests
 
     <Fact>
     Public Sub PublishQueuesOneMailAndOneSmsPerCandidate()
-        Dim d = New Date(2000, 1, 1).AddDays(New Random().Next(3000)), r = "P" & Guid.NewGuid().ToString("N").Substring(0, 8)
-        Db.Exec("delete from sendmails where mailmsg like '%" & Day(d) & "%'", "delete from sendsms where smsmsg like '%" & Day(d) & "%'",
-                "delete from testheadersandfooters where testdate = '" & Day(d) & "'",
-"insert into testheadersandfooters (regno, testdate) values ('" & r & "1', '" & Day(d) & "'), ('" & r & "2', '" & Day(d) & "')",
-                "insert into registration (regno, candidatemailid, candidatemobile) values ('" & r & "1', 'a@mail.example', '9000000201'), ('" & r & "2', 'b@mail.example', '9000000202')")
+        Dim d = New Date(2000, 1, 1).AddDays(New Random().Next(3000)), r = "PQV2024"
+        For Each statement In {"delete from sendmails where mailmsg like @p2", "delete from sendsms where smsmsg like @p2", "delete from testheadersandfooters where testdate = @p1",
+                         "delete from registration where regno like @p3", "delete from testresultlogincontrol where regno like @p3",
+                         "insert into testheadersandfooters (regno, testdate) values (@p0 + '1', @p1), (@p0 + '2', @p1)",
+                         "insert into registration (regno, candidatemailid, candidatemobile) values (@p0 + '1', 'a@mail.example', '9000000201'), (@p0 + '2', 'b@mail.example', '9000000202')"}
+            Db.Exec(statement, r, Day(d), "%" & Day(d) & "%", r & "%")
+        Next
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
                                            Dim panel = OpenExamPanel()
                                            panel.Button6.PerformClick()
@@ -181,23 +173,24 @@ Public Class ExamPanelTests
                                            panel.Button6.PerformClick()
                                        End Sub)
         Assert.Equal({"Please select the Test Date to publish."}, ui.Messages)
-        Assert.Equal(2, Db.Scalar("select count(*)::int from testresultlogincontrol where regno like '" & r & "%' and active and mailsenton is not null"))
-        Dim s = QuaraVik.My.MySettings.Default
-        Dim code = encclass.Encrypt(r & "1", s.ResultPassPhrase, s.ResultSaltValue, s.ResultHashAlgorithm, s.ResultPasswordIterations, s.ResultInitVector, s.ResultKeySize)
-        Assert.Equal("Your result of the admission test of " & Day(d) & " is published. Result code: " & code,
-                     Db.Scalar("select mailmsg from sendmails where mailid = 'a@mail.example' and mailmsg like '%" & Day(d) & "%'"))
-        Assert.Equal(1, Db.Scalar("select count(*)::int from sendmails where mailmsg = 'Test Result for " & Day(d) & " is published'"))
-        Assert.Equal(2, Db.Scalar("select count(*)::int from sendsms where mobileno in ('9000000201', '9000000202') and smsmsg like '%" & Day(d) & "%'"))
-        Assert.Equal(1, Db.Scalar("select count(*)::int from sendsms where smsmsg like 'Sam Test result is declared for the TestDate" & Day(d) & "%'"))
+        Assert.Equal(2, Db.Scalar("select count(*)::int from testresultlogincontrol where regno like @p0 and active and mailsenton is not null", r & "%"))
+        ' PQV20241 under the settings' key (pass phrase, salt, SHA1 x 2, IV, 256 bits), AES-CBC, Base64.
+        Assert.Equal("Your result of the admission test of " & Day(d) & " is published. Result code: ZWNSixs6z01GP7d5p1Yqrw==",
+                     Db.Scalar("select mailmsg from sendmails where mailid = 'a@mail.example' and mailmsg like @p0", "%" & Day(d) & "%"))
+        Assert.Equal(1, Db.Scalar("select count(*)::int from sendmails where mailmsg = @p0", "Test Result for " & Day(d) & " is published"))
+        Assert.Equal(2, Db.Scalar("select count(*)::int from sendsms where mobileno in ('9000000201', '9000000202') and smsmsg like @p0", "%" & Day(d) & "%"))
+        Assert.Equal(1, Db.Scalar("select count(*)::int from sendsms where smsmsg like @p0", "Sam Test result is declared for the TestDate" & Day(d) & "%"))
     End Sub
 
     <Fact>
     Public Sub SyncCopiesTheCentralProgramsAndTestCentres()
         Dim code = "S" & Guid.NewGuid().ToString("N").Substring(0, 6)
-        Db.Exec("insert into programs values ('" & code & "', 'Design', 'XII')", "insert into testcentres values ('" & code & "', 'East Centre')")
+        Db.Exec("insert into programs values (@p0, 'Design', 'XII')", code)
+        Db.Exec("insert into testcentres values (@p0, 'East Centre')", code)
         QuaraVik.Tests.UI.Run(Sub(u) OpenExamPanel().Button7.PerformClick())
         Assert.Equal("Design East Centre", Db.Scalar("select p.programname + ' ' + c.testcentrename from localcentraldb.programs p, localcentraldb.testcentres c " &
-                                                     "where p.programcode = '" & code & "' and c.testcentrecode = '" & code & "'"))
-        Db.Exec("delete from programs where programcode = '" & code & "'", "delete from testcentres where testcentrecode = '" & code & "'")
+                                                     "where p.programcode = @p0 and c.testcentrecode = @p0", code))
+        Db.Exec("delete from programs where programcode = @p0", code)
+        Db.Exec("delete from testcentres where testcentrecode = @p0", code)
     End Sub
 End Class

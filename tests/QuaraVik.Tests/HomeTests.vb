@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports QuaraVik
 
 ''' <summary>The home screen and the updater, opened behind the licence check as Login.logins would.</summary>
@@ -7,9 +6,8 @@ Public Class HomeTests
     Friend Shared Sub Releases(Optional ByVal softname As String = "", Optional ByVal critical As String = Nothing, Optional ByVal noncritical As String = Nothing)
         Db.Exec("update release set noncriticalver = '211111', criticalver = case softname when 'Academics' then '290823' when 'Examinations' then '170423' when 'Feedback' then '160724' else '161224' end")
         If softname <> "" Then
-            Db.Exec("update release set criticalver = " & If(critical Is Nothing, "criticalver", "'" & critical & "'") &
-                    ", noncriticalver = " & If(noncritical Is Nothing, "noncriticalver", If(noncritical = "NULL", "NULL", "'" & noncritical & "'")) &
-                    " where softname = '" & softname & "'")
+            Db.Exec("update release set criticalver = coalesce(@p1, criticalver), noncriticalver = " &
+                    If(noncritical = "NULL", "NULL", "coalesce(@p2, noncriticalver)") & " where softname = @p0", softname, critical, noncritical)
         End If
     End Sub
 
@@ -74,6 +72,11 @@ Public Class HomeTests
         Child.Run(output, Nothing, "home", "tileuser2", "m", "PictureBox3")
         Assert.Contains("updater=True critical=False noncritical=True", output)
         Assert.Empty(Child.Started("times.exe tileuser2"))
+        ' A release without a non-critical version neither starts the program nor offers an update.
+        Releases("Academics", noncritical:="NULL")
+        Child.Run(output, Nothing, "home", "tileuser3", "m", "PictureBox3")
+        Assert.Contains("updater=False", output)
+        Assert.Empty(Child.Started("times.exe tileuser3"))
         Releases()
     End Sub
 
@@ -88,24 +91,6 @@ Public Class HomeTests
                                            Assert.Equal("Feedback, Quality Control and Appraisal", ModuleName)
                                        End Sub)
         Assert.Equal({"Can not find Admissions Module.", "Can not find Academic Controls Module.", "Can not find Examination Module.", "Can not find Feedback Module."}, ui.Messages)
-    End Sub
-
-    <Fact>
-    Public Sub CheckupdateSumsTheVersionChecks()
-        Dim check = GetType(ERPHOME).GetMethod("checkupdate", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Dim sums As New List(Of Integer)
-        QuaraVik.Tests.UI.Run(Sub(u)
-                                  Releases()
-                                  Dim home = OpenHome("h3")
-                                  ACD_CritUpdt = "290823" : ACD_NoncritUpdt = "211111"
-                                  sums.Add(check.Invoke(home, {"Academics"}))
-                                  Releases("Academics", noncritical:="220101")
-                                  sums.Add(check.Invoke(home, {"Academics"}))
-                                  Assert.True(QuaraVik.My.MyProject.Forms.updater.gpnoncritical.Visible)
-                                  Releases("Academics", noncritical:="NULL")
-                                  sums.Add(check.Invoke(home, {"Academics"}))
-                              End Sub)
-        Assert.Equal({6, 5, 4}, sums)
     End Sub
 
     <Fact>

@@ -9,9 +9,11 @@ Public Class LoginTests
     Friend Shared Function NewUser(Optional ByVal centres As String = "C001", Optional ByVal active As Boolean = True,
                                    Optional ByVal flags As String = "true,true,true,true", Optional ByVal actype As String = "L3") As String
         Dim name = "u" & Guid.NewGuid().ToString("N").Substring(0, 8)
-        Db.Exec("insert into regaddresses (regcentrecode, regcentrename) select 'C001', 'Main Centre' where not exists (select 1 from regaddresses where regcentrecode = 'C001')",
-                "insert into passpass (username, password, sname, candidatemobile, candidatemailid, active, centres, admissions, examinations, timetable, feedback, actype, empcode, empname) " &
-                "values ('" & name & "', 'pw', 'Asha', '9876543210', '" & name & "@mail.example', " & If(active, "true", "false") & ", '" & centres & "', " & flags & ", '" & actype & "', '" & name & "', 'Asha Rao')")
+        Db.Exec("insert into regaddresses (regcentrecode, regcentrename) select 'C001', 'Main Centre' where not exists (select 1 from regaddresses where regcentrecode = 'C001')")
+        Dim modules = flags.Split(","c).Select(Function(f) CObj(CBool(f))).ToArray()
+        Db.Exec("insert into passpass (username, password, sname, candidatemobile, candidatemailid, active, centres, admissions, examinations, timetable, feedback, actype, empcode, empname) " &
+                "values (@p0, 'pw', 'Asha', '9876543210', @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p0, 'Asha Rao')",
+                name, name & "@mail.example", active, centres, modules(0), modules(1), modules(2), modules(3), actype)
         Return name
     End Function
 
@@ -26,7 +28,7 @@ Public Class LoginTests
     End Function
 
     Private Shared Function PendingOtp(ByVal user As String) As String
-        Return CStr(Db.Scalar("select otp from otp where name = '" & user & "-Asha' order by id desc"))
+        Return CStr(Db.Scalar("select otp from otp where name = @p0 order by id desc", user & "-Asha"))
     End Function
 
     Private Shared Function OutboxWith(ByVal text As String) As String()
@@ -113,7 +115,7 @@ Public Class LoginTests
         Dim mail = OutboxWith("Envelope-To: " & user & "@mail.example")
         Assert.Single(mail)
         Assert.Contains(otp, File.ReadAllText(mail(0)))
-        Assert.Equal(1, Db.Rows("select * from otp_log where otp = '" & otp & "' and insertedvia = 'Soverign-Login Send OTP' and mailorsms = 'Mail'").Rows.Count)
+        Assert.Equal(1, Db.Rows("select * from otp_log where otp = @p0 and insertedvia = 'Soverign-Login Send OTP' and mailorsms = 'Mail'", otp).Rows.Count)
     End Sub
 
     <Fact>
@@ -167,7 +169,7 @@ Public Class LoginTests
         Assert.StartsWith("Please request your Centre Head", ui.Messages(3))
         Assert.Contains("1. MACHINEID ID: " & MACHINEID & vbCrLf, ui.Messages(3))
         Assert.NotEmpty(MACHINEID)
-        Assert.Equal(0, Db.Rows("select * from loginlog where userid = '" & user & "'").Rows.Count)
+        Assert.Equal(0, Db.Rows("select * from loginlog where userid = @p0", user).Rows.Count)
     End Sub
 End Class
 

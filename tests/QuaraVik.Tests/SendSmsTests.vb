@@ -9,13 +9,13 @@ Public Class SendSmsTests
 
     ''' <summary>The SMS right for the given centres, and the centre's credits (none for 0).</summary>
     Private Sub Given(ByVal centres As String, ByVal credits As Integer)
-        If centres IsNot Nothing Then Db.Exec("insert into security values ('" & user & "', 'SMS', '" & centres & "')")
-        If credits <> 0 Then Db.Exec("insert into smscredits values ('" & centre & "', " & credits & ", now(), 'admin', 'opening')")
+        If centres IsNot Nothing Then Db.Exec("insert into security values (@p0, 'SMS', @p1)", user, centres)
+        If credits <> 0 Then Db.Exec("insert into smscredits values (@p0, @p1, now(), 'admin', 'opening')", centre, credits)
     End Sub
 
     ''' <summary>A visible template; its name as the list shows it.</summary>
     Private Function Template(ByVal name As String, ByVal text As String) As String
-        Return name & user & "_" & Db.Scalar("insert into templatest (tempname, tempmsg, smstype) values ('" & name & user & "', '" & text & "', 'GENT') returning templateid").ToString()
+        Return name & user & "_" & Db.Scalar("insert into templatest (tempname, tempmsg, smstype) values (@p0, @p1, 'GENT') returning templateid", name & user, text).ToString()
     End Function
 
     Private Function Open() As SendSMSTmp
@@ -48,7 +48,7 @@ Public Class SendSmsTests
     <Fact>
     Public Sub LoadShowsTheUsersCentresAndCredits()
         Dim c1 = "Q" & Guid.NewGuid().ToString("N").Substring(0, 4), c2 = "Q" & Guid.NewGuid().ToString("N").Substring(0, 4)
-        Db.Exec("insert into studycentres values ('" & c1 & "', 'North Centre', 'North'), ('" & c2 & "', 'South Centre', 'South'), ('" & c2 & "X', 'Other', 'Other')")
+        Db.Exec("insert into studycentres values (@p0, 'North Centre', 'North'), (@p1, 'South Centre', 'South'), (@p2, 'Other', 'Other')", c1, c2, c2 & "X")
         Given(c1 & "," & c2, 100)
         Given(Nothing, -30)
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
@@ -106,7 +106,7 @@ Public Class SendSmsTests
                                            opened = Browsed("https://www.institute.example/SMS_TEMPLATES/RNo.xls", f.LinkLabel1)
                                        End Sub)
         Assert.Equal({"Template Message: " & Fee, "Sorry, No record is found in your Excel sheet.", "Please select an Excel File to be imported."}, ui.Messages)
-        Dim rows = Db.Rows("select regno + '|' + eno + '|' + mobile + '|' + variable1 + '|' + variable2 + '|' + variable3 + '|' + variable10 + '|' + message + '|' + templateid, senton from templatesms where logby = '" & user & "' order by regno")
+        Dim rows = Db.Rows("select regno + '|' + eno + '|' + mobile + '|' + variable1 + '|' + variable2 + '|' + variable3 + '|' + variable10 + '|' + message + '|' + templateid, senton from templatesms where logby = @p0 order by regno", user)
         Assert.Equal({"QR1001|||Asha|5000|Term 1|||" & t.Split("_"c)(1), "QR1002|||Ravi|7500|Term 2|||" & t.Split("_"c)(1)}, rows.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()).ToArray())
         Assert.All(rows.Rows.Cast(Of DataRow), Sub(r) Assert.Equal(New Date(1900, 1, 1), r(1)))
         Assert.Equal({"https://www.institute.example/SMS_TEMPLATES/RNo.xls"}, opened)
@@ -137,15 +137,16 @@ Public Class SendSmsTests
     ''' <summary>Registrations QR1001/QR1002 and enrolments QE2001/QE2002 (the sheets' numbers) of students with mobile numbers.</summary>
     Private Sub Students()
         Dim s = "S" & user
-        Db.Exec("delete from registration where regno in ('QR1001', 'QR1002')", "delete from enrollments where enrollmentno in ('QE2001', 'QE2002')",
-                "insert into registration (regno, sid) values ('QR1001', '" & s & "1'), ('QR1002', '" & s & "2')",
-                "insert into enrollments values ('QE2001', 'QR2001', '" & s & "3'), ('QE2002', 'QR2002', '" & s & "4')",
-                "insert into communication values ('" & s & "1', 'Asha', '9000000101', '9000000201', '9000000301'), ('" & s & "2', 'Ravi', '9000000102', '900000020', NULL)," &
-                "('" & s & "3', 'Meena', '9000000103', '9000000203', '9000000303'), ('" & s & "4', 'Kiran', '9000000104', '9000000204', '9000000304')")
+        Db.Exec("delete from registration where regno in ('QR1001', 'QR1002')")
+        Db.Exec("delete from enrollments where enrollmentno in ('QE2001', 'QE2002')")
+        Db.Exec("insert into registration (regno, sid) values ('QR1001', @p0), ('QR1002', @p1)", s & "1", s & "2")
+        Db.Exec("insert into enrollments values ('QE2001', 'QR2001', @p0), ('QE2002', 'QR2002', @p1)", s & "3", s & "4")
+        Db.Exec("insert into communication values (@p0, 'Asha', '9000000101', '9000000201', '9000000301'), (@p1, 'Ravi', '9000000102', '900000020', NULL)," &
+                "(@p2, 'Meena', '9000000103', '9000000203', '9000000303'), (@p3, 'Kiran', '9000000104', '9000000204', '9000000304')", s & "1", s & "2", s & "3", s & "4")
     End Sub
 
     Private Function Queued(ByVal template As String) As String()
-        Return Db.Rows("select mobileno + ' ' + smsmsg + ' ' + msgtype from sendsms where templateid = '" & template.Split("_"c)(1) & "' order by mobileno").
+        Return Db.Rows("select mobileno + ' ' + smsmsg + ' ' + msgtype from sendsms where templateid = @p0 order by mobileno", template.Split("_"c)(1)).
             Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()).ToArray()
     End Function
 
@@ -174,8 +175,8 @@ Public Class SendSmsTests
                       "9000000303 Dear Meena, fee Rs.6000 is due for Term 1. GENT", "9000000304 Dear Kiran, fee Rs.6500 is due for Term 2. GENT"}, Queued(t))
         Assert.Equal("95", credits)
         Assert.Equal({"9000000101", "9000000102", "9000000201", "9000000303", "9000000304"},
-                     Db.Rows("select remark from smscredits where centrecode = '" & centre & "' and credits = -1 and creditby = '" & user & "' order by remark").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()).ToArray())
-        Assert.Equal(New Object() {4L, 4L}, Db.Rows("select count(*), count(*) filter (where senton > localtimestamp - interval '1 hour') from templatesms where logby = '" & user & "'").Rows(0).ItemArray)
+                     Db.Rows("select remark from smscredits where centrecode = @p0 and credits = -1 and creditby = @p1 order by remark", centre, user).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()).ToArray())
+        Assert.Equal(New Object() {4L, 4L}, Db.Rows("select count(*), count(*) filter (where senton > localtimestamp - interval '1 hour') from templatesms where logby = @p0", user).Rows(0).ItemArray)
     End Sub
 
     <Fact>
@@ -187,7 +188,7 @@ Public Class SendSmsTests
                                            Dim f = Imported(t, "optRNo", "RNo.xlsx")
                                            u.Answers("Your Message:") = "Yes"
                                            f.cmdSendSMS.PerformClick()
-                                           Assert.Equal(2L, Db.Scalar("select count(*) from templatesms where logby = '" & user & "' and senton = '1900-01-01'"))
+                                           Assert.Equal(2L, Db.Scalar("select count(*) from templatesms where logby = @p0 and senton = '1900-01-01'", user))
                                            u.Answers("Your Message:") = "No"
                                            f.chkCM.Checked = True
                                            f.cmdSendSMS.PerformClick()
@@ -196,8 +197,8 @@ Public Class SendSmsTests
         Assert.Equal({"Please select atleast one option(Candidate/Father/Mother Mobile)", "Please correct your sms content in the excel file / Template and again import"},
                      ui.Messages.Where(Function(m) Not m.StartsWith("Template Message") And Not m.StartsWith("Your Message")).ToArray())
         Assert.Empty(Queued(t))
-        Assert.Equal(0L, Db.Scalar("select count(*) from templatesms where logby = '" & user & "'"))
-        Assert.Equal(100L, Db.Scalar("select sum(credits) from smscredits where centrecode = '" & centre & "'"))
+        Assert.Equal(0L, Db.Scalar("select count(*) from templatesms where logby = @p0", user))
+        Assert.Equal(100L, Db.Scalar("select sum(credits) from smscredits where centrecode = @p0", centre))
     End Sub
 
     <Fact>

@@ -2,13 +2,13 @@ Imports QuaraVik
 
 Public Class StartTests
     <Fact>
-    Public Sub LoginOpensWithOkEnabledAndOtpPanelHidden()
+    Public Sub LoginOpensShortWithTheOtpPanelHiddenAndTheCentralServerSet()
         UI.Run(Sub(ui)
                    Dim login = QuaraVik.My.MyProject.Forms.Login
                    login.Show()
-                   Assert.True(login.OK.Enabled)
+                   Assert.Equal(197, login.Height)
                    Assert.False(login.Panel2.Visible)
-                   Assert.True(login.UsernameTextBox.Visible)
+                   Assert.Equal(QuaraVik.My.MySettings.Default.erp_azure, CN5)
                    Assert.Empty(ui.Messages)
                End Sub)
     End Sub

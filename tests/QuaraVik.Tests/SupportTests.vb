@@ -7,12 +7,14 @@ Public Class SupportTests
     Friend Shared Function NewEmployee() As String
         Dim user = "s" & Guid.NewGuid().ToString("N").Substring(0, 7)
         Db.Exec("insert into passpass (username, password, empcode, empname, centre, candidatemobile, candidatemailid) " &
-                "values ('" & user & "', 'pw', '" & user & "', 'Kiran Das', 'C001', '9000000031', '" & user & "@mail.example')",
-                "insert into ModuleT select 'Admissions' where not exists (select 1 from ModuleT where ModuleName = 'Admissions')",
+                "values (@p0, 'pw', @p0, 'Kiran Das', 'C001', '9000000031', @p1)", user, user & "@mail.example")
+        For Each statement In {"insert into ModuleT select 'Admissions' where not exists (select 1 from ModuleT where ModuleName = 'Admissions')",
                 "insert into ProblemEffectT select 'Blocks work' where not exists (select 1 from ProblemEffectT)",
                 "insert into PriorityT select 'High' where not exists (select 1 from PriorityT)",
                 "insert into ProblemTypeT select 'Bug' where not exists (select 1 from ProblemTypeT where ProblemType = 'Bug')",
-                "insert into SupportStatusT select 'In Progress' where not exists (select 1 from SupportStatusT where Status = 'In Progress')")
+                "insert into SupportStatusT select 'In Progress' where not exists (select 1 from SupportStatusT where Status = 'In Progress')"}
+            Db.Exec(statement)
+        Next
         Return user
     End Function
 
@@ -29,7 +31,7 @@ Public Class SupportTests
     <Fact>
     Public Sub UtilityShowsSendWhatsAppOnlyForTheWappRight()
         Dim user = NewEmployee()
-        Db.Exec("insert into security (userid, rights) values ('" & user & "', 'SMS'), ('" & user & "', 'WAPP')")
+        Db.Exec("insert into security (userid, rights) values (@p0, 'SMS'), (@p0, 'WAPP')", user)
         QuaraVik.Tests.UI.Run(Sub(u)
                                   SignedIn(user)
                                   Forms.Utility.Show()
@@ -70,7 +72,7 @@ Public Class SupportTests
                                            f.cmdBrowse.PerformClick()
                                            f.cmdSubmit.PerformClick()
                                        End Sub)
-        Dim tickets = Db.Rows("select TicketNo, Status, Descriptions, LogByName, CentreName, MobileNo, ImagePath from SupportT where FromLogid = '" & user & "' order by TicketNo")
+        Dim tickets = Db.Rows("select TicketNo, Status, Descriptions, LogByName, CentreName, MobileNo, ImagePath from SupportT where FromLogid = @p0 order by TicketNo", user)
         Assert.Equal(2, tickets.Rows.Count)
         Assert.Equal({"Successfully Raised Your Ticket. Your Ticket Number is " & tickets.Rows(0)(0),
                       "Successfully Raised Your Ticket. Your Ticket Number is " & tickets.Rows(1)(0)}, ui.Messages)
@@ -101,7 +103,7 @@ Public Class SupportTests
                                        End Sub)
         Assert.Equal({"Select a module.", "Select a Problem Type.", "Select a Effect of Problem.", "Select your priority.",
                       "Please enter the menu option where you are facing a problem.", "Enter your support description.", "Enter a Link."}, ui.Messages)
-        Assert.Equal(0, Db.Rows("select * from SupportT where FromLogid = '" & user & "'").Rows.Count)
+        Assert.Equal(0, Db.Rows("select * from SupportT where FromLogid = @p0", user).Rows.Count)
     End Sub
 
     Private Shared Function Utility_Open() As Utility
@@ -113,8 +115,8 @@ Public Class SupportTests
     Private Shared Function NewTicket(ByRef raiser As String) As Integer
         raiser = NewEmployee()
         Db.Exec("insert into SupportT (FromLogid, DatOfRaise, Module, ProblemType, ProblemEffect, Priority, Link, Descriptions, Status) " &
-                "values ('" & raiser & "', '2026-12-01 10:00', 'Admissions', 'Bug', 'Blocks work', 'High', 'Fee', 'Receipt is blank', 'Raised')")
-        Return CInt(Db.Scalar("select max(TicketNo) from SupportT where FromLogid = '" & raiser & "'"))
+                "values (@p0, '2026-12-01 10:00', 'Admissions', 'Bug', 'Blocks work', 'High', 'Fee', 'Receipt is blank', 'Raised')", raiser)
+        Return CInt(Db.Scalar("select max(TicketNo) from SupportT where FromLogid = @p0", raiser))
     End Function
 
     ''' <summary>Opens View / Process Request as the operator and chooses the ticket.</summary>
@@ -157,7 +159,7 @@ Public Class SupportTests
                                            r.cmbStChange.SelectedItem = "In Progress"
                                            r.txtReplyMsg.Text = "Looking into it"
                                            r.cmdRep.PerformClick()
-                                           Assert.True(IsDBNull(Db.Scalar("select ResolvedOn from SupportT where TicketNo = " & ticket)))
+                                           Assert.True(IsDBNull(Db.Scalar("select ResolvedOn from SupportT where TicketNo = @p0", ticket)))
                                            r.cmbStChange.SelectedItem = "Resolved"
                                            r.txtReplyMsg.Text = "Fixed the printer settings"
                                            r.cmdRep.PerformClick()
@@ -166,7 +168,7 @@ Public Class SupportTests
                                            Forms.SupportReply.cmdRep.PerformClick()
                                        End Sub)
         Assert.Equal({"Reply has been sent.", "Reply has been sent.", "Successfully Updated."}, ui.Messages)
-        Dim t = Db.Rows("select Status, ResolvedOn, ReplyMsg, RepliedBy, Descriptions from SupportT where TicketNo = " & ticket).Rows(0)
+        Dim t = Db.Rows("select Status, ResolvedOn, ReplyMsg, RepliedBy, Descriptions from SupportT where TicketNo = @p0", ticket).Rows(0)
         Assert.Equal("Resolved", t("Status"))
         Assert.False(IsDBNull(t("ResolvedOn")))
         Assert.Equal("operator1", t("RepliedBy"))

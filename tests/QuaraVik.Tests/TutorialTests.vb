@@ -7,7 +7,7 @@ Public Class TutorialTests
     ''' <summary>A module of its own, and a PDF and a video file to upload.</summary>
     Private Shared Function NewModule(ByRef pdf As String, ByRef video As String) As String
         Dim name = "M" & Guid.NewGuid().ToString("N").Substring(0, 7)
-        Db.Exec("insert into ModuleT values ('" & name & "')")
+        Db.Exec("insert into ModuleT values (@p0)", name)
         Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "qv" & name)).FullName
         pdf = Path.Combine(folder, "guide.pdf")
         video = Path.Combine(folder, "walkthrough.mp4")
@@ -40,7 +40,7 @@ Public Class TutorialTests
         Dim modul = NewModule(pdf, video)
         Assert.Equal({"Please Wait for few secods after clicking OK", "Successfully Uploaded"}, Upload(modul, "Fee Collection", "RECEIPT CASH", pdf, video))
         Assert.Equal({"Please Wait for few secods after clicking OK", "Successfully Uploaded without Video File"}, Upload(modul, "Refunds", "CHEQUE", pdf, Nothing))
-        Dim rows = Db.Rows("select TID, Topic, Keywords, PublishedBy, PdfLink, VideoLink from TutorialT where Module = '" & modul & "' order by TID")
+        Dim rows = Db.Rows("select TID, Topic, Keywords, PublishedBy, PdfLink, VideoLink from TutorialT where Module = @p0 order by TID", modul)
         Assert.Equal(2, rows.Rows.Count)
         Dim tid = rows.Rows(0)("TID").ToString()
         Assert.Equal({"Fee Collection", "RECEIPT CASH", "tutor1"}, {rows.Rows(0)("Topic"), rows.Rows(0)("Keywords"), rows.Rows(0)("PublishedBy")})
@@ -66,7 +66,7 @@ Public Class TutorialTests
         Dim modul = NewModule(pdf, video)
         Upload(modul, "Fee Collection " & modul, "RECEIPT", pdf, video)
         Upload(modul, "Refunds", "CASH RECEIPT " & modul, pdf, Nothing)
-        tids = Db.Rows("select TID from TutorialT where Module = '" & modul & "' order by TID").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()).ToArray()
+        tids = Db.Rows("select TID from TutorialT where Module = @p0 order by TID", modul).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()).ToArray()
         Return modul
     End Function
 

@@ -14,8 +14,8 @@ Public Class WhatsAppTests
 
     ''' <summary>Two templates; their names.</summary>
     Private Function Templates() As String()
-        Db.Exec("insert into whatsapptemplates values ('fee_" & user & "', 'Dear {{1}}, fee Rs.{{2}} is due for {{3}}.', 'Dear Asha, fee Rs.5000 is due for Term 1.')," &
-                "('exam_" & user & "', 'Exam on {{1}}', 'Exam on Monday')")
+        Db.Exec("insert into whatsapptemplates values (@p0, 'Dear {{1}}, fee Rs.{{2}} is due for {{3}}.', 'Dear Asha, fee Rs.5000 is due for Term 1.')," &
+                "(@p1, 'Exam on {{1}}', 'Exam on Monday')", "fee_" & user, "exam_" & user)
         Return {"exam_" & user, "fee_" & user}
     End Function
 
