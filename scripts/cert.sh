@@ -10,15 +10,6 @@ crt="$dir/localhost.crt"
 key="$dir/localhost.key"
 trusted=/usr/local/share/ca-certificates/smtp-relay-localhost.crt
 
-need=()
-command -v openssl >/dev/null || need+=(openssl)
-command -v update-ca-certificates >/dev/null || need+=(ca-certificates)
-command -v cert-sync >/dev/null || need+=(ca-certificates-mono)
-if [ ${#need[@]} -gt 0 ]; then
-    apt-get update -q
-    DEBIAN_FRONTEND=noninteractive apt-get install -y -q "${need[@]}"
-fi
-
 mkdir -p "$dir"
 if [ ! -s "$crt" ] || [ ! -s "$key" ]; then
     openssl req -x509 -newkey rsa:2048 -nodes -sha256 -days 3650 \

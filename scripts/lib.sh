@@ -20,7 +20,7 @@ listening() { (echo > "/dev/tcp/127.0.0.1/$1") 2>/dev/null; }
 wait_port() { for _ in $(seq 1 150); do listening "$1" && return 0; sleep 0.2; done; log "port $1 did not open"; return 1; }
 
 install_packages() {
-  local want=(mono-complete xvfb xauth postgresql cups printer-driver-cups-pdf poppler-utils openssl ca-certificates fonts-liberation) missing=()
+  local want=(mono-complete xvfb xauth postgresql cups printer-driver-cups-pdf poppler-utils openssl ca-certificates ca-certificates-mono fonts-liberation) missing=()
   for p in "${want[@]}"; do dpkg -s "$p" >/dev/null 2>&1 || missing+=("$p"); done
   if [ ${#missing[@]} -gt 0 ]; then
     log "installing ${missing[*]}"

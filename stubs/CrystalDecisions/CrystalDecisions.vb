@@ -14,10 +14,9 @@ Namespace Global.CrystalDecisions.Shared
     Public Class ConnectionInfo
         Public Property ServerName As String = ""
         Public Property DatabaseName As String = ""
-        Public Property UserID As String = ""
 
         Public Sub SetConnection(ByVal server As String, ByVal database As String, ByVal user As String, ByVal password As String)
-            ServerName = server : DatabaseName = database : UserID = user
+            ServerName = server : DatabaseName = database
         End Sub
     End Class
 End Namespace

@@ -2,13 +2,12 @@
 ' (SupportRaise.vb: a ticket's image) and ftp://<fixed IP>/Tutorial/PDF/ and /Tutorial/Video/
 ' (TutorialUpload.vb uploads, TutorialViewAll.vb downloads); their base URLs are settings pointing
 ' at 127.0.0.1. It serves a root folder over FTP (passive mode) to Mono's FtpWebRequest with the
-' commands it sends for what the code does: USER, PASS, OPTS, PWD, CWD, TYPE, PASV, LIST, NLST, MKD,
+' commands it sends for what the code does: USER, PASS, OPTS, PWD, CWD, TYPE, PASV, NLST, MKD,
 ' STOR, RETR, QUIT, accepting the logins the code sends. A missing folder or file is answered with
 ' 550, as a real server does (the code makes a ticket's or tutorial's folder when listing it gives
 ' 550).
 '
 ' Start: dotnet FtpServer.dll --root DIR [--port 21]
-Imports System.Globalization
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
@@ -104,7 +103,7 @@ Module FtpServer
                             pasv.Start()
                             Dim p = CType(pasv.LocalEndpoint, IPEndPoint).Port
                             send("227 Entering Passive Mode (127,0,0,1," & (p \ 256) & "," & (p Mod 256) & ")")
-                        Case "LIST", "NLST"
+                        Case "NLST"
                             Dim entries As String()
                             If Directory.Exists(local) Then
                                 entries = Directory.GetFileSystemEntries(local).OrderBy(Function(e) e, StringComparer.Ordinal).ToArray()
@@ -115,7 +114,7 @@ Module FtpServer
                             End If
                             Dim text As New StringBuilder()
                             For Each e In entries
-                                text.Append(If(verb = "NLST", Path.GetFileName(e), ListLine(e))).Append(vbCrLf)
+                                text.Append(Path.GetFileName(e)).Append(vbCrLf)
                             Next
                             transfer(Sub(d) d.Write(Utf8.GetBytes(text.ToString())))
                         Case "MKD"
@@ -176,16 +175,5 @@ Module FtpServer
 
     Private Function LocalPath(vpath As String) As String
         Return Path.Combine(Root, vpath.TrimStart("/"c))
-    End Function
-
-    ' One line of a Unix "ls -l" style listing, the form FTP clients expect from LIST.
-    Private Function ListLine(entry As String) As String
-        Dim isDir = Directory.Exists(entry)
-        Dim info As FileSystemInfo = If(isDir, New DirectoryInfo(entry), New FileInfo(entry))
-        Dim size = If(isDir, 0L, CType(info, FileInfo).Length)
-        Dim t = info.LastWriteTime
-        Dim stamp = If(t > DateTime.Now.AddMonths(-6), t.ToString("MMM dd HH:mm", CultureInfo.InvariantCulture),
-                       t.ToString("MMM dd  yyyy", CultureInfo.InvariantCulture))
-        Return If(isDir, "drwxr-xr-x", "-rw-r--r--") & " 1 ftp ftp " & size.ToString().PadLeft(12) & " " & stamp & " " & info.Name
     End Function
 End Module

@@ -1,7 +1,6 @@
 ' Stand-in for the Excel part of the ACE 12 / Jet 4 OLE DB providers: reads the sheets of a
 ' workbook (.xls or .xlsx) with ExcelDataReader and answers the statements the program sends to a
-' sheet:  SELECT [TOP n] * FROM [Sheet1$] [WHERE [col] LIKE ? {OR|AND [col] LIKE ?}]
-'         [ORDER BY [col] [ASC|DESC], ...]
+' sheet:  SELECT [TOP n] * FROM [Sheet1$] [WHERE [col] LIKE ? {OR [col] LIKE ?}] [ORDER BY [col]]
 ' As with the providers: with HDR=YES (the default) the first row gives the column names (an empty
 ' or repeated name becomes F1, F2 ... by position), sheet and column names ignore case, LIKE takes
 ' % and _ and ignores case. A column whose cells are all of one kind keeps it (numbers come as
@@ -22,7 +21,7 @@ Namespace Global
                 "^\s*select\s+(?:top\s+(?<top>\d+)\s+)?\*\s+from\s+\[(?<sheet>[^\]]+)\]\s*(?:where\s+(?<where>.+?))?\s*(?:order\s+by\s+(?<order>.+?))?\s*;?\s*$",
                 RegexOptions.IgnoreCase Or RegexOptions.Singleline)
             Private Shared ReadOnly LikeCondition As New Regex("^\[?(?<col>[^\]]+?)\]?\s+like\s+\?$", RegexOptions.IgnoreCase)
-            Private Shared ReadOnly OrderItem As New Regex("^\[?(?<col>[^\]]+?)\]?(?:\s+(?<dir>asc|desc))?$", RegexOptions.IgnoreCase)
+            Private Shared ReadOnly OrderItem As New Regex("^\[?(?<col>[^\]]+?)\]?$")
 
             ''' <summary>Jet 4 reads only the binary .xls format (an .xlsx is "not in the expected format"); ACE reads both.</summary>
             Friend Shared Function Read(ByVal path As String, ByVal headerRow As Boolean, ByVal binaryOnly As Boolean) As ExcelWorkbook
@@ -57,41 +56,31 @@ Namespace Global
                     Throw New OleDbException("The Microsoft Access database engine could not find the object '" & sheetName & "'. Make sure the object exists and that you spell its name and the path name correctly.")
                 End If
 
-                ' WHERE: OR of AND-groups of "[col] LIKE ?", the n-th ? taking the n-th parameter.
-                Dim groups As New List(Of List(Of KeyValuePair(Of String, Regex)))
+                ' WHERE: OR of "[col] LIKE ?", the n-th ? taking the n-th parameter.
+                Dim conditions As New List(Of KeyValuePair(Of String, Regex))
                 If m.Groups("where").Success Then
-                    Dim used As Integer = 0
                     For Each orPart As String In Regex.Split(m.Groups("where").Value, "\s+or\s+", RegexOptions.IgnoreCase)
-                        Dim group As New List(Of KeyValuePair(Of String, Regex))
-                        For Each andPart As String In Regex.Split(orPart, "\s+and\s+", RegexOptions.IgnoreCase)
-                            Dim c As Match = LikeCondition.Match(andPart.Trim())
-                            If Not c.Success Then Throw New OleDbException("Only [column] LIKE ? conditions are served on a workbook: " & andPart.Trim())
-                            Dim column As String = c.Groups("col").Value.Trim()
-                            If Not sheet.Columns.Contains(column) OrElse used >= parameters.Length Then
-                                Throw New OleDbException("No value given for one or more required parameters.")
-                            End If
-                            group.Add(New KeyValuePair(Of String, Regex)(column, LikePattern(parameters(used))))
-                            used += 1
-                        Next
-                        groups.Add(group)
+                        Dim c As Match = LikeCondition.Match(orPart.Trim())
+                        If Not c.Success Then Throw New OleDbException("Only [column] LIKE ? conditions are served on a workbook: " & orPart.Trim())
+                        Dim column As String = c.Groups("col").Value.Trim()
+                        If Not sheet.Columns.Contains(column) OrElse conditions.Count >= parameters.Length Then
+                            Throw New OleDbException("No value given for one or more required parameters.")
+                        End If
+                        conditions.Add(New KeyValuePair(Of String, Regex)(column, LikePattern(parameters(conditions.Count))))
                     Next
                 End If
 
                 Dim result As DataTable = sheet.Clone()
                 For Each row As DataRow In sheet.Rows
-                    If groups.Count = 0 OrElse groups.Any(Function(g) g.All(Function(c) IsLike(row(c.Key), c.Value))) Then result.ImportRow(row)
+                    If conditions.Count = 0 OrElse conditions.Any(Function(c) IsLike(row(c.Key), c.Value)) Then result.ImportRow(row)
                 Next
 
                 If m.Groups("order").Success Then
-                    Dim sort As New List(Of String)
-                    For Each part As String In m.Groups("order").Value.Split(","c)
-                        Dim o As Match = OrderItem.Match(part.Trim())
-                        If Not o.Success OrElse Not sheet.Columns.Contains(o.Groups("col").Value.Trim()) Then
-                            Throw New OleDbException("No value given for one or more required parameters.")
-                        End If
-                        sort.Add("[" & o.Groups("col").Value.Trim().Replace("]", "\]") & "] " & If(o.Groups("dir").Success, o.Groups("dir").Value, "ASC"))
-                    Next
-                    result = New DataView(result) With {.Sort = String.Join(", ", sort)}.ToTable()
+                    Dim o As Match = OrderItem.Match(m.Groups("order").Value.Trim())
+                    If Not o.Success OrElse Not sheet.Columns.Contains(o.Groups("col").Value.Trim()) Then
+                        Throw New OleDbException("No value given for one or more required parameters.")
+                    End If
+                    result = New DataView(result) With {.Sort = "[" & o.Groups("col").Value.Trim().Replace("]", "\]") & "]"}.ToTable()
                 End If
 
                 If m.Groups("top").Success Then

@@ -19,10 +19,6 @@ Namespace Global
             Public Sub New()
             End Sub
 
-            Public Sub New(ByVal cmdText As String)
-                CommandText = cmdText
-            End Sub
-
             Public Sub New(ByVal cmdText As String, ByVal connection As OleDbConnection)
                 CommandText = cmdText
                 Me.Connection = connection

@@ -1,5 +1,5 @@
-' Stand-in for the mail relay the program names (SMTP.sendgrid.net in login.vb, SupportRaise.vb and
-' m1.vb; the host is a setting pointing at this machine). It speaks the SMTP that Mono's
+' Stand-in for the mail relay the program names (SMTP.sendgrid.net in login.vb and SupportRaise.vb;
+' the host is a setting pointing at this machine). It speaks the SMTP that Mono's
 ' System.Net.Mail.SmtpClient sends: EHLO/HELO, STARTTLS (certificate for "localhost"), AUTH LOGIN
 ' and PLAIN with the code's "apikey" login, MAIL, RCPT, DATA, RSET, NOOP, QUIT. Every message it
 ' accepts is written as one file (envelope lines, then the raw message) into the outbox folder.
@@ -14,9 +14,8 @@ Imports System.Text
 Imports System.Threading
 
 Module SmtpRelay
-    ' The logins the program's code sends: user "apikey" with the key of login.vb and SupportRaise.vb,
-    ' or that of m1.vb.
-    ReadOnly ApiKeys As String() = {"<sendgrid-api-key>", "<SMTP_API_KEY>"}
+    ' The login the program's code sends: user "apikey" with the key of login.vb and SupportRaise.vb.
+    Const ApiKey As String = "<sendgrid-api-key>"
     ' ISO-8859-1 keeps every byte of the message as it came.
     ReadOnly Latin1 As Encoding = Encoding.Latin1
     Dim Outbox As String
@@ -167,7 +166,7 @@ Module SmtpRelay
             send("501 5.5.2 Cannot decode response")
             Return False
         End Try
-        If user = "apikey" AndAlso Array.IndexOf(ApiKeys, pass) >= 0 Then
+        If user = "apikey" AndAlso pass = ApiKey Then
             send("235 2.7.0 Authentication successful")
             Return True
         End If

@@ -1,5 +1,5 @@
 ' SQL Server stand-in: turns the T-SQL the program sends into PostgreSQL. It works on tokens:
-' bracketed names, multi-part names, TOP, convert/cast, isnull, dateadd, COLLATE, DELETE without
+' bracketed names, multi-part names, TOP, convert, isnull, dateadd, COLLATE, DELETE without
 ' FROM, @@trancount, @parameters and OpenDataSource. String '+', getdate(), len() and the other
 ' SQL Server built-ins are PostgreSQL functions and operators the stand-in creates (Program.vb).
 Imports System.Text
@@ -219,11 +219,11 @@ Public Module Translator
                             limits(depth) = nx.Text : k += 2
                         End If
                         Continue While
-                    ElseIf isCall AndAlso (lw = "convert" OrElse lw = "cast") Then
+                    ElseIf isCall AndAlso lw = "convert" Then
                         Dim close = Match(toks, k + 1)
-                        outp.Add(Convert(toks, k + 2, close, lw = "cast", args)) : k = close + 1
+                        outp.Add(Convert(toks, k + 2, close, args)) : k = close + 1
                         Continue While
-                    ElseIf isCall AndAlso (lw = "dateadd" OrElse lw = "datediff" OrElse lw = "datepart") AndAlso k + 2 < b AndAlso toks(k + 2).Kind = "w"c Then
+                    ElseIf isCall AndAlso lw = "dateadd" AndAlso k + 2 < b AndAlso toks(k + 2).Kind = "w"c Then
                         outp.Add(lw) : outp.Add("(") : depth += 1
                         outp.Add("'" & toks(k + 2).Text.ToLowerInvariant() & "'") : k += 3
                         Continue While
@@ -251,24 +251,13 @@ Public Module Translator
         Return sb.ToString()
     End Function
 
-    ''' <summary>convert(type, expr[, style]) and cast(expr AS type) as a PostgreSQL CAST; a style
-    ''' goes through tsql.convert_style (120: yyyy-mm-dd hh:mi:ss, ...).</summary>
-    Private Function Convert(toks As List(Of Tok), a As Integer, close As Integer, isCast As Boolean, args As SqlArgs) As String
-        Dim expr As String, type As String
-        If isCast Then
-            Dim asK = a, depth = 0
-            While asK < close AndAlso Not (depth = 0 AndAlso toks(asK).Is("as"))
-                If toks(asK).Text = "(" Then depth += 1
-                If toks(asK).Text = ")" Then depth -= 1
-                asK += 1
-            End While
-            expr = Emit(toks, a, asK, args) : type = TypeName(toks, asK + 1, close)
-        Else
-            Dim parts = SplitArgs(toks, a, close)
-            type = TypeName(toks, parts(0).Item1, parts(0).Item2)
-            expr = Emit(toks, parts(1).Item1, parts(1).Item2, args)
-            If parts.Count > 2 Then expr = "tsql.convert_style(" & expr & ", " & Emit(toks, parts(2).Item1, parts(2).Item2, args) & ")"
-        End If
+    ''' <summary>convert(type, expr[, style]) as a PostgreSQL CAST; a style goes through
+    ''' tsql.convert_style (120: yyyy-mm-dd hh:mi:ss, ...).</summary>
+    Private Function Convert(toks As List(Of Tok), a As Integer, close As Integer, args As SqlArgs) As String
+        Dim parts = SplitArgs(toks, a, close)
+        Dim type = TypeName(toks, parts(0).Item1, parts(0).Item2)
+        Dim expr = Emit(toks, parts(1).Item1, parts(1).Item2, args)
+        If parts.Count > 2 Then expr = "tsql.convert_style(" & expr & ", " & Emit(toks, parts(2).Item1, parts(2).Item2, args) & ")"
         Return "CAST(" & expr & " AS " & type & ")"
     End Function
 
@@ -280,13 +269,6 @@ Public Module Translator
             Case "varchar", "nvarchar", "char", "nchar"
                 If size = "(max)" Then Return "text"
                 Return If(name.EndsWith("char") AndAlso name.Contains("var"), "varchar", "char") & If(size = "", "(30)", size)
-            Case "text", "ntext" : Return "text"
-            Case "bit" : Return "boolean"
-            Case "tinyint" : Return "smallint"
-            Case "money", "smallmoney" : Return "numeric(19,4)"
-            Case "float" : Return "float8"
-            Case "real" : Return "float4"
-            Case "uniqueidentifier" : Return "uuid"
             Case Else : Return name & size
         End Select
     End Function
