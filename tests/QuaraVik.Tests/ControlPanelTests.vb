@@ -90,12 +90,10 @@ Public Class ControlPanelTests
 
     <Fact>
     Public Sub ProgramsAvailableReplacesTheCentresPrograms()
-        For Each statement In {"delete from programs_available", "delete from studycentres", "delete from programs",
-                         "insert into studycentres values ('C1', 'North Centre', 'N'), ('C2', 'South Centre', 'S')",
-                         "insert into programs values ('P1', 'Maths', 'XII'), ('P2', 'Physics', 'XII'), ('P3', 'Arts', 'X')",
-                         "insert into programs_available values ('C1', 'P1'), ('C2', 'P1')"}
-            Db.Exec(statement)
-        Next
+        Db.Exec({"delete from programs_available", "delete from studycentres", "delete from programs",
+                 "insert into studycentres values ('C1', 'North Centre', 'N'), ('C2', 'South Centre', 'S')",
+                 "insert into programs values ('P1', 'Maths', 'XII'), ('P2', 'Physics', 'XII'), ('P3', 'Arts', 'X')",
+                 "insert into programs_available values ('C1', 'P1'), ('C2', 'P1')"})
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
                                            OpenPanel("L3").ProgramsAvailableToolStripMenuItem.PerformClick()
                                            Dim pa = Forms.ProgramAvailability
@@ -144,8 +142,7 @@ Public Class ControlPanelTests
     <Fact>
     Public Sub SendSmsPdcDueQueuesOneSmsPerDueCheque()
         Dim d = Function(days As Integer) Today.AddDays(days).ToString("yyyy-MM-dd")
-        Db.Exec("delete from sendsms where msgtype = 'Pdcdue'")
-        Db.Exec("delete from instrfollow2")
+        Db.Exec({"delete from sendsms where msgtype = 'Pdcdue'", "delete from instrfollow2"})
         Db.Exec("insert into instrfollow2 values ('E1', 'Asha Rao', 5000, '111111', 'State Bank of the North', @p0, '9000000011')," &
                 "('E2', 'Ravi Kumar', 7500.5, '222222', 'City Bank', @p1, '9000000012')," &
                 "('E3', 'Late Payer', 100, '333333', 'City Bank', @p2, '9000000013')," &

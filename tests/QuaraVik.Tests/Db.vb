@@ -18,6 +18,13 @@ Public Module Db
         End Using
     End Sub
 
+    ''' <summary>The statements one after another, each given the same values.</summary>
+    Public Sub Exec(ByVal statements As String(), ByVal ParamArray values As Object())
+        For Each statement In statements
+            Exec(statement, values)
+        Next
+    End Sub
+
     Public Function Rows(ByVal sql As String, ByVal ParamArray values As Object()) As DataTable
         Dim t As New DataTable
         Using c As New SqlConnection(Conn), da As New SqlDataAdapter(Command(sql, c, values))

@@ -100,11 +100,9 @@ Public Class ExamPanelTests
     Public Sub CountsShowTheFiveTotalsOfTheTestDate()
         Dim d = New Date(1990, 1, 1).AddDays(New Random().Next(3000)), r = "C" & Guid.NewGuid().ToString("N").Substring(0, 8)
         Db.Exec("delete from solrenor_azure.testtest")
-        For Each statement In {"delete from testheadersandfooters where testdate = @p1", "delete from testscores where testdate = @p1", "delete from testselections1 where admtestdate = @p1",
-                         "insert into solrenor_azure.testtest (regno, testdate) values (@p0, @p1)", "insert into testheadersandfooters (regno, testdate) values (@p0, @p1)",
-                         "insert into testscores (regno, testdate) values (@p0, @p1), (@p2, @p1)", "insert into testselections1 (regno, admtestdate) values (@p0, @p1)"}
-            Db.Exec(statement, r, Day(d), r & "x")
-        Next
+        Db.Exec({"delete from testheadersandfooters where testdate = @p1", "delete from testscores where testdate = @p1", "delete from testselections1 where admtestdate = @p1",
+                 "insert into solrenor_azure.testtest (regno, testdate) values (@p0, @p1)", "insert into testheadersandfooters (regno, testdate) values (@p0, @p1)",
+                 "insert into testscores (regno, testdate) values (@p0, @p1), (@p2, @p1)", "insert into testselections1 (regno, admtestdate) values (@p0, @p1)"}, r, Day(d), r & "x")
         QuaraVik.Tests.UI.Run(Sub(u)
                                   Dim panel = OpenExamPanel()
                                   panel.ctest.Text = "not a date"
@@ -139,9 +137,7 @@ Public Class ExamPanelTests
 
     <Fact>
     Public Sub ErrorViewerCyclesThroughTheFourErrorTables()
-        For Each statement In {"truncate errinvalid, errscores, erroffers, errschols", "insert into errinvalid values ('R9', 'Name missing')", "insert into errscores values ('R8', 'Scores missing')"}
-            Db.Exec(statement)
-        Next
+        Db.Exec({"truncate errinvalid, errscores, erroffers, errschols", "insert into errinvalid values ('R9', 'Name missing')", "insert into errscores values ('R8', 'Scores missing')"})
         QuaraVik.Tests.UI.Run(Sub(u)
                                   Dim panel = OpenExamPanel()
                                   panel.Button5.Visible = True ' as an upload that rejected rows leaves it
@@ -159,12 +155,10 @@ Public Class ExamPanelTests
     <Fact>
     Public Sub PublishQueuesOneMailAndOneSmsPerCandidate()
         Dim d = New Date(2000, 1, 1).AddDays(New Random().Next(3000)), r = "PQV2024"
-        For Each statement In {"delete from sendmails where mailmsg like @p2", "delete from sendsms where smsmsg like @p2", "delete from testheadersandfooters where testdate = @p1",
-                         "delete from registration where regno like @p3", "delete from testresultlogincontrol where regno like @p3",
-                         "insert into testheadersandfooters (regno, testdate) values (@p0 + '1', @p1), (@p0 + '2', @p1)",
-                         "insert into registration (regno, candidatemailid, candidatemobile) values (@p0 + '1', 'a@mail.example', '9000000201'), (@p0 + '2', 'b@mail.example', '9000000202')"}
-            Db.Exec(statement, r, Day(d), "%" & Day(d) & "%", r & "%")
-        Next
+        Db.Exec({"delete from sendmails where mailmsg like @p2", "delete from sendsms where smsmsg like @p2", "delete from testheadersandfooters where testdate = @p1",
+                 "delete from registration where regno like @p3", "delete from testresultlogincontrol where regno like @p3",
+                 "insert into testheadersandfooters (regno, testdate) values (@p0 + '1', @p1), (@p0 + '2', @p1)",
+                 "insert into registration (regno, candidatemailid, candidatemobile) values (@p0 + '1', 'a@mail.example', '9000000201'), (@p0 + '2', 'b@mail.example', '9000000202')"}, r, Day(d), "%" & Day(d) & "%", r & "%")
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
                                            Dim panel = OpenExamPanel()
                                            panel.Button6.PerformClick()
@@ -185,12 +179,10 @@ Public Class ExamPanelTests
     <Fact>
     Public Sub SyncCopiesTheCentralProgramsAndTestCentres()
         Dim code = "S" & Guid.NewGuid().ToString("N").Substring(0, 6)
-        Db.Exec("insert into programs values (@p0, 'Design', 'XII')", code)
-        Db.Exec("insert into testcentres values (@p0, 'East Centre')", code)
+        Db.Exec({"insert into programs values (@p0, 'Design', 'XII')", "insert into testcentres values (@p0, 'East Centre')"}, code)
         QuaraVik.Tests.UI.Run(Sub(u) OpenExamPanel().Button7.PerformClick())
         Assert.Equal("Design East Centre", Db.Scalar("select p.programname + ' ' + c.testcentrename from localcentraldb.programs p, localcentraldb.testcentres c " &
                                                      "where p.programcode = @p0 and c.testcentrecode = @p0", code))
-        Db.Exec("delete from programs where programcode = @p0", code)
-        Db.Exec("delete from testcentres where testcentrecode = @p0", code)
+        Db.Exec({"delete from programs where programcode = @p0", "delete from testcentres where testcentrecode = @p0"}, code)
     End Sub
 End Class

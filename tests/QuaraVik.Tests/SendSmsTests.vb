@@ -137,8 +137,7 @@ Public Class SendSmsTests
     ''' <summary>Registrations QR1001/QR1002 and enrolments QE2001/QE2002 (the sheets' numbers) of students with mobile numbers.</summary>
     Private Sub Students()
         Dim s = "S" & user
-        Db.Exec("delete from registration where regno in ('QR1001', 'QR1002')")
-        Db.Exec("delete from enrollments where enrollmentno in ('QE2001', 'QE2002')")
+        Db.Exec({"delete from registration where regno in ('QR1001', 'QR1002')", "delete from enrollments where enrollmentno in ('QE2001', 'QE2002')"})
         Db.Exec("insert into registration (regno, sid) values ('QR1001', @p0), ('QR1002', @p1)", s & "1", s & "2")
         Db.Exec("insert into enrollments values ('QE2001', 'QR2001', @p0), ('QE2002', 'QR2002', @p1)", s & "3", s & "4")
         Db.Exec("insert into communication values (@p0, 'Asha', '9000000101', '9000000201', '9000000301'), (@p1, 'Ravi', '9000000102', '900000020', NULL)," &

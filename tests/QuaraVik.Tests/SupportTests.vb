@@ -8,13 +8,11 @@ Public Class SupportTests
         Dim user = "s" & Guid.NewGuid().ToString("N").Substring(0, 7)
         Db.Exec("insert into passpass (username, password, empcode, empname, centre, candidatemobile, candidatemailid) " &
                 "values (@p0, 'pw', @p0, 'Kiran Das', 'C001', '9000000031', @p1)", user, user & "@mail.example")
-        For Each statement In {"insert into ModuleT select 'Admissions' where not exists (select 1 from ModuleT where ModuleName = 'Admissions')",
+        Db.Exec({"insert into ModuleT select 'Admissions' where not exists (select 1 from ModuleT where ModuleName = 'Admissions')",
                 "insert into ProblemEffectT select 'Blocks work' where not exists (select 1 from ProblemEffectT)",
                 "insert into PriorityT select 'High' where not exists (select 1 from PriorityT)",
                 "insert into ProblemTypeT select 'Bug' where not exists (select 1 from ProblemTypeT where ProblemType = 'Bug')",
-                "insert into SupportStatusT select 'In Progress' where not exists (select 1 from SupportStatusT where Status = 'In Progress')"}
-            Db.Exec(statement)
-        Next
+                "insert into SupportStatusT select 'In Progress' where not exists (select 1 from SupportStatusT where Status = 'In Progress')"})
         Return user
     End Function
 
