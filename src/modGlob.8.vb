@@ -86,7 +86,8 @@ Partial Module modGlob
 
 
                 ' Each row has its own Try, so a failed insert reports F11.5 and the loop goes on
-                ' to the next row without clearing that row's flag.
+                ' to the next row without clearing that row's flag. The failed row is taken back
+                ' out of the table, so the next Update does not send it again.
                 Try
                     ds.Tables(tn1).Rows.Add(dr)
                     da2.Update(ds, tn1)
@@ -96,6 +97,7 @@ Partial Module modGlob
                     updatesqlclient("update cTableMirror set centdown=0 where regno= '" & Replace(ds2.Tables(tn).Rows(K).Item(89) & "", "'", "''") & "'", "cTableMirror")
 
                 Catch ex As Exception
+                    dr.RejectChanges()
                     MsgBox(ex.Message & "F11.5")
                 End Try
 
