@@ -113,8 +113,8 @@ Partial Module modGlob
 
     ''' <summary>
     ''' This opens its own connection under a local name that hides the module-level offconMaster1,
-    ''' so the shared connection and dataset are left untouched. Only the first column of the first
-    ''' row is returned.
+    ''' so the shared connection and dataset are left untouched, and closes it again. Only the first
+    ''' column of the first row is returned.
     ''' </summary>
     Public Function AssignTable1(ByVal sqlst, ByVal tn) As String
         Dim offconMaster1 As OleDbConnection
@@ -136,6 +136,8 @@ Partial Module modGlob
 
         Catch ex As Exception
             Return "NO"
+        Finally
+            offconMaster1.Close()
         End Try
     End Function
 
