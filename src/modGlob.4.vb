@@ -95,12 +95,12 @@ Partial Module modGlob
 
         nopart3 = ""
 
-        ' This pair rule is used six times. Both even gives the difference as a positive number,
-        ' both odd gives the sum, and mixed gives the first plus twice the second: 4 and 8 give 4,
-        ' 3 and 5 give 8, 4 and 3 give 10. VB Mod keeps the sign of the dividend, so -3 Mod 2 is
-        ' -1 and a negative odd value counts as odd.
+        ' This pair rule is used six times. Both even gives the difference without its sign (0
+        ' when equal), both odd gives the sum, and mixed gives the first plus twice the second: 4
+        ' and 8 give 4, 3 and 5 give 8, 4 and 3 give 10. VB Mod keeps the sign of the dividend,
+        ' so -3 Mod 2 is -1 and a negative odd value counts as odd.
         If CInt(nopart1) Mod 2 = 0 And CInt(nobit3) Mod 2 = 0 Then
-            If (CInt(nopart1) - CInt(nobit3)) > 0 Then
+            If (CInt(nopart1) - CInt(nobit3)) >= 0 Then
                 nopart3 = CInt(nopart1) - CInt(nobit3)
             End If
             If (CInt(nopart1) - CInt(nobit3)) < 0 Then
@@ -117,7 +117,7 @@ Partial Module modGlob
         nopart4 = CInt(nopart3) + CInt(nobit6)
 
         If CInt(noBit10) Mod 2 = 0 And CInt(nobit5) Mod 2 = 0 Then
-            If (CInt(noBit10) - CInt(nobit5)) > 0 Then
+            If (CInt(noBit10) - CInt(nobit5)) >= 0 Then
                 nopart3 = CInt(noBit10) - CInt(nobit5)
             End If
             If (CInt(noBit10) - CInt(nobit5)) < 0 Then
@@ -132,7 +132,7 @@ Partial Module modGlob
         nopart5 = CInt(nopart3) + CInt(nopart1)
 
         If CInt(noBit11) Mod 2 = 0 And CInt(nobit2) Mod 2 = 0 Then
-            If (CInt(noBit11) - CInt(nobit2)) > 0 Then
+            If (CInt(noBit11) - CInt(nobit2)) >= 0 Then
                 nopart3 = CInt(noBit11) - CInt(nobit2)
             End If
             If (CInt(noBit11) - CInt(nobit2)) < 0 Then
@@ -147,7 +147,7 @@ Partial Module modGlob
         nopart6 = CInt(nopart3) + CInt(nopart2)
 
         If CInt(nobit4) Mod 2 = 0 And CInt(nobit6) Mod 2 = 0 Then
-            If (CInt(nobit4) - CInt(nobit6)) > 0 Then
+            If (CInt(nobit4) - CInt(nobit6)) >= 0 Then
                 nopart3 = CInt(nobit4) - CInt(nobit6)
             End If
             If (CInt(nobit4) - CInt(nobit6)) < 0 Then
@@ -162,7 +162,7 @@ Partial Module modGlob
         nopart7 = CInt(nopart3) + CInt(nobit6)
 
         If CInt(noBit12) Mod 2 = 0 And CInt(noBit13) Mod 2 = 0 Then
-            If (CInt(noBit12) - CInt(noBit13)) > 0 Then
+            If (CInt(noBit12) - CInt(noBit13)) >= 0 Then
                 nopart3 = CInt(noBit12) - CInt(noBit13)
             End If
             If (CInt(noBit12) - CInt(noBit13)) < 0 Then
@@ -177,7 +177,7 @@ Partial Module modGlob
         nopart8 = CInt(nopart3) + CInt(nopart2)
 
         If CInt(nopart2) Mod 2 = 0 And CInt(nobit1) Mod 2 = 0 Then
-            If (CInt(nopart2) - CInt(nobit1)) > 0 Then
+            If (CInt(nopart2) - CInt(nobit1)) >= 0 Then
                 nopart3 = CInt(nopart2) - CInt(nobit1)
             End If
             If (CInt(nopart2) - CInt(nobit1)) < 0 Then
