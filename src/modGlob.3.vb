@@ -52,14 +52,14 @@ Partial Module modGlob
         Try
             connectofflineDb1()
             offdaMaster1 = New OleDbDataAdapter(sqlst, offconMaster1)
-            ' If Fill throws, the error is ignored and the dataset stays empty or partly filled.
+            ' If Fill throws, the error is shown and the dataset stays empty or partly filled.
             offdsMaster1.Clear()
             ' Reset after Clear drops the tables and their columns as well as the rows, so a query
             ' with a different shape can be filled under the same table name.
             offdsMaster1.Reset()
             offdaMaster1.Fill(offdsMaster1, tn)
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -171,7 +171,7 @@ Partial Module modGlob
             offdsMaster2.Reset()
             offdaMaster2.Fill(offdsMaster2, tn)
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
