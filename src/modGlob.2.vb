@@ -361,12 +361,12 @@ s14:
                 yy = yy + 32
                 ev.Graphics.DrawString("Sample Papers:", New Font("Tahoma", 8, FontStyle.Bold), printColor, myspace1, yy)
                 yy = yy + 16
-                ' The message is split at fixed offsets: 0–132 on the first line, then 80
-                ' characters from 134. The character at 133 is skipped. The text must be at least
-                ' 214 characters long, so editing it means recomputing these offsets.
-                ev.Graphics.DrawString(samples.ToString.Substring(0, 133), New Font("Tahoma", 9, FontStyle.Regular), printColor, myspace1, yy)
+                ' The message is split at a fixed offset: 0–136 on the first line, then the rest
+                ' from 138. The space at 137 is skipped, so editing the text means recomputing
+                ' these offsets.
+                ev.Graphics.DrawString(samples.ToString.Substring(0, 137), New Font("Tahoma", 9, FontStyle.Regular), printColor, myspace1, yy)
                 yy = yy + 16
-                ev.Graphics.DrawString(samples.ToString.Substring(134, 80), New Font("Tahoma", 9, FontStyle.Regular), printColor, myspace1, yy)
+                ev.Graphics.DrawString(samples.ToString.Substring(138), New Font("Tahoma", 9, FontStyle.Regular), printColor, myspace1, yy)
             Else
                 yy = yy + 32
                 ev.Graphics.DrawString("Online Contact Details update:", New Font("Tahoma", 8, FontStyle.Bold), printColor, myspace1, yy)
