@@ -309,9 +309,10 @@ Partial Public Class exampanel
         Catch ex As Exception
             MsgBox("Error in step 1 of 7 " & Strings.Left(ex.Message.ToString, 150))
             form1.Close()
+            Exit Sub
         End Try
-        ' This is reached after the try block completes and also after a caught exception, so step
-        ' 2 follows either way.
+        ' This is reached only after the try block completes, so unverified rows never go on to
+        ' step 2.
         Local2Public()
     End Sub
     ''' <summary>

@@ -80,10 +80,11 @@ Partial Public Class exampanel
             ' Math.Min caps the message at 150 characters without throwing on shorter messages.
             MsgBox("Error in Moving Excel Data to Local " & ex.Message.ToString.Substring(0, Math.Min(150, ex.Message.Length)))
             frBotStock.Close()
+            Exit Sub
         End Try
 
-        ' This runs after the Try block whether it finished or the Catch handled an exception.
-        ' Only the early Exit Sub on eerrormessage skips the upload.
+        ' This runs only after the Try block finished. The early Exit Sub on eerrormessage and an
+        ' exception caught above both skip the upload.
         Local2sovereign()
 
     End Sub
