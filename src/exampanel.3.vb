@@ -104,9 +104,9 @@ Partial Public Class exampanel
             End If
         End With
 
-        ' Any path containing ".xlsx" uses the ACE provider. Every other file, including ".xls",
-        ' uses Jet. Excel2Local repeats this test and must stay in step with it.
-        If InStr(strFilename, ".xlsx") > 0 Then
+        ' Any path containing ".xlsx", in any case, uses the ACE provider. Every other file,
+        ' including ".xls", uses Jet. Excel2Local repeats this test and must stay in step with it.
+        If InStr(strFilename, ".xlsx", CompareMethod.Text) > 0 Then
             dbConnection.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & strFilename & ";Extended Properties=""Excel 12.0 Xml;HDR=YES"";"
         Else
             dbConnection.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strFilename & ";Extended Properties=""Excel 8.0;HDR=Yes"""
@@ -250,7 +250,7 @@ Partial Public Class exampanel
             ' The staging table is emptied first so that it holds only this file's rows.
             tempsqlL("TRUNCATE TABLE TestTest", "tr1")
             eerrormessage = ""
-            If InStr(strFilename, ".xlsx") > 0 Then
+            If InStr(strFilename, ".xlsx", CompareMethod.Text) > 0 Then
                 ' Single quotes in the path are doubled so the file name stays inside the SQL
                 ' string literal.
                 tempsqlL("INSERT INTO TestTest select *  FROM OpenDataSource( 'Microsoft.ACE.OLEDB.12.0', 'Data Source=" & Replace(strFilename, "'", "''") & ";User ID=Admin;Password=;Extended properties=Excel 8.0')...Sheet1$", "sh1")

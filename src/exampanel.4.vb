@@ -333,10 +333,10 @@ Partial Public Class exampanel
         Dim OLECmd As New OleDbCommand
         Dim ds1 As New DataSet
 
-        ' Files containing ".xlsx" use the ACE 12.0 provider with IMEX=1, which reads mixed-type
-        ' columns as text. Any other name, including ".xls", falls to Jet 4.0 with HDR=Yes, which
-        ' takes the first row as column names.
-        If InStr(strFilename, ".xlsx") > 0 Then
+        ' Files containing ".xlsx", in any case, use the ACE 12.0 provider with IMEX=1, which reads
+        ' mixed-type columns as text. Any other name, including ".xls", falls to Jet 4.0 with
+        ' HDR=Yes, which takes the first row as column names.
+        If InStr(strFilename, ".xlsx", CompareMethod.Text) > 0 Then
             OleDB.ConnectionString = "Provider=Microsoft.ACE.OLEDB." & "12.0;Data Source=" & strFilename & ";Extended Properties=" & """Excel 12.0;IMEX=1"";"
         Else
             OleDB.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;" &

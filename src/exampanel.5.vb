@@ -373,9 +373,9 @@ Partial Public Class exampanel
 
             End With
 
-            ' The provider is chosen by whether ".xlsx" appears anywhere in the path. Every other
-            ' file is opened with Jet as Excel 8.0.
-            If InStr(strFilename, ".xlsx") > 0 Then
+            ' The provider is chosen by whether ".xlsx", in any case, appears anywhere in the path.
+            ' Every other file is opened with Jet as Excel 8.0.
+            If InStr(strFilename, ".xlsx", CompareMethod.Text) > 0 Then
                 ' HDR=YES makes the first sheet row the column names, which the layout check below
                 ' compares.
                 xlconn.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & strFilename & ";Extended Properties=""Excel 12.0 Xml;HDR=YES"";"
