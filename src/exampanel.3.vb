@@ -137,11 +137,11 @@ Partial Public Class exampanel
         tc = 0
         For ix = 0 To Ds.Tables("s1").Columns.Count - 1
 
-            If UCase(ExcelCols(ix)) = UCase(Ds.Tables("s1").Columns.Item(ix).ToString()) Then
+            If ix < ExcelCols.Length AndAlso UCase(ExcelCols(ix)) = UCase(Ds.Tables("s1").Columns.Item(ix).ToString()) Then
                 tc = tc + 1
             Else
                 xx(ja) = Ds.Tables("s1").Columns.Item(ix).ToString()
-                xx1(ja) = ExcelCols(ix)
+                xx1(ja) = If(ix < ExcelCols.Length, ExcelCols(ix), "")
                 ja = ja + 1
             End If
 
@@ -150,8 +150,9 @@ Partial Public Class exampanel
             dbConnection.Close()
         End If
         ' tc counts exact positional matches, so it must reach 45. For example, a sheet with 44
-        ' matching columns and one missing gives tc = 44 and stops the import.
-        If tc <> ExcelCols.Length Then
+        ' matching columns and one missing gives tc = 44 and stops the import. A column past the
+        ' 45th is a mismatch (ja > 0) and stops it too.
+        If tc <> ExcelCols.Length Or ja > 0 Then
             lblstatus.Text = "The Column name in Excel Sheet is not in the required order."
             Application.DoEvents()
 

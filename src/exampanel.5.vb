@@ -461,11 +461,11 @@ Partial Public Class exampanel
             k = 0
             For i = 0 To ds1.Tables("s1").Columns.Count - 1
                 ' The comparison ignores case, so "REGNO" matches "regno".
-                If UCase(StudentArr(i)) = UCase(ds1.Tables("s1").Columns(i).ToString) Then
+                If i < StudentArr.Length AndAlso UCase(StudentArr(i)) = UCase(ds1.Tables("s1").Columns(i).ToString) Then
                     k = k + 1
                 Else
                     SArr(j) = ds1.Tables("s1").Columns(i).ToString
-                    SArrtrim(j) = StudentArr(i)
+                    SArrtrim(j) = If(i < StudentArr.Length, StudentArr(i), "")
                     j = j + 1
                 End If
             Next
@@ -473,8 +473,8 @@ Partial Public Class exampanel
                 xlconn.Close()
             End If
             ' The layout passes only when all 45 positions matched. A sheet with fewer columns
-            ' leaves k below 45 and fails.
-            If k <> (StudentArr.Length) Then
+            ' leaves k below 45 and fails; one with more has a mismatch (j > 0) and fails.
+            If k <> (StudentArr.Length) Or j > 0 Then
                 lblstatus.Text = "The Column name in Excel Sheet is not in the required order."
                 Application.DoEvents()
                 DataGridView1.Visible = True

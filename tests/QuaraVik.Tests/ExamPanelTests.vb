@@ -86,12 +86,19 @@ Public Class ExamPanelTests
     Public Sub AWorkbookWithAnotherHeaderIsListedAgainstTheRequiredOne()
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
                                            Dim panel = OpenExamPanel()
-                                           u.Dialogs("Open") = QuaraVik.Tests.UI.ChooseFile(QuaraVik.Tests.UI.DataFile("wrongheader.xls"))
                                            panel.ctest.Text = TestDay
-                                           panel.Button4.PerformClick()
-                                           Assert.Equal("The Column name in Excel Sheet is not in the required order.", panel.lblstatus.Text)
-                                           Assert.Equal({"name", ""}, Column(panel.DataGridView1, 0))
-                                           Assert.Equal({"fullname", ""}, Column(panel.DataGridView1, 1))
+                                           Dim check = Sub(file As String, upload As Button, required As String, present As String)
+                                                           u.Dialogs("Open") = QuaraVik.Tests.UI.ChooseFile(QuaraVik.Tests.UI.DataFile(file))
+                                                           panel.lblstatus.Text = ""
+                                                           upload.PerformClick()
+                                                           Assert.Equal("The Column name in Excel Sheet is not in the required order.", panel.lblstatus.Text)
+                                                           Assert.Equal({required, ""}, Column(panel.DataGridView1, 0))
+                                                           Assert.Equal({present, ""}, Column(panel.DataGridView1, 1))
+                                                       End Sub
+                                           check("wrongheader.xls", panel.Button4, "name", "fullname")
+                                           ' Wide.XLSX: the 45 required columns and one more, under an upper-case extension.
+                                           check("Wide.XLSX", panel.Button4, "", "extra")
+                                           check("Wide.XLSX", panel.Button8, "", "extra")
                                        End Sub)
         Assert.Empty(ui.Messages)
     End Sub
