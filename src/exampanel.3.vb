@@ -112,8 +112,8 @@ Partial Public Class exampanel
             dbConnection.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strFilename & ";Extended Properties=""Excel 8.0;HDR=Yes"""
         End If
 
-        dbConnection.Open()
         Try
+            dbConnection.Open()
             ' Only the header matters here. With HDR=YES the first sheet row becomes the column
             ' names, so one data row is enough to read them.
             DbComm = New OleDbCommand("Select top 1  * from [Sheet1$]", dbConnection)

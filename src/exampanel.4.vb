@@ -344,10 +344,10 @@ Partial Public Class exampanel
                                 "Extended Properties=" & Chr(34) &
                                 "Excel 8.0;HDR=Yes" & Chr(34)
         End If
-        OleDB.Open()
 
         If Trim(searchtext.Text) <> "" Then
             Try
+                OleDB.Open()
                 ' The sheet is addressed as the ctest text plus "$". The sort column is the header
                 ' of the grid's current cell. With no current cell, CurrentCell is Nothing, and
                 ' the exception is caught below as a failed search.
@@ -379,6 +379,7 @@ Partial Public Class exampanel
             End Try
         Else
             Try
+                OleDB.Open()
                 OLECmd = New OleDbCommand("SELECT * FROM [" & Trim(ctest.Text) & "$]", OleDB)
                 DataAdapter.SelectCommand = OLECmd
                 ds1.Clear()

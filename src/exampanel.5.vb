@@ -384,8 +384,8 @@ Partial Public Class exampanel
             End If
 
 
-            xlconn.Open()
             Try
+                xlconn.Open()
 
                 ' Only one row is read here, because only the column names are needed for the
                 ' check.

@@ -104,6 +104,22 @@ Public Class ExamPanelTests
     End Sub
 
     <Fact>
+    Public Sub AWorkbookOpenElsewhereIsReported()
+        Dim file = QuaraVik.Tests.UI.DataFile("wrongheader.xls")
+        Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
+                                           Dim panel = OpenExamPanel()
+                                           panel.ctest.Text = TestDay
+                                           u.Dialogs("Open") = QuaraVik.Tests.UI.ChooseFile(file)
+                                           Using IO.File.Open(file, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+                                               panel.Button4.PerformClick()
+                                               panel.Button8.PerformClick()
+                                               panel.Button3.PerformClick()
+                                           End Using
+                                       End Sub)
+        Assert.Equal({" Sheet Name should be Sheet1 or Excel file is opened.", " Sheet Name should be Sheet1 or Excel file is opened.", " Can not open the sheet."}, ui.Messages)
+    End Sub
+
+    <Fact>
     Public Sub CountsShowTheFiveTotalsOfTheTestDate()
         Dim d = New Date(1990, 1, 1).AddDays(New Random().Next(3000)), r = "C" & Guid.NewGuid().ToString("N").Substring(0, 8)
         Db.Exec("delete from solrenor_azure.testtest")
