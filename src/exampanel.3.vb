@@ -254,7 +254,7 @@ Partial Public Class exampanel
             If InStr(strFilename, ".xlsx", CompareMethod.Text) > 0 Then
                 ' Single quotes in the path are doubled so the file name stays inside the SQL
                 ' string literal.
-                tempsqlL("INSERT INTO TestTest select *  FROM OpenDataSource( 'Microsoft.ACE.OLEDB.12.0', 'Data Source=" & Replace(strFilename, "'", "''") & ";User ID=Admin;Password=;Extended properties=Excel 8.0')...Sheet1$", "sh1")
+                tempsqlL("INSERT INTO TestTest select *  FROM OpenDataSource( 'Microsoft.ACE.OLEDB.12.0', 'Data Source=" & Replace(strFilename, "'", "''") & ";User ID=Admin;Password=;Extended properties=Excel 12.0 Xml')...Sheet1$", "sh1")
             Else
                 tempsqlL("INSERT INTO [TestTest] SELECT * FROM OpenDataSource( 'Microsoft.Jet.OLEDB.4.0', 'Data Source=" & Replace(strFilename, "'", "''") & ";User ID=Admin;Password=;Extended properties=Excel 8.0')...Sheet1$", "sh1")
             End If

@@ -41,7 +41,7 @@ Partial Public Class exampanel
             ' Single quotes in the file name are doubled because the path is placed inside a T-SQL
             ' string literal. Files named .xlsx go through the ACE provider and all others through
             ' Jet, and both read Sheet1$.
-            eerrormessage = "" : If InStr(strFilename, ".xlsx", CompareMethod.Text) > 0 Then tempsqlL("INSERT INTO TestTest64 select *  FROM OpenDataSource( 'Microsoft.ACE.OLEDB.12.0', 'Data Source=" & Replace(strFilename, "'", "''") & ";User ID=Admin;Password=;Extended properties=Excel 8.0')...Sheet1$", "sh1") Else tempsqlL("INSERT INTO [TestTest64] SELECT * FROM OpenDataSource( 'Microsoft.Jet.OLEDB.4.0', 'Data Source=" & Replace(strFilename, "'", "''") & ";User ID=Admin;Password=;Extended properties=Excel 8.0')...Sheet1$", "sh1")
+            eerrormessage = "" : If InStr(strFilename, ".xlsx", CompareMethod.Text) > 0 Then tempsqlL("INSERT INTO TestTest64 select *  FROM OpenDataSource( 'Microsoft.ACE.OLEDB.12.0', 'Data Source=" & Replace(strFilename, "'", "''") & ";User ID=Admin;Password=;Extended properties=Excel 12.0 Xml')...Sheet1$", "sh1") Else tempsqlL("INSERT INTO [TestTest64] SELECT * FROM OpenDataSource( 'Microsoft.Jet.OLEDB.4.0', 'Data Source=" & Replace(strFilename, "'", "''") & ";User ID=Admin;Password=;Extended properties=Excel 8.0')...Sheet1$", "sh1")
             ' eerrormessage is cleared just before the import, so a non-empty value here ends the
             ' run before verification and upload.
             If eerrormessage <> "" Then MsgBox("Terminating the Process due to " & eerrormessage) : eerrormessage = "" : frBotStock.Close() : Exit Sub
