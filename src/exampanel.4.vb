@@ -549,11 +549,11 @@ Partial Public Class exampanel
     End Sub
 
     ''' <summary>
-    ''' Only an empty test date is rejected here. Unlike Button2, the text is not checked with
-    ''' IsDate before publishing.
+    ''' A test date that is empty or not a date is rejected here, checked with IsDate as Button2
+    ''' does, so publishing never starts on text it cannot read.
     ''' </summary>
     Private Sub Button6_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
-        If Trim(ctest.Text) = "" Then
+        If Not IsDate(Trim(ctest.Text)) Then
             MsgBox("Please select the Test Date to publish.")
             Exit Sub
         End If

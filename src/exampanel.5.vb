@@ -346,7 +346,7 @@ Partial Public Class exampanel
     ''' StudentArr name for name and position for position.
     ''' </summary>
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
-        If Trim(ctest.Text) = "" Then
+        If Not IsDate(Trim(ctest.Text)) Then
             MsgBox("Please select the Test Date to publish.")
             Exit Sub
         End If

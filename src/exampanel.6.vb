@@ -165,8 +165,8 @@ Partial Public Class exampanel
             Dim ppartest = New SqlParameter("@testdate", SqlDbType.[VarChar])
             pcmd115.Parameters.Clear()
             pcmd115.Parameters.Add(ppartest)
-            ' Convert.ToDateTime parses ctest.Text with the current culture. Text it cannot read
-            ' throws and is reported by the Catch, but only after all batches have been copied.
+            ' Convert.ToDateTime parses ctest.Text with the current culture. Button8 starts the
+            ' upload only on text IsDate reads, so this parse cannot fail after the copy.
             ppartest.Value = Convert.ToDateTime(Trim(ctest.Text)).ToString("yyyy-MM-dd")
 
             pcon115.Open()

@@ -75,10 +75,12 @@ Public Class ExamPanelTests
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
                                            Dim panel = OpenExamPanel()
                                            u.Dialogs("Open") = QuaraVik.Tests.UI.ChooseFile(QuaraVik.Tests.UI.DataFile("results.xlsx"))
+                                           panel.ctest.Text = "not a date"
+                                           panel.Button8.PerformClick()
                                            panel.ctest.Text = TestDay
                                            panel.Button8.PerformClick()
                                        End Sub)
-        Assert.Equal({"Completed Moving the Data to solrenor_azure."}, ui.Messages)
+        Assert.Equal({"Please select the Test Date to publish.", "Completed Moving the Data to solrenor_azure."}, ui.Messages)
         Assert.Equal(2, Db.Scalar("select count(*)::int from testscores where testdate = '2024-03-05'"))
     End Sub
 
@@ -185,11 +187,13 @@ Public Class ExamPanelTests
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
                                            Dim panel = OpenExamPanel()
                                            panel.Button6.PerformClick()
+                                           panel.ctest.Text = "not a date"
+                                           panel.Button6.PerformClick()
                                            panel.ctest.Text = d.ToString("dd MMM yyyy")
                                            panel.Button6.PerformClick()
                                            panel.Button6.PerformClick()
                                        End Sub)
-        Assert.Equal({"Please select the Test Date to publish."}, ui.Messages)
+        Assert.Equal({"Please select the Test Date to publish.", "Please select the Test Date to publish."}, ui.Messages)
         Assert.Equal(2, Db.Scalar("select count(*)::int from testresultlogincontrol where regno like @p0 and active and mailsenton is not null", r & "%"))
         ' PQV20241 under the settings' key (pass phrase, salt, SHA1 x 2, IV, 256 bits), AES-CBC, Base64.
         Assert.Equal("Your result of the admission test of " & Day(d) & " is published. Result code: ZWNSixs6z01GP7d5p1Yqrw==",
