@@ -329,10 +329,14 @@ Partial Public Class exampanel
         command2.CommandType = CommandType.StoredProcedure
         command2.CommandText = "synclocaltables"
         command2.Connection = connect2
-        connect2.Open()
-        ' Like publishing, the sync is allowed up to 40 minutes.
-        command2.CommandTimeout = 2400
-        command2.ExecuteNonQuery()
+        Try
+            connect2.Open()
+            ' Like publishing, the sync is allowed up to 40 minutes.
+            command2.CommandTimeout = 2400
+            command2.ExecuteNonQuery()
+        Catch ex As Exception
+            MsgBox("Error in Syncing Local Tables" & Strings.Left(ex.Message.ToString, 150))
+        End Try
         connect2.Close()
     End Sub
 
