@@ -193,9 +193,8 @@ Module GlobalCls
     Public dda As New SqlDataAdapter
 
     ''' <summary>
-    ''' Every exception is swallowed, so failure returns an empty or partly filled table that looks
-    ''' like "no rows". Each call also replaces the shared module-level command, connection and
-    ''' adapter.
+    ''' A failure is shown to the user, and the empty or partly filled table is returned. Each call
+    ''' also replaces the shared module-level command, connection and adapter.
     ''' </summary>
     Public Function Function1(ByVal ProcName) As DataTable
 
@@ -210,7 +209,7 @@ Module GlobalCls
             dda.Fill(dt)
 
         Catch ex As Exception
-
+            MsgBox("Error in " & ProcName & " " & Strings.Left(ex.Message.ToString, 150))
         Finally
             ssqlCon.Close()
             ssqlCon.Dispose()
