@@ -60,7 +60,7 @@ Partial Public Class exampanel
 
         ' n3 and n5 both is either odd or even
         If Val(n3) Mod 2 = 0 And Val(n5) Mod 2 = 0 Then
-            If Val(n3) - Val(n5) > 0 Then s1 = Str(Val(n3) - Val(n5))
+            If Val(n3) - Val(n5) >= 0 Then s1 = Str(Val(n3) - Val(n5))
             If Val(n3) - Val(n5) < 0 Then s1 = Str(-1 * (Val(n3) - Val(n5)))
         ElseIf Val(n3) Mod 2 <> 0 And Val(n5) Mod 2 <> 0 Then
             s1 = Str(Val(n3) + Val(n5))
@@ -71,7 +71,7 @@ Partial Public Class exampanel
 
         ' n6 and n1 both is either odd or even
         If Val(n6) Mod 2 = 0 And Val(n1) Mod 2 = 0 Then
-            If Val(n6) - Val(n1) > 0 Then s1 = Str(Val(n6) - Val(n1))
+            If Val(n6) - Val(n1) >= 0 Then s1 = Str(Val(n6) - Val(n1))
             If Val(n6) - Val(n1) < 0 Then s1 = Str(-1 * (Val(n6) - Val(n1)))
         ElseIf Val(n6) Mod 2 <> 0 And Val(n1) Mod 2 <> 0 Then
             s1 = Str(Val(n6) + Val(n1))
@@ -82,7 +82,7 @@ Partial Public Class exampanel
 
         ' n4 and cwcode15 both is either odd or even
         If Val(n4) Mod 2 = 0 And Val(cwcode15) Mod 2 = 0 Then
-            If Val(n4) - Val(cwcode15) > 0 Then s1 = Str(Val(n4) - Val(cwcode15))
+            If Val(n4) - Val(cwcode15) >= 0 Then s1 = Str(Val(n4) - Val(cwcode15))
             If Val(n4) - Val(cwcode15) < 0 Then s1 = Str(-1 * (Val(n4) - Val(cwcode15)))
         ElseIf Val(n4) Mod 2 <> 0 And Val(cwcode15) Mod 2 <> 0 Then
             s1 = Str(Val(n4) + Val(cwcode15))
@@ -93,7 +93,7 @@ Partial Public Class exampanel
 
         ' n7 and n8 both is either odd or even
         If Val(n7) Mod 2 = 0 And Val(n8) Mod 2 = 0 Then
-            If Val(n7) - Val(n8) > 0 Then s1 = Str(Val(n7) - Val(n8))
+            If Val(n7) - Val(n8) >= 0 Then s1 = Str(Val(n7) - Val(n8))
             If Val(n7) - Val(n8) < 0 Then s1 = Str(-1 * (Val(n7) - Val(n8)))
         ElseIf Val(n7) Mod 2 <> 0 And Val(n8) Mod 2 <> 0 Then
             s1 = Str(Val(n7) + Val(n8))
@@ -104,7 +104,7 @@ Partial Public Class exampanel
 
         ' cwcode14 and n9 both is either odd or even
         If Val(cwcode14) Mod 2 = 0 And Val(n9) Mod 2 = 0 Then
-            If Val(cwcode14) - Val(n9) > 0 Then s1 = Str(Val(cwcode14) - Val(n9))
+            If Val(cwcode14) - Val(n9) >= 0 Then s1 = Str(Val(cwcode14) - Val(n9))
             If Val(cwcode14) - Val(n9) < 0 Then s1 = Str(-1 * (Val(cwcode14) - Val(n9)))
         ElseIf Val(cwcode14) Mod 2 <> 0 And Val(n9) Mod 2 <> 0 Then
             s1 = Str(Val(cwcode14) + Val(n9))

@@ -97,7 +97,7 @@ Partial Public Class exampanel
         part1 = CInt(code) + CInt(digit13)
 
         If (CInt(digit1) Mod 2) = 0 And (CInt(digit9) Mod 2 = 0) Then
-            If CInt(digit1) - CInt(digit9) > 0 Then
+            If CInt(digit1) - CInt(digit9) >= 0 Then
                 code = CInt(digit1) - CInt(digit9)  'same even signs so need remaning number
             End If
             If CInt(digit1) - CInt(digit9) < 0 Then
@@ -113,7 +113,7 @@ Partial Public Class exampanel
         part2 = CInt(code) + CInt(digit11)
 
         If (CInt(digit2) Mod 2) = 0 And (CInt(digit6) Mod 2 = 0) Then
-            If CInt(digit2) - CInt(digit6) > 0 Then
+            If CInt(digit2) - CInt(digit6) >= 0 Then
                 code = CInt(digit2) - CInt(digit6)
             End If
             If CInt(digit2) - CInt(digit6) < 0 Then
@@ -128,7 +128,7 @@ Partial Public Class exampanel
 
         part3 = CInt(code) + CInt(digit12)
         If (CInt(digit8) Mod 2) = 0 And (CInt(digit13) Mod 2 = 0) Then
-            If CInt(digit8) - CInt(digit13) > 0 Then
+            If CInt(digit8) - CInt(digit13) >= 0 Then
                 code = CInt(digit8) - CInt(digit13)
             End If
             If CInt(digit8) - CInt(digit13) < 0 Then
@@ -143,7 +143,7 @@ Partial Public Class exampanel
 
         part4 = CInt(code) + CInt(digit13)
         If (CInt(digit3) Mod 2) = 0 And (CInt(digit4) Mod 2 = 0) Then
-            If CInt(digit3) - CInt(digit4) > 0 Then
+            If CInt(digit3) - CInt(digit4) >= 0 Then
                 code = CInt(digit3) - CInt(digit4)
             End If
             If CInt(digit3) - CInt(digit4) < 0 Then
@@ -159,7 +159,7 @@ Partial Public Class exampanel
         part5 = CInt(code) + CInt(digit12)
 
         If (CInt(digit12) Mod 2) = 0 And (CInt(digit5) Mod 2 = 0) Then
-            If CInt(digit12) - CInt(digit5) > 0 Then
+            If CInt(digit12) - CInt(digit5) >= 0 Then
                 code = CInt(digit12) - CInt(digit5)
             End If
             If CInt(digit12) - CInt(digit5) < 0 Then
