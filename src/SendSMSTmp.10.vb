@@ -370,9 +370,10 @@ Partial Public Class SendSMSTmp
                 GB5.Visible = False
                 GB6.Visible = False
             Else
-                ' End stops the whole application, not only this form.
+                ' The option is refused: unchecking it runs this handler again, which hides the
+                ' template controls.
                 MsgBox("Sorry, No template is available for visibility")
-                End
+                optTempConst.Checked = False
             End If
         Else
             optRNo.Enabled = False
@@ -445,9 +446,9 @@ Partial Public Class SendSMSTmp
                 GB5.Visible = False
                 GB6.Visible = False
             Else
-                ' End stops the whole application, not only this form.
+                ' Nothing matched: the list stays empty and template mode stays on for another
+                ' search.
                 MsgBox("Sorry, No template is available for visibility")
-                End
             End If
         Else
             GB3.Visible = False

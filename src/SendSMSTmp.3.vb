@@ -73,8 +73,9 @@ Partial Public Class SendSMSTmp
                 optRNoS.Enabled = False : optENoS.Enabled = False
                 lblTemp.Visible = True : cmbTemp.Visible = True : GB4.Visible = False : GB5.Visible = False : GB6.Visible = False
             Else
-                ' End terminates the whole application, not just this form.
-                MsgBox("Sorry, No template is available for visibility") : End
+                ' Template mode is refused: unchecking the option runs this handler again, which
+                ' disables the key options and hides the template list.
+                MsgBox("Sorry, No template is available for visibility") : optTemp.Checked = False
             End If
         Else
             GB3.Visible = False

@@ -85,8 +85,16 @@ Public Class SendSmsTests
                                            f.cmbTemp.SelectedIndex = 0
                                            Assert.True(f.GB3.Visible)
                                            Assert.Equal("Template Message: " & Fee & vbCrLf & "SMS Type:GENT" & vbCrLf & "Note: Your complete message should not contain more than 160 Characters.", f.lblTempMsg.Text)
+                                           ' A search that finds nothing is reported on the open screen; with no visible template the option is refused.
+                                           f.txtSearch.Text = "none" & user
+                                           GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.txtSearch, {EventArgs.Empty})
+                                           Assert.Empty(Items(f))
+                                           f.optText.Checked = True
+                                           Db.Exec("update templatest set visibility = false")
+                                           f.optTemp.Checked = True
+                                           Assert.False(f.optTemp.Checked Or f.IsDisposed)
                                        End Sub)
-        Assert.Equal({"Template Message: " & Fee}, ui.Messages)
+        Assert.Equal({"Template Message: " & Fee, "Sorry, No template is available for visibility", "Sorry, No template is available for visibility"}, ui.Messages)
     End Sub
 
     <Fact>
