@@ -555,9 +555,12 @@ Partial Public Class SendSMSTmp
     End Sub
     ''' <summary>
     ''' Replaces each placeholder, in lower and upper case, with its constant, e.g. "Fee due C2"
-    ''' with c2 = "500" gives "Fee due 500".
+    ''' with c2 = "500" gives "Fee due 500". c10 goes first, so that "c1" does not take the start
+    ''' of "c10".
     ''' </summary>
     Private Sub GenerateConstMsg()
+        ConstMsg = Replace(ConstMsg, "c10", c10)
+        ConstMsg = Replace(ConstMsg, "C10", c10)
         ConstMsg = Replace(ConstMsg, "c1", c1)
         ConstMsg = Replace(ConstMsg, "C1", c1)
         ConstMsg = Replace(ConstMsg, "c2", c2)
@@ -576,7 +579,5 @@ Partial Public Class SendSMSTmp
         ConstMsg = Replace(ConstMsg, "C8", c8)
         ConstMsg = Replace(ConstMsg, "c9", c9)
         ConstMsg = Replace(ConstMsg, "C9", c9)
-        ConstMsg = Replace(ConstMsg, "c10", c10)
-        ConstMsg = Replace(ConstMsg, "C10", c10)
     End Sub
 End Class

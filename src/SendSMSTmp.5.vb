@@ -582,6 +582,18 @@ Partial Public Class SendSMSTmp
                             msg = Replace(msg, "c9", BatCode) : msg = Replace(msg, "C9", BatCode)
                         End If
                     Case "10"
+                        ' c10 is filled first, from its field or else its fixed value, so that the
+                        ' "c1" replacements below do not take the start of "c10".
+                        If cmbC10.Text = "Student Name" Then
+                            msg = Replace(msg, "c10", StudentName) : msg = Replace(msg, "C10", StudentName)
+                        End If
+                        If cmbC10.Text = "Enrolment No" Then
+                            msg = Replace(msg, "c10", ENo) : msg = Replace(msg, "C10", ENo)
+                        End If
+                        If cmbC10.Text = "BatchCode" Then
+                            msg = Replace(msg, "c10", BatCode) : msg = Replace(msg, "C10", BatCode)
+                        End If
+                        msg = Replace(msg, "c10", c10) : msg = Replace(msg, "C10", c10)
                         If cmbC1.Text = "Student Name" Then
                             msg = Replace(msg, "c1", StudentName) : msg = Replace(msg, "C1", StudentName)
                         End If
@@ -636,12 +648,6 @@ Partial Public Class SendSMSTmp
                         If cmbC9.Text = "Enrolment No" Then
                             msg = Replace(msg, "c9", ENo) : msg = Replace(msg, "C9", ENo)
                         End If
-                        If cmbC10.Text = "Student Name" Then
-                            msg = Replace(msg, "c10", StudentName) : msg = Replace(msg, "C10", StudentName)
-                        End If
-                        If cmbC10.Text = "Enrolment No" Then
-                            msg = Replace(msg, "c10", ENo) : msg = Replace(msg, "C10", ENo)
-                        End If
                         If cmbC1.Text = "BatchCode" Then
                             msg = Replace(msg, "c1", BatCode) : msg = Replace(msg, "C1", BatCode)
                         End If
@@ -669,13 +675,12 @@ Partial Public Class SendSMSTmp
                         If cmbC9.Text = "BatchCode" Then
                             msg = Replace(msg, "c9", BatCode) : msg = Replace(msg, "C9", BatCode)
                         End If
-                        If cmbC10.Text = "BatchCode" Then
-                            msg = Replace(msg, "c10", BatCode) : msg = Replace(msg, "C10", BatCode)
-                        End If
                 End Select
                 'End For three or more '?1' in the SMS Content
                 MsgType = "CONES"
                 'For changing c1 by user defined values in script
+                ' c10 goes before c1, so that "c1" does not take the start of "c10".
+                msg = Replace(msg, "c10", c10) : msg = Replace(msg, "C10", c10)
                 msg = Replace(msg, "c1", c1) : msg = Replace(msg, "C1", c1)
                 ' Together with the c1 line above, this pass gives every marker still present
                 ' after field substitution its fixed argument. Markers already replaced by a
@@ -689,7 +694,6 @@ Partial Public Class SendSMSTmp
                 msg = Replace(msg, "c7", c7) : msg = Replace(msg, "C7", c7)
                 msg = Replace(msg, "c8", c8) : msg = Replace(msg, "C8", c8)
                 msg = Replace(msg, "c9", c9) : msg = Replace(msg, "C9", c9)
-                msg = Replace(msg, "c10", c10) : msg = Replace(msg, "C10", c10)
 
 
                 ' Only the first enrolment reaches this prompt, and it shows that enrolment's

@@ -492,6 +492,18 @@ Partial Public Class SendSMSTmp
                             msg = Replace(msg, "C9", RNo)
                         End If
                     Case "10"
+                        ' c10 is filled first, from its field or else its fixed value, so that the
+                        ' "c1" replacements below do not take the start of "c10".
+                        If cmbC10.Text = "Student Name" Then
+                            msg = Replace(msg, "c10", StudentName)
+                            msg = Replace(msg, "C10", StudentName)
+                        End If
+                        If cmbC10.Text = "Registration No" Then
+                            msg = Replace(msg, "c10", RNo)
+                            msg = Replace(msg, "C10", RNo)
+                        End If
+                        msg = Replace(msg, "c10", c10)
+                        msg = Replace(msg, "C10", c10)
                         If cmbC1.Text = "Student Name" Then
                             msg = Replace(msg, "c1", StudentName)
                             msg = Replace(msg, "C1", StudentName)
@@ -564,20 +576,14 @@ Partial Public Class SendSMSTmp
                             msg = Replace(msg, "c9", RNo)
                             msg = Replace(msg, "C9", RNo)
                         End If
-                        If cmbC10.Text = "Student Name" Then
-                            msg = Replace(msg, "c10", StudentName)
-                            msg = Replace(msg, "C10", StudentName)
-                        End If
-                        If cmbC10.Text = "Registration No" Then
-                            msg = Replace(msg, "c10", RNo)
-                            msg = Replace(msg, "C10", RNo)
-                        End If
                 End Select
                 MsgType = "CONES"
                 ' These run after the per-student substitutions. A placeholder already filled with
                 ' a name or registration number is gone by now, so the fixed value for that slot
                 ' has nothing to replace. Only placeholders still left in the text receive c1 to
-                ' c10.
+                ' c10. c10 goes first, so that "c1" does not take the start of "c10".
+                msg = Replace(msg, "c10", c10)
+                msg = Replace(msg, "C10", c10)
                 msg = Replace(msg, "c1", c1)
                 msg = Replace(msg, "C1", c1)
                 msg = Replace(msg, "c2", c2)
@@ -596,8 +602,6 @@ Partial Public Class SendSMSTmp
                 msg = Replace(msg, "C8", c8)
                 msg = Replace(msg, "c9", c9)
                 msg = Replace(msg, "C9", c9)
-                msg = Replace(msg, "c10", c10)
-                msg = Replace(msg, "C10", c10)
                 ' "CONRS" is the value passed as @msgtype for every number queued in this loop.
                 MsgType = "CONRS"
                 ' MsgCNT is 1 only before the first student, so the Yes/No prompt appears once per
