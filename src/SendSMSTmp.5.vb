@@ -106,6 +106,8 @@ Partial Public Class SendSMSTmp
                     daBC.Fill(dsBC, "Enrollments")
                     If dsBC.Tables(0).Rows.Count > 0 Then
                         BatCode = dsBC.Tables(0).Rows(0)(0)
+                    Else
+                        BatCode = ""
                     End If
                 Else
                     BatCode = dss.Tables(0).Rows(i)(1)
@@ -150,6 +152,8 @@ Partial Public Class SendSMSTmp
                     Else
                         CMob = "" : FMob = "" : MMob = ""
                     End If
+                Else
+                    CMob = "" : FMob = "" : MMob = "" : StudentName = ""
                 End If
                 'For three or more '?1' in the SMS Content 
                 Select Case NoOfEnabledCmbbox

@@ -141,6 +141,10 @@ Partial Public Class SendSMSTmp
                         FMob = ""
                         MMob = ""
                     End If
+                Else
+                    CMob = ""
+                    FMob = ""
+                    MMob = ""
                 End If
                 If optTempConst.Checked = True Then
                     MsgType = "CONE"
@@ -231,7 +235,7 @@ Partial Public Class SendSMSTmp
 
     ''' <summary>
     ''' Fills CMob, FMob, MMob and StudentName from the first returned row, turning DBNull into "".
-    ''' When no row comes back, the four fields keep their earlier values.
+    ''' When no row comes back, the four fields are emptied.
     ''' </summary>
     Private Sub GetContactDetails(ByVal SID As Object)
         sqlCon3 = New SqlConnection()
@@ -267,6 +271,8 @@ Partial Public Class SendSMSTmp
             Else
                 StudentName = ""
             End If
+        Else
+            CMob = "" : FMob = "" : MMob = "" : StudentName = ""
         End If
         sqlCon3.Close()
     End Sub

@@ -64,9 +64,12 @@ Partial Public Class SendSMSTmp
                             If optENo.Checked = True Then
                                 stt1 = "Select RegNo,SID from Enrollments Where EnrollmentNo=@ENo And IsNull(EnrollmentNo,'')!=''"
                                 dss1 = New DataSet : daa1 = New SqlDataAdapter(stt1, sqlCon1) : daa1.SelectCommand.Parameters.AddWithValue("@ENo", ENo) : daa1.Fill(dss1, "TemplateSMS")
+                                ' With no enrolment row the SID is empty, so this query finds no numbers.
+                                stt = "Select  Mobileno,FatherMobileno,MotherMobileNo, Name as CandidateName from Communication where SID=@SID  And IsNull(SID,'')!=''"
                                 If dss1.Tables(0).Rows.Count > 0 Then
                                     RNo = dss1.Tables(0).Rows(0)(0) : StudID = dss1.Tables(0).Rows(0)(1)
-                                    stt = "Select  Mobileno,FatherMobileno,MotherMobileNo, Name as CandidateName from Communication where SID=@SID  And IsNull(SID,'')!=''"
+                                Else
+                                    StudID = ""
                                 End If
                             End If
 

@@ -187,6 +187,21 @@ Public Class SendSmsTests
     End Sub
 
     <Fact>
+    Public Sub AnEnrolmentWithoutItsRowGoesToNoOtherStudent()
+        Given("*", 100)
+        Students()
+        Db.Exec("delete from enrollments where enrollmentno = 'QE2002'")
+        Dim t = Template("Fee", Fee)
+        QuaraVik.Tests.UI.Run(Sub(u)
+                                  u.Answers("Your Message:") = "Yes"
+                                  Dim f = Imported(t, "optENo", "ENo.xls")
+                                  f.chkCM.Checked = True
+                                  f.cmdSendSMS.PerformClick()
+                              End Sub)
+        Assert.Equal({"9000000103 Dear Meena, fee Rs.6000 is due for Term 1. GENT"}, Queued(t))
+    End Sub
+
+    <Fact>
     Public Sub NoAtTheConfirmationDeletesThePendingRowsAndQueuesNothing()
         Given("*", 100)
         Students()
