@@ -94,11 +94,12 @@ Public Class SendWhatsApp
                     ' The timeout is in seconds: 6000 s is 100 minutes.
                     sqlBC.BulkCopyTimeout = 6000
                     cn.Open()
-                    ' A failed write shows no error, and "Ready to send" plus the enabled Send
-                    ' button follow either way.
+                    ' A failed write is shown and ends the import, without "Ready to send" and
+                    ' without enabling Send.
                     Try
                         sqlBC.WriteToServer(dtImport)
                     Catch ex As Exception
+                        MsgBox("Exc: " + ex.Message.ToString()) : Exit Sub
                     Finally
                         cn.Close()
                     End Try

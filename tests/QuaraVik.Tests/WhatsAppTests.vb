@@ -59,11 +59,12 @@ Public Class WhatsAppTests
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
                                            Assert.False(Imported("").cmdSend.Enabled)
                                            Assert.False(Imported("WrongSheet.xlsx").cmdSend.Enabled)
+                                           Assert.False(Imported("RNo.xlsx").cmdSend.Enabled)
                                            Dim f = Imported("WhatsApp.xlsx")
                                            Assert.True(f.cmdSend.Enabled)
                                            opened = SendSmsTests.Browsed("https://templates.example/WhatsApp_TEMPLATES/WhatsAppTemplate.xlsx", f.LinkLabel1)
                                        End Sub)
-        Assert.Equal({"Please select your excel file", "Incorrect Sheet name.", "Ready to send"}, ui.Messages)
+        Assert.Equal({"Please select your excel file", "Incorrect Sheet name.", "Exc: The given ColumnMapping does not match up with any column in the source or destination.", "Ready to send"}, ui.Messages)
         Assert.Equal({"fee_reminder|Institute|9876511111|en|Asha|5000|Term 1|Dear Asha fee Rs.5000 is due for Term 1|" & user,
                       "fee_reminder|Institute|9876511112|en|Ravi|7500|Term 2|Dear Ravi fee Rs.7500 is due for Term 2|" & user,
                       "fee_reminder|Institute|9876511113|en|Meena|6000|Term 1|Dear Meena fee Rs.6000 is due for Term 1|" & user},
