@@ -388,6 +388,9 @@ Partial Public Class SendSMSTmp
                                     End If
                                 End If
                             Next
+                            ' A row with none of those cells, such as a blank row, bound nothing and
+                            ' is left out.
+                            If Sqlstr = "" Then Continue For
 
                             Sqlstr &= AddSqlParam(UName)
                             Sqlstr &= AddSqlParam(TemplateID)

@@ -227,6 +227,7 @@ Public Class SendSmsTests
     Public Sub VariablesAreFilledFromTheRow()
         Given("*", 100)
         ' v10 goes before v1; an empty v10 is dropped, another empty variable stays as written; V1 is filled too.
+        ' The blank row between the sheet's two rows is left out.
         Dim t = Template("Var", "Dear V1, Rs.v2 for v3 (ref v10, v4)")
         QuaraVik.Tests.UI.Run(Sub(u)
                                   u.Answers("Your Message:") = "Yes"
