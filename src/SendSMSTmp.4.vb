@@ -102,8 +102,8 @@ Partial Public Class SendSMSTmp
 
     Private Sub txtMsg_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMsg.KeyPress
         ' lblCnt holds the length before this key, so typing stops once the text has 160
-        ' characters. Only keystrokes are checked here.
-        If Val(lblCnt.Text) > 159 Then
+        ' characters; Backspace still goes through. Only keystrokes are checked here.
+        If Val(lblCnt.Text) > 159 And e.KeyChar <> ControlChars.Back Then
             e.Handled = True
         End If
     End Sub

@@ -98,6 +98,22 @@ Public Class SendSmsTests
     End Sub
 
     <Fact>
+    Public Sub AFullTextMessageTakesBackspaceButNoOtherKey()
+        Given("*", 100)
+        QuaraVik.Tests.UI.Run(Sub(u)
+                                  Dim f = Open()
+                                  f.optText.Checked = True
+                                  f.txtMsg.Text = New String("a"c, 160)
+                                  Dim handled = Function(c As Char)
+                                                    Dim e As New KeyPressEventArgs(c)
+                                                    GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.txtMsg, {e})
+                                                    Return e.Handled
+                                                End Function
+                                  Assert.Equal({True, False}, {handled("b"c), handled(ChrW(8))})
+                              End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ImportPutsTheSheetRowsInTemplateSmsAndTheLinkOpensTheSample()
         Given("*", 100)
         Dim t = Template("Fee", Fee)
