@@ -13,6 +13,9 @@ Partial Public Class SendSMSTmp
             MsgBox("Please select atleast one option(Candidate/Father/Mother Mobile)")
             Exit Sub
         End If
+        ' A batch search with the All box clear needs a ticked batch, as Submit asks; an empty
+        ' list would leave no batch filter for the query here and in GenerateENoMsg.
+        If BCSearch = True And chkBCAll.Checked = False And lstBC.CheckedItems.Count = 0 Then MsgBox("Please select atleast one batchcode to proceed.") : Exit Sub
         'sms messages are created
         c1 = cmbC1.Text
         c2 = cmbC2.Text

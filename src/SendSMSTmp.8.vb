@@ -26,6 +26,11 @@ Partial Public Class SendSMSTmp
             MsgBox("Please select atleast one option(Candidate/Father/Mother Mobile)")
             Exit Sub
         End If
+        ' A list whose All box is clear needs a ticked item, as its Proceed button asks; an empty
+        ' filter would leave empty brackets in the query here and in GenerateRNoMsg.
+        If chkTDAll.Checked = False And chkTD.CheckedItems.Count = 0 Then MsgBox("Please select atleast one Test Date.") : Exit Sub
+        If chkTCAll.Checked = False And chkTC.CheckedItems.Count = 0 Then MsgBox("Please select atleast one Test Centre.") : Exit Sub
+        If chkPCAll.Checked = False And chkPC.CheckedItems.Count = 0 Then MsgBox("Please select atleast one Program Code.") : Exit Sub
 
         c1 = cmbC1.Text
         c2 = cmbC2.Text
