@@ -283,11 +283,11 @@ Partial Public Class SendSMSTmp
                                 End If
                             End If
                             cmd = New SqlClient.SqlCommand
-                            ' Marks every pending row of this user as sent, not just the current
-                            ' one. The loop still covers all rows because it walks the DataSet
-                            ' already loaded at the start.
-                            cmd.CommandText = "Update TemplateSMS Set SentOn='" & Format(Now, "yyyy-MM-dd HH:mm") & "' where (senton='1900-01-01' or senton is null) AND LogBy=@LogBy"
+                            ' Marks only this row as sent, found by its RegNo, Eno and Mobile cells, so
+                            ' rows after a row that fails stay pending.
+                            cmd.CommandText = "Update TemplateSMS Set SentOn='" & Format(Now, "yyyy-MM-dd HH:mm") & "' where (senton='1900-01-01' or senton is null) AND LogBy=@LogBy AND IsNull(RegNo,'')=@RegNo AND IsNull(Eno,'')=@Eno AND IsNull(Mobile,'')=@Mobile"
                             cmd.Parameters.AddWithValue("@LogBy", tuser.Text)
+                            cmd.Parameters.AddWithValue("@RegNo", "" & ds.Tables(0).Rows(x)(0)) : cmd.Parameters.AddWithValue("@Eno", "" & ds.Tables(0).Rows(x)(1)) : cmd.Parameters.AddWithValue("@Mobile", "" & ds.Tables(0).Rows(x)(2))
                             cmd.Connection = sqlCon1 : cmd.ExecuteNonQuery()
 
                             ProgressBar2.PerformStep()

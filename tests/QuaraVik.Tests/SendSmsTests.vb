@@ -218,6 +218,23 @@ Public Class SendSmsTests
     End Sub
 
     <Fact>
+    Public Sub ARowThatFailsMidRunStaysPending()
+        Given("*", 100)
+        Students()
+        Db.Exec("update enrollments set sid = NULL where enrollmentno = 'QE2002'")
+        Dim t = Template("Fee", Fee)
+        Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
+                                           u.Answers("Your Message:") = "Yes"
+                                           Dim f = Imported(t, "optENo", "ENo.xls")
+                                           f.chkCM.Checked = True
+                                           f.cmdSendSMS.PerformClick()
+                                       End Sub)
+        Assert.StartsWith("Exception: ", ui.Messages.Last())
+        Assert.Equal({"9000000103 Dear Meena, fee Rs.6000 is due for Term 1. GENT"}, Queued(t))
+        Assert.Equal({"QE2002"}, Db.Rows("select eno from templatesms where logby = @p0 and senton = '1900-01-01'", user).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub NoAtTheConfirmationDeletesThePendingRowsAndQueuesNothing()
         Given("*", 100)
         Students()
