@@ -352,6 +352,7 @@ Partial Public Class SendSMSTmp
             ds = New DataSet
             da = New SqlDataAdapter(st, sqlCon1)
             da.Fill(ds, "TemplatesConst")
+            sqlCon1.Close()
             If ds.Tables.Item(0).Rows.Count > 0 Then
                 For i As Integer = 0 To ds.Tables.Item(0).Rows.Count - 1
                     cmbTemp.Items.Add(ds.Tables.Item(0).Rows.Item(i).Item(0))
@@ -429,6 +430,7 @@ Partial Public Class SendSMSTmp
                 da.SelectCommand.Parameters.AddWithValue("@Search", txtSearch.Text)
             End If
             da.Fill(ds, "TemplatesT")
+            sqlCon1.Close()
             If ds.Tables.Item(0).Rows.Count > 0 Then
                 For i As Integer = 0 To ds.Tables.Item(0).Rows.Count - 1
                     cmbTemp.Items.Add(ds.Tables.Item(0).Rows.Item(i).Item(0))

@@ -62,6 +62,7 @@ Partial Public Class SendSMSTmp
             da = New SqlDataAdapter(st, sqlCon1)
             ' Only column 0 of the first result set is used, as the template name list.
             da.Fill(ds, "TemplatesT")
+            sqlCon1.Close()
             If ds.Tables(0).Rows.Count > 0 Then
                 Dim i3 As Integer
                 For i3 = 0 To ds.Tables(0).Rows.Count - 1
