@@ -411,8 +411,9 @@ Partial Public Class SendSMSTmp
 
     Private Sub cmbSC_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSC.SelectedIndexChanged
         cmbStCen.Text = "" : cmbCPgm.Text = "" : txtYrs.Text = "" : cmdSubmitYrs.Enabled = False : ClearGB10() : ClearGB6() : lstBC.Items.Clear() : chkBCAll.Checked = False
-        ' Takes the text before the first hyphen, so "C01-North" gives "C01". With no hyphen,
-        ' IndexOf returns -1 and Mid throws on the negative length.
+        ' Takes the text before the first hyphen, so "C01-North" gives "C01". An entry with no
+        ' hyphen (a centre listed without a short name) holds no code, so no batch is listed.
+        If cmbSC.Text.IndexOf("-") < 0 Then Exit Sub
         Dim cStudy As String = Mid(cmbSC.Text, 1, cmbSC.Text.IndexOf("-"))
         st = "Select distinct BatchCode from BatchAssociation where CStudy=@CStudy AND EndDate IS NULL and BatchCode<>'' AND BatchCode IS NOT NULL"
         ds = New DataSet : da = New SqlDataAdapter(st, sqlCon1) : da.SelectCommand.Parameters.AddWithValue("@CStudy", cStudy) : da.Fill(ds, "BatchAssociation")

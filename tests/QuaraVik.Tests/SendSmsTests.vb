@@ -70,6 +70,22 @@ Public Class SendSmsTests
     End Sub
 
     <Fact>
+    Public Sub ABatchCentreWithoutAShortNameListsNoBatches()
+        Dim c = "Q" & Guid.NewGuid().ToString("N").Substring(0, 4)
+        Db.Exec("insert into studycentres values (@p0, 'Nameless', NULL)", c)
+        Given(c, 100)
+        Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
+                                           Dim f = Open()
+                                           f.optText.Checked = True
+                                           f.txtMsg.Text = "Exam on Monday"
+                                           f.optENoS.Checked = True
+                                           f.cmbSC.SelectedIndex = f.cmbSC.Items.IndexOf("")
+                                           Assert.Empty(f.lstBC.Items)
+                                       End Sub)
+        Assert.Empty(ui.Messages)
+    End Sub
+
+    <Fact>
     Public Sub TemplatesAreListedSearchedAndShown()
         Given("*", 100)
         Dim t1 = Template("Fee", Fee), t2 = Template("Exam", "Exam on v1")
