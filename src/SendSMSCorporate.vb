@@ -606,9 +606,9 @@ Public Class SendSMSCorporate
                     ' provider. Jet 4.0 is used only for .xls on 32-bit Windows, since Jet reads
                     ' only the older format and has no 64-bit provider. HDR=YES makes the first
                     ' row the header, so the 'RegNo' or 'EnrollmentNo' heading is not imported as
-                    ' a number.
+                    ' a number. ACE reads a .xls as Excel 8.0; Excel 12.0 Xml is the .xlsx format.
                     If InStr(strFileName, ".xlsx") > 0 Or MachineType = "64" Then
-                        cn.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & txtFileName.Text & ";Extended Properties=""Excel 12.0 Xml;HDR=YES"";"
+                        cn.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & txtFileName.Text & ";Extended Properties=""" & If(InStr(strFileName, ".xlsx") > 0, "Excel 12.0 Xml", "Excel 8.0") & ";HDR=YES"";"
                     Else
                         cn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & txtFileName.Text & ";Extended Properties=""Excel 8.0;HDR=Yes"";"
                     End If

@@ -312,9 +312,10 @@ Partial Public Class SendSMSTmp
 
                     ' Jet 4.0 reads only .xls and has no 64-bit build, so .xlsx files and machines
                     ' flagged as 64 use the ACE provider. HDR=YES treats the first row as column
-                    ' headers, so it is not imported.
+                    ' headers, so it is not imported. ACE reads a .xls as Excel 8.0; Excel 12.0 Xml
+                    ' is the .xlsx format.
                     If (InStr(strFileName, ".xlsx") > 0 Or MachineType = "64") Then
-                        oleCon.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & txtFileName.Text & ";Extended Properties=""Excel 12.0 Xml;HDR=YES"";"
+                        oleCon.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & txtFileName.Text & ";Extended Properties=""" & If(InStr(strFileName, ".xlsx") > 0, "Excel 12.0 Xml", "Excel 8.0") & ";HDR=YES"";"
                     Else
                         oleCon.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & txtFileName.Text & ";Extended Properties=""Excel 8.0;HDR=Yes"";"
                     End If

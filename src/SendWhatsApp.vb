@@ -54,9 +54,10 @@ Public Class SendWhatsApp
             If Environment.Is64BitOperatingSystem Then osBits = "64" Else osBits = "32"
             If conClientt.State = ConnectionState.Open Then conClientt.Close()
             ' The ACE provider is used for .xlsx files and always on 64-bit Windows, because Jet
-            ' 4.0 has no 64-bit provider. Jet is used only for .xls files on 32-bit Windows.
+            ' 4.0 has no 64-bit provider. Jet is used only for .xls files on 32-bit Windows. ACE
+            ' reads a .xls as Excel 8.0; Excel 12.0 Xml is the .xlsx format.
             If InStr(txtFileName.Text, ".xlsx") > 0 Or osBits = "64" Then
-                conClientt.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & txtFileName.Text & ";Extended Properties=""Excel 12.0 Xml;HDR=YES"";"
+                conClientt.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & txtFileName.Text & ";Extended Properties=""" & If(InStr(txtFileName.Text, ".xlsx") > 0, "Excel 12.0 Xml", "Excel 8.0") & ";HDR=YES"";"
             Else
                 conClientt.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & txtFileName.Text & ";Extended Properties=""Excel 8.0;HDR=Yes"";"
             End If
