@@ -1056,6 +1056,7 @@ Public Class SendSMSCorporate
                 End If
             End If
         Catch ex As Exception
+            MsgBox("Exc:" & ex.Message.ToString)
         Finally
             sqlCon1.Close()
             sqlCon1.Dispose()
@@ -1172,6 +1173,7 @@ Public Class SendSMSCorporate
                 End If
             End If
         Catch ex As Exception
+            MsgBox("Exc:" & ex.Message.ToString)
         Finally
             sqlCon1.Close()
             sqlCon1.Dispose()
@@ -1367,6 +1369,7 @@ Public Class SendSMSCorporate
                 End If
             End If
         Catch ex As Exception
+            MsgBox("Exc:" & ex.Message.ToString)
         Finally
             cmd.Dispose()
             cn.Close()
