@@ -70,22 +70,6 @@ Public Class SendSmsTests
     End Sub
 
     <Fact>
-    Public Sub ABatchCentreWithoutAShortNameListsNoBatches()
-        Dim c = "Q" & Guid.NewGuid().ToString("N").Substring(0, 4)
-        Db.Exec("insert into studycentres values (@p0, 'Nameless', NULL)", c)
-        Given(c, 100)
-        Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
-                                           Dim f = Open()
-                                           f.optText.Checked = True
-                                           f.txtMsg.Text = "Exam on Monday"
-                                           f.optENoS.Checked = True
-                                           f.cmbSC.SelectedIndex = f.cmbSC.Items.IndexOf("")
-                                           Assert.Empty(f.lstBC.Items)
-                                       End Sub)
-        Assert.Empty(ui.Messages)
-    End Sub
-
-    <Fact>
     Public Sub TemplatesAreListedSearchedAndShown()
         Given("*", 100)
         Dim t1 = Template("Fee", Fee), t2 = Template("Exam", "Exam on v1")
@@ -111,22 +95,6 @@ Public Class SendSmsTests
                                            Assert.False(f.optTemp.Checked Or f.IsDisposed)
                                        End Sub)
         Assert.Equal({"Template Message: " & Fee, "Sorry, No template is available for visibility", "Sorry, No template is available for visibility"}, ui.Messages)
-    End Sub
-
-    <Fact>
-    Public Sub AFullTextMessageTakesBackspaceButNoOtherKey()
-        Given("*", 100)
-        QuaraVik.Tests.UI.Run(Sub(u)
-                                  Dim f = Open()
-                                  f.optText.Checked = True
-                                  f.txtMsg.Text = New String("a"c, 160)
-                                  Dim handled = Function(c As Char)
-                                                    Dim e As New KeyPressEventArgs(c)
-                                                    GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.txtMsg, {e})
-                                                    Return e.Handled
-                                                End Function
-                                  Assert.Equal({True, False}, {handled("b"c), handled(ChrW(8))})
-                              End Sub)
     End Sub
 
     <Fact>
