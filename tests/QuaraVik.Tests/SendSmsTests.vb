@@ -89,8 +89,9 @@ Public Class SendSmsTests
                                            f.txtSearch.Text = "none" & user
                                            GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.txtSearch, {EventArgs.Empty})
                                            Assert.Empty(Items(f))
-                                           f.optText.Checked = True
+                                           f.Close()
                                            Db.Exec("update templatest set visibility = false")
+                                           f = Open()
                                            f.optTemp.Checked = True
                                            Assert.False(f.optTemp.Checked Or f.IsDisposed)
                                        End Sub)
