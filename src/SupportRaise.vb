@@ -276,7 +276,7 @@ Public Class SupportRaise
             msg.Body = Message
             client.Host = SMTPServer
             client.EnableSsl = True
-            client.Credentials = New System.Net.NetworkCredential("apikey", "<sendgrid-api-key>")
+            client.Credentials = New System.Net.NetworkCredential("apikey", My.Settings.SMTPApiKey)
             client.Port = 587
             client.Send(msg)
         Catch ex As Exception
@@ -350,7 +350,7 @@ Err_Renamed:
         Dim ftpStream As Stream = Nothing
         FTPServer = My.Settings.SupportFtpServer & "/SupportFiles/Support/" & TicketNo
         Dim FTPRequest As Object = CType(FtpWebRequest.Create(FTPServer), FtpWebRequest)
-        FTPRequest.Credentials = New NetworkCredential("<ftp-user>", "<ftp-password>")
+        FTPRequest.Credentials = New NetworkCredential(My.Settings.SupportFtpUser, My.Settings.SupportFtpPassword)
         FTPRequest.Method = WebRequestMethods.Ftp.ListDirectory
         Try
             Dim ftpResponse As FtpWebResponse
@@ -358,7 +358,7 @@ Err_Renamed:
             ftpRequest2 = DirectCast(FtpWebRequest.Create(New Uri(My.Settings.SupportFtpServer & "/SupportFiles/Support/" & TicketNo)), FtpWebRequest)
             ftpRequest2.Method = WebRequestMethods.Ftp.MakeDirectory
             ftpRequest2.UseBinary = True
-            ftpRequest2.Credentials = New NetworkCredential("<ftp-user>", "<ftp-password>")
+            ftpRequest2.Credentials = New NetworkCredential(My.Settings.SupportFtpUser, My.Settings.SupportFtpPassword)
             ftpResponse = DirectCast(ftpRequest2.GetResponse(), FtpWebResponse)
             'Resource cleanup
             ftpStream = ftpResponse.GetResponseStream
@@ -376,7 +376,7 @@ Err_Renamed:
         Dim newFTPRequest2 As Object
         strNewFile = My.Settings.SupportFtpServer & "/SupportFiles/Support/" & TicketNo
         newFTPRequest2 = CType(FtpWebRequest.Create(strNewFile), FtpWebRequest)
-        newFTPRequest2.Credentials = New NetworkCredential("<ftp-user>", "<ftp-password>")
+        newFTPRequest2.Credentials = New NetworkCredential(My.Settings.SupportFtpUser, My.Settings.SupportFtpPassword)
         newFTPRequest2.Method = WebRequestMethods.Ftp.ListDirectory
         Try
             Using ftpResponse As FtpWebResponse = newFTPRequest2.GetResponse()
@@ -392,7 +392,7 @@ Err_Renamed:
                     newFtpRequest = DirectCast(FtpWebRequest.Create(New Uri(My.Settings.SupportFtpServer & "/SupportFiles/Support/" & TicketNo)), FtpWebRequest)
                     newFtpRequest.Method = WebRequestMethods.Ftp.MakeDirectory
                     newFtpRequest.UseBinary = True
-                    newFtpRequest.Credentials = New NetworkCredential("<ftp-user>", "<ftp-password>")
+                    newFtpRequest.Credentials = New NetworkCredential(My.Settings.SupportFtpUser, My.Settings.SupportFtpPassword)
                     dirResponse = DirectCast(newFtpRequest.GetResponse(), FtpWebResponse)
                     'Resource cleanup
                     ftpStream1 = dirResponse.GetResponseStream
@@ -412,7 +412,7 @@ Err_Renamed:
 
         DestPath = My.Settings.SupportFtpServer & "/SupportFiles/Support/" & TicketNo & "/" & foundfile
         reqFTP = FtpWebRequest.Create(DestPath)
-        reqFTP.Credentials = New NetworkCredential("<ftp-user>", "<ftp-password>")
+        reqFTP.Credentials = New NetworkCredential(My.Settings.SupportFtpUser, My.Settings.SupportFtpPassword)
         reqFTP.Method = WebRequestMethods.Ftp.UploadFile
         ProductImage = File.ReadAllBytes(txtFile.Text)
         requesstream = reqFTP.GetRequestStream

@@ -222,7 +222,7 @@ Public Class SupportReply
 
             smtp.Host = SMTPServer
             smtp.EnableSsl = True
-            smtp.Credentials = New System.Net.NetworkCredential("apikey", "<smtp-api-key>")
+            smtp.Credentials = New System.Net.NetworkCredential("apikey", My.Settings.SupportReplyApiKey)
             smtp.Port = 587
             smtp.Send(msg)
             MsgBox("Reply has been sent.", MsgBoxStyle.OkOnly)

@@ -6,7 +6,7 @@ Partial Public Class SupportReport
         Report1.Refresh()
         ' Only the first connection gets these settings; the viewer is given the report
         ' afterwards.
-        Report1.DataSourceConnections(0).SetConnection("dbserver.example", "erp_database", "sqladmin", "YOUR_DB_PASSWORD")
+        Report1.DataSourceConnections(0).SetConnection("dbserver.example", "erp_database", My.Settings.ReportDbUser, My.Settings.ReportDbPassword)
         CRViewer1.ReportSource = Report1
         CRViewer1.RefreshReport()
         CRViewer1.Visible = True

@@ -582,8 +582,8 @@ Public Class Login
 
             Dim loginID As String
             Dim password As String
-            loginID = "<sms-login-id>"
-            password = "<sms-password>"
+            loginID = My.Settings.SMSLoginID
+            password = My.Settings.SMSPassword
 
 
             'build SendSMS query string
@@ -695,7 +695,7 @@ Public Class Login
             SMTPClient_Transactional.Host = SMTPServer
             'These 2 values change for client authentication and password
 
-            SMTPClient_Transactional.Credentials = New System.Net.NetworkCredential("apikey", "<sendgrid-api-key>")
+            SMTPClient_Transactional.Credentials = New System.Net.NetworkCredential("apikey", My.Settings.SMTPApiKey)
             SMTPClient_Transactional.Port = 587
             SMTPClient_Transactional.Send(mailMessage)
             SaveEMailLog_Into_OTP_Log(cmobile, "NA", otpread, Msg, "Sovereign-Offline", OTPMethod, "Success")

@@ -203,6 +203,78 @@ Namespace My
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("<sendgrid-api-key>")>
+        Public ReadOnly Property SMTPApiKey() As String
+            Get
+                Return CType(Me("SMTPApiKey"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("<smtp-api-key>")>
+        Public ReadOnly Property SupportReplyApiKey() As String
+            Get
+                Return CType(Me("SupportReplyApiKey"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("<sms-login-id>")>
+        Public ReadOnly Property SMSLoginID() As String
+            Get
+                Return CType(Me("SMSLoginID"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("<sms-password>")>
+        Public ReadOnly Property SMSPassword() As String
+            Get
+                Return CType(Me("SMSPassword"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("<ftp-user>")>
+        Public ReadOnly Property SupportFtpUser() As String
+            Get
+                Return CType(Me("SupportFtpUser"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("<ftp-password>")>
+        Public ReadOnly Property SupportFtpPassword() As String
+            Get
+                Return CType(Me("SupportFtpPassword"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("sqladmin")>
+        Public ReadOnly Property ReportDbUser() As String
+            Get
+                Return CType(Me("ReportDbUser"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("YOUR_DB_PASSWORD")>
+        Public ReadOnly Property ReportDbPassword() As String
+            Get
+                Return CType(Me("ReportDbPassword"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
          Global.System.Configuration.DefaultSettingValueAttribute("placeholder-pass")>
         Public ReadOnly Property ResultPassPhrase() As String
             Get

@@ -14,7 +14,7 @@ Imports System.Text
 Imports System.Threading
 
 Module SmtpRelay
-    ' The login the program's code sends: user "apikey" with the key of login.vb and SupportRaise.vb.
+    ' The login the program's code sends: user "apikey" with the key of its SMTPApiKey setting.
     Const ApiKey As String = "<sendgrid-api-key>"
     ' ISO-8859-1 keeps every byte of the message as it came.
     ReadOnly Latin1 As Encoding = Encoding.Latin1
