@@ -58,7 +58,7 @@ Module m1
             mailDefinition.Body = Message
 
             smtpClient.Host = SMTPServer
-            smtpClient.Credentials = New NetworkCredential("apikey", "<SMTP_API_KEY>")
+            smtpClient.Credentials = New NetworkCredential("apikey", Password)
             smtpClient.Port = 587
 
             smtpClient.Send(mailDefinition)
