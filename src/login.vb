@@ -693,6 +693,7 @@ Public Class Login
             mailMessage.Subject = Subject
             mailMessage.Body = Message
             SMTPClient_Transactional.Host = SMTPServer
+            SMTPClient_Transactional.EnableSsl = True
             'These 2 values change for client authentication and password
 
             SMTPClient_Transactional.Credentials = New System.Net.NetworkCredential("apikey", My.Settings.SMTPApiKey)

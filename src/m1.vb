@@ -58,6 +58,7 @@ Module m1
             mailDefinition.Body = Message
 
             smtpClient.Host = SMTPServer
+            smtpClient.EnableSsl = True
             smtpClient.Credentials = New NetworkCredential("apikey", Password)
             smtpClient.Port = 587
 

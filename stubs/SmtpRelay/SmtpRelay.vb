@@ -1,8 +1,9 @@
 ' Stand-in for the mail relay the program names (SMTP.sendgrid.net in login.vb and SupportRaise.vb;
 ' the host is a setting pointing at this machine). It speaks the SMTP that Mono's
 ' System.Net.Mail.SmtpClient sends: EHLO/HELO, STARTTLS (certificate for "localhost"), AUTH LOGIN
-' and PLAIN with the code's "apikey" login, MAIL, RCPT, DATA, RSET, NOOP, QUIT. Every message it
-' accepts is written as one file (envelope lines, then the raw message) into the outbox folder.
+' and PLAIN with the code's "apikey" login (offered only once STARTTLS is done, so a login never
+' travels in clear), MAIL, RCPT, DATA, RSET, NOOP, QUIT. Every message it accepts is written as one
+' file (envelope lines, then the raw message) into the outbox folder.
 '
 ' Start: dotnet SmtpRelay.dll --outbox DIR --cert localhost.crt --key localhost.key [--ports 587,25]
 Imports System.IO
@@ -82,8 +83,7 @@ Module SmtpRelay
                         Case "EHLO"
                             from = Nothing : rcpts.Clear()
                             send("250-localhost")
-                            If Not tls Then send("250-STARTTLS")
-                            send("250 AUTH LOGIN PLAIN")
+                            send(If(tls, "250 AUTH LOGIN PLAIN", "250 STARTTLS"))
                         Case "HELO"
                             from = Nothing : rcpts.Clear()
                             send("250 localhost")
