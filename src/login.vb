@@ -89,6 +89,7 @@ Public Class Login
             If dsMaster.Tables(0).Rows.Count > 0 Then
                 If PasswordTextBox.Text <> dsMaster.Tables(0).Rows(0)("password").ToString Then
                     MsgBox("Invalid Password")
+                    OK.Enabled = True
                     Exit Sub
                 Else
                     cmobile = dsMaster.Tables(0).Rows(0)("candidatemobile").ToString
@@ -120,6 +121,7 @@ Public Class Login
             End If
         Else
             MsgBox("You are not authorised.")
+            OK.Enabled = True
             Exit Sub
         End If
 

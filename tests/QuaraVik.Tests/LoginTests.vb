@@ -57,8 +57,13 @@ Public Class LoginTests
         Dim inactive = NewUser(active:=False)
         Dim empty = QuaraVik.Tests.UI.Run(Sub(u) SignIn("", ""))
         Assert.Equal({"Please enter user name and password.", "You are not authorised."}, empty.Messages)
-        Dim wrong = QuaraVik.Tests.UI.Run(Sub(u) SignIn(user, "nope"))
-        Assert.Equal({"Username does not exits or Invalid Password.", "You are not authorised."}, wrong.Messages)
+        ' After each refusal OK takes a new try: the wrong password, the wrong case of it, the right one.
+        Dim wrong = QuaraVik.Tests.UI.Run(Sub(u)
+                                              SignIn(user, "nope")
+                                              SignIn(user, "PW")
+                                              SignIn(user)
+                                          End Sub)
+        Assert.Equal({"Username does not exits or Invalid Password.", "You are not authorised.", "Invalid Password", "Your are not authorised."}, wrong.Messages)
         Dim unknown = QuaraVik.Tests.UI.Run(Sub(u) SignIn("nobody" & user))
         Assert.Equal("Username does not exits or Invalid Password.", unknown.Messages(0))
         Dim off = QuaraVik.Tests.UI.Run(Sub(u) SignIn(inactive))
@@ -171,6 +176,7 @@ Public Class LoginTests
         Assert.NotEmpty(MACHINEID)
         Assert.Equal(0, Db.Rows("select * from loginlog where userid = @p0", user).Rows.Count)
     End Sub
+
 End Class
 
 Public Class LoginCancelTests
