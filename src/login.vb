@@ -41,7 +41,7 @@ Public Class Login
     Private Function ftext()
         Dim regk As Microsoft.Win32.RegistryKey
         regk = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Sovereign")
-        Dim centre As Object = regk.GetValue("Centre")
+        Dim centre As Object = regk?.GetValue("Centre")
         If Err.Number <> 0 Then centre = "" : Err.Number = 0
         If centre <> "" Then
             DEFAULTRCCODE = centre

@@ -177,6 +177,27 @@ Public Class LoginTests
         Assert.Equal(0, Db.Rows("select * from loginlog where userid = @p0", user).Rows.Count)
     End Sub
 
+    <Fact>
+    Public Sub VerifyOtpWithoutTheCentreKeySaysTheModuleIsNotInstalled()
+        Dim user = NewUser()
+        ' The key goes through the registry (which forgets it), and its file is put back as it was.
+        Dim values = IO.Path.Combine(Environment.GetEnvironmentVariable("MONO_REGISTRY_PATH"), "LocalMachine/software/sovereign/values.xml")
+        Dim saved = IO.File.ReadAllBytes(values)
+        Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree("Software\Sovereign")
+        Try
+            Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
+                                               Dim login = SignIn(user)
+                                               login.RadioButton1.Checked = True
+                                               login.Button1.PerformClick()
+                                               login.totp.Text = PendingOtp(user)
+                                               login.Button3.PerformClick()
+                                           End Sub)
+            Assert.Equal("Error in Login. Sovereign Admissions Module is not installed in this machine.", ui.Messages.Last())
+        Finally
+            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(values))
+            IO.File.WriteAllBytes(values, saved)
+        End Try
+    End Sub
 End Class
 
 Public Class LoginCancelTests
