@@ -92,6 +92,8 @@ Public Class Login
                     OK.Enabled = True
                     Exit Sub
                 Else
+                    ' The name that passed stays in the box, which the code check and the screens after it read.
+                    UsernameTextBox.ReadOnly = True
                     cmobile = dsMaster.Tables(0).Rows(0)("candidatemobile").ToString
                     uname1 = dsMaster.Tables(0).Rows(0)("username").ToString & "-" & dsMaster.Tables(0).Rows(0)("sname").ToString
                     cmail = dsMaster.Tables(0).Rows(0)("candidatemailid").ToString
