@@ -219,22 +219,23 @@ Public Class SupportRaise
                         Centre = "Not Available"
                     End If
 
-                    ' Every value from the user or the database is HTML-encoded because the body
-                    ' is sent as HTML. The ticket number and the formatted date contain no markup
-                    ' characters.
-                    msg = "<font face='Verdana'>Dear <b>Mr/Ms/Mrs. " & WebUtility.HtmlEncode(SenderName) & "(" & WebUtility.HtmlEncode(RaisedBy) & ")-" & WebUtility.HtmlEncode(Centre) & vbNewLine & "</b> <BR><BR> The Following issue has been registered in the Sovereign Support Registry. " & _
-                                                         "<br><br> Ticket Number:&nbsp; <B>" & TicketNo & "</B><BR>" & "Mobile No:&nbsp;" & WebUtility.HtmlEncode(MobNo) & "<BR>" & _
-                                                         "Reported On:&nbsp;" & Format(SendDat, "dd-MMM-yyyy HH:mm:ss") & "<br>Reported By:&nbsp;" & WebUtility.HtmlEncode(SenderName) & _
-                                                         "<br>Module     :&nbsp;" & WebUtility.HtmlEncode(cmbModule.Text) & "<br>Problem Type:&nbsp;" & WebUtility.HtmlEncode(cmbType.Text) & "<br>Problem Effect:&nbsp;" & WebUtility.HtmlEncode(cmbEffect.Text) & _
-                                                          "<br>Priority:&nbsp;" & WebUtility.HtmlEncode(cmbPriority.Text) & _
-                                                         "<br>Link:&nbsp;" & WebUtility.HtmlEncode(txtLink.Text) & _
-                                                         "<br><br>Descriptions: <br> <U>" & WebUtility.HtmlEncode(txtDesc.Text) & "</U><br><br><BR>" & "-Sovereign Admin.</font>"
                     ' MailMessage accepts a comma-separated recipient list, so the raiser and the
                     ' admin get one message.
                     RaiserMailIDs = ToMailID & ",support.admin@helpdesk.example"
                 Else
+                    SenderName = LogByName
                     RaiserMailIDs = "support.admin@helpdesk.example"
                 End If
+                ' Every value from the user or the database is HTML-encoded because the body
+                ' is sent as HTML. The ticket number and the formatted date contain no markup
+                ' characters.
+                msg = "<font face='Verdana'>Dear <b>Mr/Ms/Mrs. " & WebUtility.HtmlEncode(SenderName) & "(" & WebUtility.HtmlEncode(RaisedBy) & ")-" & WebUtility.HtmlEncode(Centre) & vbNewLine & "</b> <BR><BR> The Following issue has been registered in the Sovereign Support Registry. " & _
+                                                     "<br><br> Ticket Number:&nbsp; <B>" & TicketNo & "</B><BR>" & "Mobile No:&nbsp;" & WebUtility.HtmlEncode(MobNo) & "<BR>" & _
+                                                     "Reported On:&nbsp;" & Format(SendDat, "dd-MMM-yyyy HH:mm:ss") & "<br>Reported By:&nbsp;" & WebUtility.HtmlEncode(SenderName) & _
+                                                     "<br>Module     :&nbsp;" & WebUtility.HtmlEncode(cmbModule.Text) & "<br>Problem Type:&nbsp;" & WebUtility.HtmlEncode(cmbType.Text) & "<br>Problem Effect:&nbsp;" & WebUtility.HtmlEncode(cmbEffect.Text) & _
+                                                      "<br>Priority:&nbsp;" & WebUtility.HtmlEncode(cmbPriority.Text) & _
+                                                     "<br>Link:&nbsp;" & WebUtility.HtmlEncode(txtLink.Text) & _
+                                                     "<br><br>Descriptions: <br> <U>" & WebUtility.HtmlEncode(txtDesc.Text) & "</U><br><br><BR>" & "-Sovereign Admin.</font>"
                 ' The image upload runs only after the ticket number is known, because the FTP
                 ' folder is named after it. UploadImage sets DestPath, which is then stored on the
                 ' ticket.

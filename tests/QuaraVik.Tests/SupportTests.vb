@@ -86,6 +86,22 @@ Public Class SupportTests
     End Sub
 
     <Fact>
+    Public Sub RaiseWithoutAMailAddressMailsTheTicketToTheAdmin()
+        Dim user = NewEmployee()
+        Db.Exec("update passpass set candidatemailid = '' where username = @p0", user)
+        QuaraVik.Tests.UI.Run(Sub(u)
+                                  SignedIn(user)
+                                  Forms.SupportRaise.Show()
+                                  FillRequest(Forms.SupportRaise, "Fee receipt does not print")
+                                  Forms.SupportRaise.cmdSubmit.PerformClick()
+                              End Sub)
+        Dim ticket = Db.Scalar("select max(TicketNo) from SupportT where FromLogid = @p0", user)
+        Dim mail = OutboxWith("Kiran Das(" & user & ")-C001")
+        Assert.Single(mail)
+        Assert.Contains("Ticket Number:&nbsp; <B>" & ticket & "</B>", mail(0))
+    End Sub
+
+    <Fact>
     Public Sub SubmitNamesEachEmptyRequiredField()
         Dim user = NewEmployee()
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
