@@ -43,16 +43,25 @@ Public Class updater
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         If ERPHOME.softname = "Admissions" Then
-            Process.Start(Application.StartupPath & "\" & "NAVSovereign.exe", uname & " " & pass)
+            Process.Start(Application.StartupPath & "\" & "NAVSovereign.exe", Argument(uname) & " " & Argument(pass))
         ElseIf ERPHOME.softname = "Academics" Then
-            Process.Start(Application.StartupPath & "\" & "times.exe", uname & " " & pass)
+            Process.Start(Application.StartupPath & "\" & "times.exe", Argument(uname) & " " & Argument(pass))
         ElseIf ERPHOME.softname = "Examinations" Then
-            Process.Start(Application.StartupPath & "\" & "Examination.exe", uname & " " & pass)
+            Process.Start(Application.StartupPath & "\" & "Examination.exe", Argument(uname) & " " & Argument(pass))
         ElseIf ERPHOME.softname = "Feedback" Then
-            Process.Start(Application.StartupPath & "\" & "feedback.exe", uname & " " & pass)
+            Process.Start(Application.StartupPath & "\" & "feedback.exe", Argument(uname) & " " & Argument(pass))
         End If
         Me.Close()
     End Sub
+
+    ''' <summary>
+    ''' One argument of a command line, quoted, with each quote and the backslashes before a quote or
+    ''' the end escaped, so that a space or a quote in it keeps it one argument.
+    ''' </summary>
+    Private Function Argument(ByVal value As String) As String
+        value = System.Text.RegularExpressions.Regex.Replace(value, "(\\*)""", "$1$1\""")
+        Return """" & System.Text.RegularExpressions.Regex.Replace(value, "(\\+)$", "$1$1") & """"
+    End Function
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 

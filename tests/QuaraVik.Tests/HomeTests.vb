@@ -121,10 +121,12 @@ Public Class HomeTests
         For Each m In {"Admissions NAVSovereign.exe", "Academics times.exe", "Examinations Examination.exe", "Feedback feedback.exe"}
             Dim t = m.Split(" "c)
             Dim output = ""
-            Assert.Equal(3, Child.Run(output, Nothing, "updater", "lateuser", t(0), "later"))
+            Assert.Equal(3, Child.Run(output, Nothing, "updater", "lateuser", t(0), "later", """p w"""))
             Assert.Contains("updater=False", output)
-            Dim started = Child.Started(t(1) & " lateuser pw")
+            Dim started = Child.Started(t(1) & " lateuser p w")
             Assert.Single(started)
+            ' The password with its space reaches the module program as one argument.
+            Assert.EndsWith(ChrW(0) & "lateuser" & ChrW(0) & "p w" & ChrW(0), IO.File.ReadAllText("/proc/" & started.Keys.First() & "/cmdline"))
             Diagnostics.Process.GetProcessById(started.Keys.First()).Kill()
         Next
     End Sub

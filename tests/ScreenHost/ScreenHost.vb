@@ -24,8 +24,9 @@ Module ScreenHost
                 forms.ERPHOME.Show()
                 Application.DoEvents()
                 If args.Length > 3 Then Click(forms.ERPHOME.Controls.Find(args(3), True)(0))
-            Case "updater" ' user softname later|link
+            Case "updater" ' user softname later|link [password]
                 SignedIn(args(1), "")
+                If args.Length > 4 Then pass = args(4)
                 ERPHOME.softname = args(2)
                 forms.updater.Show()
                 Application.DoEvents()
