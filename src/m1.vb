@@ -269,7 +269,7 @@ Module m1
             daMaster50.Fill(dsMaster50, tn)
             DisconnectMasterDatabase50()
         Catch ex As Exception
-
+            MsgBox(ex.Message & "LF50.0")
         End Try
     End Sub
     Public Sub tempsql51(ByVal sqlst, ByVal tn)
@@ -283,7 +283,7 @@ Module m1
             daMaster51.Fill(dsMaster51, tn)
             DisconnectMasterDatabase51()
         Catch ex As Exception
-
+            MsgBox(ex.Message & "LF51.0")
         End Try
     End Sub
     Public Sub tempsql1(ByVal sqlst, ByVal tn)
@@ -296,7 +296,7 @@ Module m1
             daMaster2.Fill(dsMaster2, tn)
             DisconnectMaster1Database()
         Catch ex As Exception
-
+            MsgBox(ex.Message & "LF1.0")
         End Try
     End Sub
     Public Sub tempsql(ByVal sqlst, ByVal tn)
