@@ -335,12 +335,14 @@ Public Class ProgramAvailability
 
     ''' <summary>
     ''' Leaving the combo with a centre chosen unlocks the class step. Ticking selclass then loads
-    ''' the classes through selclass_CheckedChanged.
+    ''' the classes through selclass_CheckedChanged. Programmes already listed are loaded again,
+    ''' so their ticks are those of the centre now chosen.
     ''' </summary>
     Private Sub checkstudy_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles checkstudy.LostFocus
         If checkstudy.Text <> "" Then
             P2.Enabled = True
             selclass.Checked = True
+            If selprog.Checked = True Then loadprogram()
         End If
     End Sub
 
@@ -350,9 +352,12 @@ Public Class ProgramAvailability
 
     ''' <summary>
     ''' This unlocks the programme step even when no class is ticked; loadprogram then does nothing.
+    ''' Once selprog is ticked, ticking it again raises no event, so the programmes are loaded here
+    ''' for the classes now ticked.
     ''' </summary>
     Private Sub checkclass_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles checkclass.LostFocus
         P3.Enabled = True
+        If selprog.Checked = True Then loadprogram()
         selprog.Checked = True
     End Sub
 
