@@ -221,7 +221,7 @@ Public Class ProgramAvailability
             Dim Tmp1 = "('" & Replace(checkstudy.Text, "'", "''") & "')"
             Dim programs As String = searchtable(ERPHOME.CN2, " availableprogramsv ", " [program name] ", " where [studycentre name] in " & Tmp1 & " and eligibility in " & tmp)
             For i = 0 To checkprog.Items.Count - 1
-                If InStr(programs, checkprog.Items(i).ToString) > 0 Then
+                If InStr("," & programs & ",", "," & checkprog.Items(i).ToString & ",") > 0 Then
                     checkprog.SetItemChecked(i, True)
                 End If
             Next i

@@ -92,7 +92,7 @@ Public Class ControlPanelTests
     Public Sub ProgramsAvailableReplacesTheCentresPrograms()
         Db.Exec({"delete from programs_available", "delete from studycentres", "delete from programs",
                  "insert into studycentres values ('C1', 'North Centre', 'N'), ('C2', 'South Centre', 'S')",
-                 "insert into programs values ('P1', 'Maths', 'XII'), ('P2', 'Physics', 'XII'), ('P3', 'Arts', 'X')",
+                 "insert into programs values ('P1', 'Maths', 'XII'), ('P2', 'Physics', 'XII'), ('P3', 'Arts', 'X'), ('P4', 'Math', 'X')",
                  "insert into programs_available values ('C1', 'P1'), ('C2', 'P1')"})
         Dim names = Function(items As IEnumerable) items.Cast(Of Object).Select(Function(i) i.ToString()).ToArray()
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
@@ -109,10 +109,10 @@ Public Class ControlPanelTests
                                            Assert.Equal({"Maths", "Physics"}, names(pa.checkprog.Items))
                                            pa.checkclass.SetItemChecked(0, True)
                                            LeaveFocus(pa.checkclass)
-                                           Assert.Equal({"Arts", "Maths", "Physics"}, names(pa.checkprog.Items))
+                                           Assert.Equal({"Arts", "Math", "Maths", "Physics"}, names(pa.checkprog.Items))
                                            Assert.Equal({"Maths"}, names(pa.checkprog.CheckedItems))
-                                           pa.checkprog.SetItemChecked(1, False)
-                                           pa.checkprog.SetItemChecked(2, True)
+                                           pa.checkprog.SetItemChecked(2, False)
+                                           pa.checkprog.SetItemChecked(3, True)
                                            pa.Button2.PerformClick()
                                            pa.checkstudy.SelectedIndex = 1
                                            LeaveFocus(pa.checkstudy)
