@@ -176,9 +176,9 @@ Public Class Usermgmt
             Dim param2 As New SqlParameter("@condition", SqlDbType.VarChar)
             cmd.Parameters.Add(param2)
             ' The condition is a SQL fragment handed to the stored procedure. Single quotes are
-            ' doubled so the typed code stays inside its literal. Wrapping it in % means
-            ' "contains", so "12" matches both "A123" and "1200".
-            param2.Value = " empcode like '%" & Replace(Trim(empcodeT.Text), "'", "''") & "%'"
+            ' doubled so the typed code stays inside its literal. Only the code itself matches, so
+            ' "12" finds neither "A123" nor "1200".
+            param2.Value = " empcode = '" & Replace(Trim(empcodeT.Text), "'", "''") & "'"
             Dim pcount As Object
             cmd.Connection = conn
             conn.Open()
@@ -193,11 +193,11 @@ Public Class Usermgmt
 
                 Dim oledbconnstring As OleDbConnection = New OleDbConnection(oledbconnstr)
                 Dim cds As New DataSet
-                Dim oledbda As OleDbDataAdapter = New OleDbDataAdapter("Select * from passpassv where empcode like ?", oledbconnstr)
-                ' This uses the same %...% pattern as the count above, so both queries match the
+                Dim oledbda As OleDbDataAdapter = New OleDbDataAdapter("Select * from passpassv where empcode = ?", oledbconnstr)
+                ' This matches the code exactly, as the count above does, so both queries match the
                 ' same rows. The value goes in as a positional ? parameter, so its quotes are left
                 ' as typed.
-                oledbda.SelectCommand.Parameters.AddWithValue("?", "%" & Trim(empcodeT.Text) & "%")
+                oledbda.SelectCommand.Parameters.AddWithValue("?", Trim(empcodeT.Text))
                 Dim cb As OleDbCommandBuilder = New OleDbCommandBuilder(oledbda)
                 cds.Clear()
                 cds.Reset()

@@ -36,6 +36,7 @@ Public Class ControlPanelTests
     <Fact>
     Public Sub UserManagementLooksUpPreviewsZoomsAndPrints()
         Dim code = "E" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Db.Exec("insert into passpass (username, password, empcode, empname, dobr, doba) values (@p0, 'pw', @p1, 'Ravi Iyer', '1980-01-01', '1980-01-01')", code & "r", code & "1")
         Db.Exec("insert into passpass (username, password, sname, candidatemobile, candidatemailid, centres, admissions, timetable, actype, empcode, empname, centre, department, designation, dobr, doba) " &
                 "values (@p0, 'pw', 'Meera', '9000000001', 'meera@mail.example', 'C001', true, true, 'L2', @p1, 'Meera Nair', 'C001', 'Accounts', 'Clerk', '1990-01-15', '1990-01-20')", code & "u", code)
         Dim pdfs = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
