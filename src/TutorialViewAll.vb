@@ -82,6 +82,8 @@ Public Class TutorialViewAll
             Panel2.Visible = True
 
             ProgressBar1.Visible = True
+            ' A search or a change of search mode disposes the viewer, so a new one is made here.
+            If AxAcroPDF1.IsDisposed Then AxAcroPDF1 = New AxAcroPDFLib.AxAcroPDF()
             AxAcroPDF1.Visible = True
             AxAcroPDF1.Name = "PDF_File"
             AxAcroPDF1.Location = New System.Drawing.Point(3, 3)

@@ -122,14 +122,13 @@ Public Class TutorialTests
                                            f.cmbModule.Text = modul
                                            f.cmdSearch.PerformClick()
                                            ClickLink(f, "Download_PDF-" & tids(0) & "-")
+                                           Assert.Equal("PDF viewer stand-in: C:\PDF\guide.pdf", f.AxAcroPDF1.Text)
+                                           Assert.Same(f.Panel2, f.AxAcroPDF1.Parent)
                                            ClickLink(f, "Download_Video-" & tids(0) & "-")
                                            ClickLink(f, "Download_Video-" & tids(1) & "-")
                                        End Sub)
-        ' The viewer's C:\PDF\ folder does not exist here, so the code asks for a folder instead.
-        Assert.StartsWith("Exception:", ui.Messages(0))
-        Assert.Equal({"Please select any local driver to download the PDF File after clicking OK button.", "Download is completed.",
-                      "Download is completed.", "The Video File is not available to be downloaded."}, ui.Messages.Skip(1))
-        Assert.Equal(File.ReadAllBytes(pdf), File.ReadAllBytes(Path.Combine(target, "guide.pdf")))
+        Assert.Equal({"Download is completed.", "The Video File is not available to be downloaded."}, ui.Messages)
+        Assert.Equal(File.ReadAllBytes(pdf), File.ReadAllBytes("C:\PDF\guide.pdf"))
         Assert.Equal(File.ReadAllBytes(video), File.ReadAllBytes(Path.Combine(target, "walkthrough.mp4")))
     End Sub
 End Class
