@@ -239,9 +239,9 @@ Public Class TutorialViewAll
             Exit Sub
         End If
         ' This reads the text after the last "-". "NA" is what the search writes when the row has
-        ' no video link.
+        ' no video link. The TID sits between the first two "-", as the link itself may hold more.
         If Mid(LnkTemp.Text, LnkTemp.Text.LastIndexOf("-") + 2) <> "NA" Then
-            TmpTID = Mid(LnkTemp.Text, LnkTemp.Text.IndexOf("-") + 2, LnkTemp.Text.LastIndexOf("-") - LnkTemp.Text.IndexOf("-") - 1)
+            TmpTID = Mid(LnkTemp.Text, LnkTemp.Text.IndexOf("-") + 2, LnkTemp.Text.IndexOf("-", LnkTemp.Text.IndexOf("-") + 1) - LnkTemp.Text.IndexOf("-") - 1)
             VideoPath = LnkTemp.Text
             strFileName = Mid(VideoPath, VideoPath.LastIndexOf("/") + 2, Len(VideoPath))
             VideoPath = Mid(VideoPath, VideoPath.IndexOf("ftp") + 1)

@@ -10,7 +10,7 @@ Public Class TutorialTests
         Db.Exec("insert into ModuleT values (@p0)", name)
         Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "qv" & name)).FullName
         pdf = Path.Combine(folder, "guide.pdf")
-        video = Path.Combine(folder, "walkthrough.mp4")
+        video = Path.Combine(folder, "walk-through.mp4")
         File.WriteAllBytes(pdf, Text.Encoding.ASCII.GetBytes("%PDF-1.4 guide " & name))
         File.WriteAllBytes(video, Enumerable.Range(0, 300000).Select(Function(i) CByte(i Mod 251)).ToArray())
         Return name
@@ -45,10 +45,10 @@ Public Class TutorialTests
         Dim tid = rows.Rows(0)("TID").ToString()
         Assert.Equal({"Fee Collection", "RECEIPT CASH", "tutor1"}, {rows.Rows(0)("Topic"), rows.Rows(0)("Keywords"), rows.Rows(0)("PublishedBy")})
         Assert.Equal("ftp://127.0.0.1/Tutorial/PDF/" & tid & "/guide.pdf", rows.Rows(0)("PdfLink"))
-        Assert.Equal("ftp://127.0.0.1/Tutorial/Video/" & tid & "/walkthrough.mp4", rows.Rows(0)("VideoLink"))
+        Assert.Equal("ftp://127.0.0.1/Tutorial/Video/" & tid & "/walk-through.mp4", rows.Rows(0)("VideoLink"))
         Assert.True(IsDBNull(rows.Rows(1)("VideoLink")))
         Assert.Equal(File.ReadAllBytes(pdf), File.ReadAllBytes(QuaraVik.Tests.UI.RunPath("ftp", "Tutorial", "PDF", tid, "guide.pdf")))
-        Assert.Equal(File.ReadAllBytes(video), File.ReadAllBytes(QuaraVik.Tests.UI.RunPath("ftp", "Tutorial", "Video", tid, "walkthrough.mp4")))
+        Assert.Equal(File.ReadAllBytes(video), File.ReadAllBytes(QuaraVik.Tests.UI.RunPath("ftp", "Tutorial", "Video", tid, "walk-through.mp4")))
     End Sub
 
     <Fact>
@@ -129,6 +129,6 @@ Public Class TutorialTests
                                        End Sub)
         Assert.Equal({"Download is completed.", "The Video File is not available to be downloaded."}, ui.Messages)
         Assert.Equal(File.ReadAllBytes(pdf), File.ReadAllBytes("C:\PDF\guide.pdf"))
-        Assert.Equal(File.ReadAllBytes(video), File.ReadAllBytes(Path.Combine(target, "walkthrough.mp4")))
+        Assert.Equal(File.ReadAllBytes(video), File.ReadAllBytes(Path.Combine(target, "walk-through.mp4")))
     End Sub
 End Class
