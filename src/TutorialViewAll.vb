@@ -292,9 +292,7 @@ Public Class TutorialViewAll
                     ftpStream.Close()
                     ftpStream.Dispose()
                 End If
-                ' Unlike the PDF handler, this rethrows, so a failed video download propagates out
-                ' of the LinkClicked handler instead of showing a message.
-                Throw New Exception("Exception Occured in main method: " & ex.Message.ToString())
+                MsgBox("Exception Occured in main method: " & ex.Message.ToString())
             End Try
         Else
             MsgBox("The Video File is not available to be downloaded.")

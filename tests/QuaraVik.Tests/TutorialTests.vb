@@ -125,10 +125,13 @@ Public Class TutorialTests
                                            Assert.Equal("PDF viewer stand-in: C:\PDF\guide.pdf", f.AxAcroPDF1.Text)
                                            Assert.Same(f.Panel2, f.AxAcroPDF1.Parent)
                                            ClickLink(f, "Download_Video-" & tids(0) & "-")
+                                           Assert.Equal(File.ReadAllBytes(video), File.ReadAllBytes(Path.Combine(target, "walk-through.mp4")))
                                            ClickLink(f, "Download_Video-" & tids(1) & "-")
+                                           File.Delete(QuaraVik.Tests.UI.RunPath("ftp", "Tutorial", "Video", tids(0), "walk-through.mp4"))
+                                           ClickLink(f, "Download_Video-" & tids(0) & "-")
                                        End Sub)
-        Assert.Equal({"Download is completed.", "The Video File is not available to be downloaded."}, ui.Messages)
+        Assert.Equal({"Download is completed.", "The Video File is not available to be downloaded."}, ui.Messages.Take(2))
+        Assert.StartsWith("Exception Occured in main method: ", ui.Messages.Skip(2).Single())
         Assert.Equal(File.ReadAllBytes(pdf), File.ReadAllBytes("C:\PDF\guide.pdf"))
-        Assert.Equal(File.ReadAllBytes(video), File.ReadAllBytes(Path.Combine(target, "walk-through.mp4")))
     End Sub
 End Class
