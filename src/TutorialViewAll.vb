@@ -327,7 +327,7 @@ Public Class TutorialViewAll
     End Sub
 
     Private Sub cmdSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSearch.Click
-        If cmbModule.Text <> "" Or txtSearch.Text <> "" Then
+        If cmbModule.Text <> "" Or Trim(txtSearch.Text) <> "" Then
 
             Bold1 = New Font(Me.Font.FontFamily, 9, FontStyle.Regular, GraphicsUnit.Pixel)
             Bold2 = New Font(FontFamily.GenericSansSerif, 9, FontStyle.Regular, GraphicsUnit.Pixel)
@@ -355,9 +355,9 @@ Public Class TutorialViewAll
             Else
                 If txtSearch.Text <> "" Then
 
-                    ' This splits on single spaces, so two spaces in a row give an empty word. Its
-                    ' pattern "%%" matches every non-null Topic or Keywords value.
-                    Arr = Split(txtSearch.Text, " ")
+                    ' This splits on spaces and drops the empty words that doubled or trailing spaces
+                    ' give, as an empty word's pattern "%%" would match every row.
+                    Arr = txtSearch.Text.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
 
                     ' This builds @Key0..@KeyN placeholders. For two words it gives "(Topic LIKE
                     ' @Key0 OR Topic LIKE @Key1) OR (Keywords LIKE @Key0 OR Keywords LIKE @Key1)".

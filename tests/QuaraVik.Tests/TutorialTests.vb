@@ -80,6 +80,7 @@ Public Class TutorialTests
         Dim pdf As String = Nothing, video As String = Nothing
         Dim tids As String() = Nothing
         Dim modul = TwoTutorials(pdf, video, tids)
+        Db.Exec("insert into TutorialT (Module, Topic, Keywords, PublishedOn) values ('Other', 'Other', 'OTHER', now())")
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
                                            Forms.TutorialViewAll.Show()
                                            Dim f = Forms.TutorialViewAll
@@ -92,7 +93,7 @@ Public Class TutorialTests
                                            f.cmbModule.Text = "NOMODULE"
                                            f.cmdSearch.PerformClick()
                                            f.optKey.Checked = True
-                                           f.txtSearch.Text = LCase(modul)
+                                           f.txtSearch.Text = LCase(modul) & "  "
                                            f.cmdSearch.PerformClick()
                                            Assert.Equal({tids(1), tids(0)}, Results(f).Select(Function(t) t.Split(":"c)(0)).ToArray())
                                        End Sub)
