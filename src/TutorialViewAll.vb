@@ -333,9 +333,8 @@ Public Class TutorialViewAll
             Bold2 = New Font(FontFamily.GenericSansSerif, 9, FontStyle.Regular, GraphicsUnit.Pixel)
             Bold3 = New Font(FontFamily.GenericSerif, 9, FontStyle.Regular, GraphicsUnit.Pixel)
 
-            ' From here to the end of the method, any runtime error is skipped silently and
-            ' execution continues with the next statement.
-            On Error Resume Next
+            ' From here to the end of the method, a runtime error ends the search with its message.
+            On Error GoTo Search_Error
             If Not AxAcroPDF1.IsDisposed Then
                 AxAcroPDF1.Dispose()
             End If
@@ -503,6 +502,9 @@ Public Class TutorialViewAll
         Else
             MsgBox("Please  either select a module or enter keyword(s) to be searched.")
         End If
+        Exit Sub
+Search_Error:
+        MsgBox("Exception:" & Err.Description)
     End Sub
 
     ''' <summary>

@@ -96,8 +96,12 @@ Public Class TutorialTests
                                            f.txtSearch.Text = LCase(modul) & "  "
                                            f.cmdSearch.PerformClick()
                                            Assert.Equal({tids(1), tids(0)}, Results(f).Select(Function(t) t.Split(":"c)(0)).ToArray())
+                                           GetType(TutorialViewAll).GetField("Conn", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, "Data Source=127.0.0.1,1;Connect Timeout=5")
+                                           f.cmdSearch.PerformClick()
+                                           Assert.False(f.Panel1.Visible)
                                        End Sub)
-        Assert.Equal({"Please  either select a module or enter keyword(s) to be searched.", "No record is found for your module:NOMODULE"}, ui.Messages)
+        Assert.Equal({"Please  either select a module or enter keyword(s) to be searched.", "No record is found for your module:NOMODULE"}, ui.Messages.Take(2))
+        Assert.StartsWith("Exception:", ui.Messages.Skip(2).Single())
     End Sub
 
     ''' <summary>Clicks a result link as the user would.</summary>
