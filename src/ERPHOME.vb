@@ -328,7 +328,9 @@ Public Class ERPHOME
                                 updater.gpnoncritical.Visible = True
                                 updater.gpcritical.Visible = False
                             End If
-
+                        Else
+                            ' Without a non-critical version there is no such update to offer.
+                            checkupdate = checkupdate + 2
                         End If
                         If (dsMasterR.Tables("rel").Rows(0).Item("criticalver") = ADM_CritUpdt) Then
                             checkupdate = checkupdate + 4
@@ -352,7 +354,8 @@ Public Class ERPHOME
                                 updater.gpnoncritical.Visible = True
                                 updater.gpcritical.Visible = False
                             End If
-
+                        Else
+                            checkupdate = checkupdate + 2
                         End If
                         If (dsMasterR.Tables("rel").Rows(0).Item("criticalver") = EXM_CritUpdt) Then
                             checkupdate = checkupdate + 4
@@ -376,7 +379,8 @@ Public Class ERPHOME
                                 updater.gpnoncritical.Visible = True
                                 updater.gpcritical.Visible = False
                             End If
-
+                        Else
+                            checkupdate = checkupdate + 2
                         End If
                         If (dsMasterR.Tables("rel").Rows(0).Item("criticalver") = ACD_CritUpdt) Then
                             checkupdate = checkupdate + 4
@@ -400,7 +404,8 @@ Public Class ERPHOME
                                 updater.gpnoncritical.Visible = True
                                 updater.gpcritical.Visible = False
                             End If
-
+                        Else
+                            checkupdate = checkupdate + 2
                         End If
                         If (dsMasterR.Tables("rel").Rows(0).Item("criticalver") = FDB_CritUpdt) Then
                             checkupdate = checkupdate + 4

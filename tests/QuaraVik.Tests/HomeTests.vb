@@ -72,11 +72,13 @@ Public Class HomeTests
         Child.Run(output, Nothing, "home", "tileuser2", "m", "PictureBox3")
         Assert.Contains("updater=True critical=False noncritical=True", output)
         Assert.Empty(Child.Started("times.exe tileuser2"))
-        ' A release without a non-critical version neither starts the program nor offers an update.
+        ' A release without a non-critical version starts the program and offers no update.
         Releases("Academics", noncritical:="NULL")
         Child.Run(output, Nothing, "home", "tileuser3", "m", "PictureBox3")
         Assert.Contains("updater=False", output)
-        Assert.Empty(Child.Started("times.exe tileuser3"))
+        Dim started = Child.Started("times.exe tileuser3")
+        Assert.Single(started)
+        Diagnostics.Process.GetProcessById(started.Keys.First()).Kill()
         Releases()
     End Sub
 
