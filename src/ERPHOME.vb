@@ -435,7 +435,8 @@ Public Class ERPHOME
     End Property
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         tempsql("Select * from release where softname='Sovereign'", "rel")
-        If dsMasterR.Tables(0).Rows.Count > 0 Then
+        ' tempsql has already shown why the release could not be read; then there is no table.
+        If dsMasterR.Tables.Count > 0 AndAlso dsMasterR.Tables(0).Rows.Count > 0 Then
 
             'Criticalchk
             If IsDBNull(dsMasterR.Tables(0).Rows(0).Item("criticalver")) = False Then
@@ -549,7 +550,7 @@ Public Class ERPHOME
 
         tempsql("Select * from release where softname='Examinations'", "rel")
         Dim sts
-        If dsMasterR.Tables(0).Rows.Count > 0 Then
+        If dsMasterR.Tables.Count > 0 AndAlso dsMasterR.Tables(0).Rows.Count > 0 Then
 
             'Criticalchk
             If IsDBNull(dsMasterR.Tables(0).Rows(0).Item("criticalver")) = False Then

@@ -83,6 +83,16 @@ Public Class HomeTests
     End Sub
 
     <Fact>
+    Public Sub CentralServerUnreachableIsShownAndTheHomeScreenStillOpens()
+        Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
+                                           QuaraVik.My.MyProject.Forms.ERPHOME.CN2 = "Data Source=127.0.0.1,1;Connect Timeout=5"
+                                           QuaraVik.Tests.UI.Click(OpenHome("h6").PictureBox4)
+                                       End Sub)
+        Assert.All(ui.Messages.Take(2), Sub(m) Assert.EndsWith("Rel:", m))
+        Assert.Equal("Can not find Examination Module.", ui.Messages.Skip(2).Single())
+    End Sub
+
+    <Fact>
     Public Sub TileWithoutItsProgramSaysSo()
         Releases()
         Dim ui = QuaraVik.Tests.UI.Run(Sub(u)
