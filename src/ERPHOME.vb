@@ -292,10 +292,13 @@ Public Class ERPHOME
                         active = True
                     End If
                 Case Else
+                    ' A panel or group box counts as its fields do: one empty field inside fails it.
                     If b.Controls.Count > 0 Then
-                        checkobjects(b)
+                        active = checkobjects(b)
+                        If active = False Then Exit For
                     ElseIf b.HasChildren Then
-                        checkobjects(b)
+                        active = checkobjects(b)
+                        If active = False Then Exit For
                     End If
             End Select
         Next
