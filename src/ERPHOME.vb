@@ -653,12 +653,15 @@ Public Class ERPHOME
                     Try
                         dsClient.Tables("registration").Rows.Add(dsrClient)
                         daClient.Update(dsClient, "registration")
+                        ' Only a registration that reached the central database is marked as moved.
+                        Dim moved As New OleDb.OleDbCommand("Update registration set centdown=1 where regno=?", offconMaster1)
+                        moved.Parameters.AddWithValue("?", offdsMaster1.Tables(0).Rows(i).Item("regno"))
+                        moved.ExecuteNonQuery()
                     Catch ex As Exception
                         MsgBox(ex.Message.ToString + "-" + If(ex.InnerException Is Nothing, "", ex.InnerException.ToString))
                     End Try
                 Next
             End If
-            offtempsql1("Update registration set centdown=1 where centdown=0", "cl1")
         End If
     End Sub
     Private Sub PictureBox5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox5.Click
