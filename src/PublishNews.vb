@@ -41,7 +41,11 @@ Public Class PublishNews
                 sqlCon.Open()
                 ' Fill runs the INSERT through the SelectCommand; no rows come back, so the
                 ' DataSet stays empty.
-                da.Fill(ds, "NewsT")
+                Try
+                    da.Fill(ds, "NewsT")
+                Finally
+                    sqlCon.Close()
+                End Try
                 MsgBox("Successfully submitted")
                 txtNews.Text = ""
                 lblCnt.Text = "0"
