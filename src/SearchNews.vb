@@ -103,9 +103,8 @@ Public Class SearchNews
                 b = b + d
             Next
         Else
-            ' End stops the whole application, not only this form.
             MsgBox("Sorry, No News is found.")
-            End
+            Me.Close()
         End If
     End Sub
 
