@@ -292,11 +292,12 @@ Public Class ERPHOME
                         active = True
                     End If
                 Case Else
-                    ' A panel or group box counts as its fields do: one empty field inside fails it.
-                    If b.Controls.Count > 0 Then
+                    ' A panel or group box with fields counts as its fields do: one empty field
+                    ' inside fails it. One without fields changes nothing.
+                    If b.Controls.Count > 0 And hasfields(b) Then
                         active = checkobjects(b)
                         If active = False Then Exit For
-                    ElseIf b.HasChildren Then
+                    ElseIf b.HasChildren And hasfields(b) Then
                         active = checkobjects(b)
                         If active = False Then Exit For
                     End If
@@ -308,6 +309,13 @@ Public Class ERPHOME
         Else
             Return False
         End If
+    End Function
+    ''' <summary>Whether the container holds a text box or combo box, at any depth.</summary>
+    Private Function hasfields(ByVal c As Control) As Boolean
+        For Each b As Control In c.Controls
+            If TypeName(b) = "TextBox" Or TypeName(b) = "ComboBox" OrElse hasfields(b) Then Return True
+        Next
+        Return False
     End Function
 
     Private Function checkupdate(ByVal softname) As Integer
