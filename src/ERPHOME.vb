@@ -510,7 +510,7 @@ Public Class ERPHOME
 
                 If sts = 6 Then
 
-                    System.Diagnostics.Process.Start(Application.StartupPath & "\" & "NAVsovereign.exe", uname & " " & pass & " " & ADM_CritUpdt & " " & ADM_NoncritUpdt)
+                    System.Diagnostics.Process.Start(Application.StartupPath & "\" & "NAVsovereign.exe", updater.Argument(uname) & " " & updater.Argument(pass) & " " & ADM_CritUpdt & " " & ADM_NoncritUpdt)
 
                 End If
 
@@ -541,7 +541,7 @@ Public Class ERPHOME
 
                 If sts = 6 Then
 
-                    System.Diagnostics.Process.Start(Application.StartupPath & "\" & "times.exe", uname & " " & pass & " " & ACD_CritUpdt & " " & ACD_NoncritUpdt)
+                    System.Diagnostics.Process.Start(Application.StartupPath & "\" & "times.exe", updater.Argument(uname) & " " & updater.Argument(pass) & " " & ACD_CritUpdt & " " & ACD_NoncritUpdt)
 
                 End If
             Else
@@ -601,7 +601,7 @@ Public Class ERPHOME
 
                 If sts = 6 Then
 
-                    System.Diagnostics.Process.Start(Application.StartupPath & "\" & "Examinations2012.exe", uname & " " & pass & " " & EXM_CritUpdt & " " & EXM_NoncritUpdt)
+                    System.Diagnostics.Process.Start(Application.StartupPath & "\" & "Examinations2012.exe", updater.Argument(uname) & " " & updater.Argument(pass) & " " & EXM_CritUpdt & " " & EXM_NoncritUpdt)
 
                 End If
             Else
@@ -687,7 +687,7 @@ Public Class ERPHOME
 
                 If sts = 6 Then
 
-                    System.Diagnostics.Process.Start(Application.StartupPath & "\" & "feedback.exe", uname & " " & pass & " " & FDB_CritUpdt & " " & FDB_NoncritUpdt)
+                    System.Diagnostics.Process.Start(Application.StartupPath & "\" & "feedback.exe", updater.Argument(uname) & " " & updater.Argument(pass) & " " & FDB_CritUpdt & " " & FDB_NoncritUpdt)
 
                 End If
             Else

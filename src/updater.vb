@@ -58,7 +58,7 @@ Public Class updater
     ''' One argument of a command line, quoted, with each quote and the backslashes before a quote or
     ''' the end escaped, so that a space or a quote in it keeps it one argument.
     ''' </summary>
-    Private Function Argument(ByVal value As String) As String
+    Friend Shared Function Argument(ByVal value As String) As String
         value = System.Text.RegularExpressions.Regex.Replace(value, "(\\*)""", "$1$1\""")
         Return """" & System.Text.RegularExpressions.Regex.Replace(value, "(\\+)$", "$1$1") & """"
     End Function

@@ -57,10 +57,12 @@ Public Class HomeTests
         For Each tile In {"PictureBox2 NAVsovereign.exe 161224", "PictureBox3 times.exe 290823", "PictureBox4 Examinations2012.exe 170423", "PictureBox5 feedback.exe 160724"}
             Dim t = tile.Split(" "c)
             Dim output = ""
-            Assert.Equal(3, Child.Run(output, Nothing, "home", "tileuser", "m", t(0)))
+            Assert.Equal(3, Child.Run(output, Nothing, "home", "tileuser", "m", t(0), """p w"""))
             Assert.Contains("updater=False", output)
-            Dim started = Child.Started(t(1) & " tileuser pw " & t(2) & " 211111")
+            Dim started = Child.Started(t(1) & " tileuser p w " & t(2) & " 211111")
             Assert.Single(started)
+            ' The password with its space reaches the module program as one argument.
+            Assert.EndsWith(ChrW(0) & "tileuser" & ChrW(0) & "p w" & ChrW(0) & t(2) & ChrW(0) & "211111" & ChrW(0), IO.File.ReadAllText("/proc/" & started.Keys.First() & "/cmdline"))
             Diagnostics.Process.GetProcessById(started.Keys.First()).Kill()
         Next
     End Sub

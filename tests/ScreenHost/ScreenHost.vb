@@ -19,8 +19,9 @@ Module ScreenHost
             Case "open" ' user: the home screen for a try by hand, until it is closed
                 SignedIn(args(1), "02AA00000001")
                 Application.Run(forms.ERPHOME)
-            Case "home" ' user machineid [control to click]
+            Case "home" ' user machineid [control to click] [password]
                 SignedIn(args(1), args(2))
+                If args.Length > 4 Then pass = args(4)
                 forms.ERPHOME.Show()
                 Application.DoEvents()
                 If args.Length > 3 Then Click(forms.ERPHOME.Controls.Find(args(3), True)(0))
