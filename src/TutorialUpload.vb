@@ -127,7 +127,7 @@ Public Class TutorialUpload
 
         Dim tempFolder As String = My.Settings.TutorialFtpServer & "/Tutorial/PDF/" & TID
         Dim request As FtpWebRequest = WebRequest.Create(tempFolder)
-        request.Credentials = New System.Net.NetworkCredential("<FTP_USER>", "<FTP_PASSWORD>")
+        request.Credentials = New System.Net.NetworkCredential(My.Settings.TutorialFtpUser, My.Settings.TutorialFtpPassword)
         request.Method = "NLST"
         Dim response As FtpWebResponse
 
@@ -137,7 +137,7 @@ Public Class TutorialUpload
             chkd = DirectCast(WebRequest.Create(New Uri(My.Settings.TutorialFtpServer & "/Tutorial/PDF/" & TID)), FtpWebRequest)
             chkd.Method = WebRequestMethods.Ftp.MakeDirectory
             chkd.UseBinary = True
-            chkd.Credentials = New NetworkCredential("<FTP_USER>", "<FTP_PASSWORD>")
+            chkd.Credentials = New NetworkCredential(My.Settings.TutorialFtpUser, My.Settings.TutorialFtpPassword)
             response = chkd.GetResponse
             FtpFiles = response.GetResponseStream
             FtpFiles.Close()
@@ -160,7 +160,7 @@ Public Class TutorialUpload
 
         Dim requestFolder As FtpWebRequest = WebRequest.Create(checkFolderfolder)
 
-        requestFolder.Credentials = New System.Net.NetworkCredential("<FTP_USER>", "<FTP_PASSWORD>")
+        requestFolder.Credentials = New System.Net.NetworkCredential(My.Settings.TutorialFtpUser, My.Settings.TutorialFtpPassword)
 
         requestFolder.Method = "NLST"
 
@@ -177,7 +177,7 @@ Public Class TutorialUpload
                     chkdFolder = DirectCast(WebRequest.Create(New Uri(My.Settings.TutorialFtpServer & "/Tutorial/PDF/" & TID)), FtpWebRequest)
                     chkdFolder.Method = WebRequestMethods.Ftp.MakeDirectory
                     chkdFolder.UseBinary = True
-                    chkdFolder.Credentials = New NetworkCredential("<FTP_USER>", "<FTP_PASSWORD>")
+                    chkdFolder.Credentials = New NetworkCredential(My.Settings.TutorialFtpUser, My.Settings.TutorialFtpPassword)
                     Dim responsefileExists As FtpWebResponse = chkdFolder.GetResponse
                     FtpFolders = responsefileExists.GetResponseStream
                     FtpFolders.Close()
@@ -197,7 +197,7 @@ Public Class TutorialUpload
         FoundFile = FileName
         DestPath = My.Settings.TutorialFtpServer & "/Tutorial/PDF/" & TID & "/" & FoundFile
         toUploadFTP = DirectCast(FtpWebRequest.Create(DestPath), Net.FtpWebRequest)
-        toUploadFTP.Credentials = New NetworkCredential("<FTP_USER>", "<FTP_PASSWORD>")
+        toUploadFTP.Credentials = New NetworkCredential(My.Settings.TutorialFtpUser, My.Settings.TutorialFtpPassword)
         toUploadFTP.Method = Net.WebRequestMethods.Ftp.UploadFile
         ' The whole file is read into memory before anything is sent.
         LoadingByte = System.IO.File.ReadAllBytes(txtFile.Text)
@@ -346,7 +346,7 @@ Open_Error:
 
         Dim tempFolder As String = My.Settings.TutorialFtpServer & "/Tutorial/Video/" & TID
         Dim request As FtpWebRequest = WebRequest.Create(tempFolder)
-        request.Credentials = New System.Net.NetworkCredential("<FTP_USER>", "<FTP_PASSWORD>")
+        request.Credentials = New System.Net.NetworkCredential(My.Settings.TutorialFtpUser, My.Settings.TutorialFtpPassword)
         request.Method = "NLST"
         Dim response As FtpWebResponse
 
@@ -355,7 +355,7 @@ Open_Error:
             chkd = DirectCast(WebRequest.Create(New Uri(My.Settings.TutorialFtpServer & "/Tutorial/Video/" & TID)), FtpWebRequest)
             chkd.Method = WebRequestMethods.Ftp.MakeDirectory
             chkd.UseBinary = True
-            chkd.Credentials = New NetworkCredential("<FTP_USER>", "<FTP_PASSWORD>")
+            chkd.Credentials = New NetworkCredential(My.Settings.TutorialFtpUser, My.Settings.TutorialFtpPassword)
             response = chkd.GetResponse
             FtpFiles = response.GetResponseStream
             FtpFiles.Close()
@@ -377,7 +377,7 @@ Open_Error:
 
         Dim requestFolder As FtpWebRequest = WebRequest.Create(checkFolderfolder)
 
-        requestFolder.Credentials = New System.Net.NetworkCredential("<FTP_USER>", "<FTP_PASSWORD>")
+        requestFolder.Credentials = New System.Net.NetworkCredential(My.Settings.TutorialFtpUser, My.Settings.TutorialFtpPassword)
 
         requestFolder.Method = "NLST"
 
@@ -392,7 +392,7 @@ Open_Error:
                     chkdFolder = DirectCast(WebRequest.Create(New Uri(My.Settings.TutorialFtpServer & "/Tutorial/Video/" & TID)), FtpWebRequest)
                     chkdFolder.Method = WebRequestMethods.Ftp.MakeDirectory
                     chkdFolder.UseBinary = True
-                    chkdFolder.Credentials = New NetworkCredential("<FTP_USER>", "<FTP_PASSWORD>")
+                    chkdFolder.Credentials = New NetworkCredential(My.Settings.TutorialFtpUser, My.Settings.TutorialFtpPassword)
                     Dim responsefileExists As FtpWebResponse = chkdFolder.GetResponse
                     FtpFolders = responsefileExists.GetResponseStream
                     FtpFolders.Close()
@@ -411,7 +411,7 @@ Open_Error:
         FoundFile = FileName1
         DestPathVideo = My.Settings.TutorialFtpServer & "/Tutorial/Video/" & TID & "/" & FoundFile
         toUploadFTP = DirectCast(FtpWebRequest.Create(DestPathVideo), Net.FtpWebRequest)
-        toUploadFTP.Credentials = New NetworkCredential("<FTP_USER>", "<FTP_PASSWORD>")
+        toUploadFTP.Credentials = New NetworkCredential(My.Settings.TutorialFtpUser, My.Settings.TutorialFtpPassword)
         toUploadFTP.Method = Net.WebRequestMethods.Ftp.UploadFile
         LoadingByte = System.IO.File.ReadAllBytes(txtVideoFile.Text)
         toUpload = toUploadFTP.GetRequestStream()

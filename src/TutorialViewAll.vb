@@ -104,7 +104,7 @@ Public Class TutorialViewAll
 
             reqFTP.Method = WebRequestMethods.Ftp.DownloadFile
             reqFTP.UseBinary = True
-            reqFTP.Credentials = New NetworkCredential("<ftp-user>", "<ftp-password>")
+            reqFTP.Credentials = New NetworkCredential(My.Settings.TutorialViewFtpUser, My.Settings.TutorialViewFtpPassword)
             Dim response As FtpWebResponse = DirectCast(reqFTP.GetResponse(), FtpWebResponse)
             ftpStream = response.GetResponseStream()
             Dim length As Long = response.ContentLength
@@ -181,7 +181,7 @@ Public Class TutorialViewAll
 
                     reqFTP.Method = WebRequestMethods.Ftp.DownloadFile
                     reqFTP.UseBinary = True
-                    reqFTP.Credentials = New NetworkCredential("<ftp-user>", "<ftp-password>")
+                    reqFTP.Credentials = New NetworkCredential(My.Settings.TutorialViewFtpUser, My.Settings.TutorialViewFtpPassword)
                     Dim responsePDF As FtpWebResponse = CType(reqFTP.GetResponse(), FtpWebResponse)
                     ftpStream = responsePDF.GetResponseStream()
                     Dim lengthpdf As Long = responsePDF.ContentLength
@@ -259,7 +259,7 @@ Public Class TutorialViewAll
 
                 reqFTP.Method = WebRequestMethods.Ftp.DownloadFile
                 reqFTP.UseBinary = True
-                reqFTP.Credentials = New NetworkCredential("<ftp-user>", "<ftp-password>")
+                reqFTP.Credentials = New NetworkCredential(My.Settings.TutorialViewFtpUser, My.Settings.TutorialViewFtpPassword)
                 Dim response As FtpWebResponse = DirectCast(reqFTP.GetResponse(), FtpWebResponse)
                 ftpStream = response.GetResponseStream()
                 Dim length As Long = response.ContentLength

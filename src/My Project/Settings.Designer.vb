@@ -257,6 +257,42 @@ Namespace My
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("<FTP_USER>")>
+        Public ReadOnly Property TutorialFtpUser() As String
+            Get
+                Return CType(Me("TutorialFtpUser"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("<FTP_PASSWORD>")>
+        Public ReadOnly Property TutorialFtpPassword() As String
+            Get
+                Return CType(Me("TutorialFtpPassword"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("<ftp-user>")>
+        Public ReadOnly Property TutorialViewFtpUser() As String
+            Get
+                Return CType(Me("TutorialViewFtpUser"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("<ftp-password>")>
+        Public ReadOnly Property TutorialViewFtpPassword() As String
+            Get
+                Return CType(Me("TutorialViewFtpPassword"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
          Global.System.Configuration.DefaultSettingValueAttribute("sqladmin")>
         Public ReadOnly Property ReportDbUser() As String
             Get
