@@ -666,6 +666,9 @@ Public Class ERPHOME
                         moved.Parameters.AddWithValue("?", offdsMaster1.Tables(0).Rows(i).Item("regno"))
                         moved.ExecuteNonQuery()
                     Catch ex As Exception
+                        ' The failed row is taken back out of the table, so the next Update does
+                        ' not send it again.
+                        dsrClient.RejectChanges()
                         MsgBox(ex.Message.ToString + "-" + If(ex.InnerException Is Nothing, "", ex.InnerException.ToString))
                     End Try
                 Next
