@@ -38,6 +38,7 @@ Public Class SearchNews
         ' is read from DisplayNews once, at load.
         da.SelectCommand.Parameters.AddWithValue("@Search", "%" & DisplayNews.txtSearch.Text & "%")
         da.Fill(ds, "NewsT")
+        sqlCon.Close()
         Dim grbox As New GroupBox
         grbox.Refresh()
         grbox.Size = New Point(320, 460)

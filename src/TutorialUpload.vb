@@ -80,6 +80,7 @@ Public Class TutorialUpload
                 cmd.Parameters.AddWithValue("@TID", TID)
                 cmd.ExecuteNonQuery()
             End If
+            sqlCon.Close()
             PB1.Visible = False
             ' Exactly one of these four messages appears, chosen by which file boxes were filled.
             If txtVideoFile.Text = "" And txtFile.Text <> "" Then

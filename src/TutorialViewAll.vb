@@ -497,7 +497,7 @@ Public Class TutorialViewAll
                 Next
                 sqlCon.Close()
             Else
-                Panel2.Visible = False : Panel1.Visible = False : MsgBox("No record is found for your module:" & cmbModule.Text)
+                sqlCon.Close() : Panel2.Visible = False : Panel1.Visible = False : MsgBox("No record is found for your module:" & cmbModule.Text)
             End If
         Else
             MsgBox("Please  either select a module or enter keyword(s) to be searched.")
