@@ -1,38 +1,38 @@
 Public Class updater
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        Dim variable As Object = ""
+        Dim bitness As Object = ""
         If Environment.Is64BitOperatingSystem = True Then
-            variable = "64"
+            bitness = "64"
         Else
-            variable = "32"
+            bitness = "32"
         End If
         If ERPHOME.softname = "Sovereign" Then
-            If variable = "64" Then
+            If bitness = "64" Then
                 Process.Start("https://updates.example/updates/64/sovereign2012.rar")
             Else
                 Process.Start("https://updates.example/updates/32/sovereign2012.rar")
             End If
         ElseIf ERPHOME.softname = "Admissions" Then
-            If variable = "64" Then
+            If bitness = "64" Then
                 Process.Start("https://updates.example/updates/64/sovereign.rar")
             Else
                 Process.Start("https://updates.example/updates/32/sovereign.rar")
             End If
         ElseIf ERPHOME.softname = "Academics" Then
-            If variable = "64" Then
+            If bitness = "64" Then
                 Process.Start("https://updates.example/updates/64/academics.rar")
             Else
                 Process.Start("https://updates.example/updates/32/academics.rar")
             End If
         ElseIf ERPHOME.softname = "Examinations" Then
-            If variable = "64" Then
+            If bitness = "64" Then
                 Process.Start("https://updates.example/updates/64/examinations.rar")
             Else
                 Process.Start("https://updates.example/updates/32/examinations.rar")
             End If
         ElseIf ERPHOME.softname = "Feedback" Then
-            If variable = "64" Then
+            If bitness = "64" Then
                 Process.Start("https://updates.example/updates/64/feedback.rar")
             Else
                 Process.Start("https://updates.example/updates/32/feedback.rar")
@@ -68,38 +68,38 @@ Public Class updater
     End Sub
 
     Private Sub LinkLabel2_LinkClicked_1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
-        Dim variable As Object = ""
+        Dim bitness As Object = ""
         If Environment.Is64BitOperatingSystem = True Then
-            variable = "64"
+            bitness = "64"
         Else
-            variable = "32"
+            bitness = "32"
         End If
         If ERPHOME.softname = "Sovereign" Then
-            If variable = "64" Then
+            If bitness = "64" Then
                 Process.Start("https://updates.example/updates/64/sovereign2012.rar")
             Else
                 Process.Start("https://updates.example/updates/32/sovereign2012.rar")
             End If
         ElseIf ERPHOME.softname = "Admissions" Then
-            If variable = "64" Then
+            If bitness = "64" Then
                 Process.Start("https://updates.example/updates/64/sovereign.rar")
             Else
                 Process.Start("https://updates.example/updates/32/sovereign.rar")
             End If
         ElseIf ERPHOME.softname = "Academics" Then
-            If variable = "64" Then
+            If bitness = "64" Then
                 Process.Start("https://updates.example/updates/64/academics.rar")
             Else
                 Process.Start("https://updates.example/updates/32/academics.rar")
             End If
         ElseIf ERPHOME.softname = "Examinations" Then
-            If variable = "64" Then
+            If bitness = "64" Then
                 Process.Start("https://updates.example/updates/64/examinations.rar")
             Else
                 Process.Start("https://updates.example/updates/32/examinations.rar")
             End If
         ElseIf ERPHOME.softname = "Feedback" Then
-            If variable = "64" Then
+            If bitness = "64" Then
                 Process.Start("https://updates.example/updates/64/feedback.rar")
             Else
                 Process.Start("https://updates.example/updates/32/feedback.rar")
