@@ -1,5 +1,5 @@
 ''' <summary>
-''' The form behind Utility's hidden "Send Mail" menu item. Nothing else is known of it.
+''' The form behind Utility's hidden "Send Mail" menu item.
 ''' </summary>
 Public Class Editor
     Inherits System.Windows.Forms.Form
