@@ -86,13 +86,13 @@ Public Class SupportReply
         Status = cmbStChange.Text
         ' The reply history keeps growing in one column: earlier text, a "Replied On:" line with
         ' the stamp, then the new reply.
-        RepMsg = txtPreviousMail.Text.ToString + "" + ControlChars.NewLine + "Replied On:" + ReplyDat + "" + ControlChars.NewLine + "" + txtReplyMsg.Text.ToString
+        RepMsg = txtPreviousMail.Text + "" + ControlChars.NewLine + "Replied On:" + ReplyDat + "" + ControlChars.NewLine + "" + txtReplyMsg.Text
 
 
         TicketNo = SupportViewAndResolve.txtTNo.Text
         SentDat = SupportViewAndResolve.SendDat
         ' Same pattern for the description, marked "Appended On:" instead.
-        UpdatMsg = txtSRDesc.Text.ToString + "" + ControlChars.NewLine + "Appended On:" + ReplyDat + "" + ControlChars.NewLine + "" + txtReplyMsg.Text.ToString
+        UpdatMsg = txtSRDesc.Text + "" + ControlChars.NewLine + "Appended On:" + ReplyDat + "" + ControlChars.NewLine + "" + txtReplyMsg.Text
         If cmdRep.Text = "Update" Then
             If cmbStChange.Text <> "" Then
                 str = "Update SupportT set Status=@Status,Descriptions=@Descriptions,LastLogBy=@LastLogBy,LastLogTime=@LastLogTime,ReplyMsg=@ReplyMsg,DatOfReply=@DatOfReply,RepliedBy=@RepliedBy where TicketNo=@TicketNo"

@@ -71,7 +71,7 @@ Public Class Utility
         myComm.CommandType = CommandType.StoredProcedure
         ' The user name is read from the Login form's text box, so that box must still hold the
         ' logged-in name when this form loads.
-        myComm.Parameters.AddWithValue("@user", Login.UsernameTextBox.Text.ToString())
+        myComm.Parameters.AddWithValue("@user", Login.UsernameTextBox.Text)
         Try
 
             custDa = New SqlDataAdapter(myComm)

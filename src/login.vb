@@ -366,7 +366,7 @@ Public Class Login
             CN5 = My.Settings.erp_azure
             CN3 = My.Settings.erp_azure
         Catch ex As Exception
-            MsgBox("Error in connecting to central server1." & ex.Message.ToString)
+            MsgBox("Error in connecting to central server1." & ex.Message)
 
             End
         End Try
@@ -609,9 +609,9 @@ Public Class Login
             'You have to catch this exception.
             request = System.Net.WebRequest.Create(MessageToBeSent)
             response = request.GetResponse()
-            MsgBox("Response:" & response.StatusDescription.ToString)
+            MsgBox("Response:" & response.StatusDescription)
 
-            If response.StatusDescription.ToString = "OK" Then
+            If response.StatusDescription = "OK" Then
                 retval = "2"
             Else
                 retval = "1"
@@ -619,7 +619,7 @@ Public Class Login
 
         Catch ex As Exception
             retval = "0"
-            MsgBox("Exec:" & ex.Message.ToString)
+            MsgBox("Exec:" & ex.Message)
         Finally
             request = Nothing
             If response IsNot Nothing Then response.Close()
@@ -863,7 +863,7 @@ Public Class Login
                 retval = 1
             End If
         Catch ex As Exception
-            MsgBox("Exc1: " & ex.Message.ToString)
+            MsgBox("Exc1: " & ex.Message)
             retval = 1
         Finally
             con1.Close()

@@ -85,7 +85,7 @@ Partial Module modGlob
             ' The fee is converted once and reused in both blocks. A fractional value is rounded
             ' to the nearest whole number, with halves going to even (2.5 becomes 2).
             Dim fee As Integer = CType(dsMaster2.Tables("p1").Rows(0).Item("testfee"), Integer)
-            ev.Graphics.DrawString(Math.Round(fee).ToString, printFont, printColor, myspace4, yy)
+            ev.Graphics.DrawString(fee.ToString, printFont, printColor, myspace4, yy)
 
             yy = yy + 16
             ev.Graphics.DrawString("Program", printFont, printColor, myspace1, yy)
@@ -177,7 +177,7 @@ Partial Module modGlob
                 ev.Graphics.DrawString("Course Fee ", printFont, printColor, myspace1, yy)
             End If
 
-            ev.Graphics.DrawString(Math.Round(fee).ToString, printFont, printColor, myspace2, yy)
+            ev.Graphics.DrawString(fee.ToString, printFont, printColor, myspace2, yy)
 
             yy = yy + 16
             ev.Graphics.DrawString("Tax / Ed.Cess ", printFont, printColor, myspace1, yy)
@@ -364,9 +364,9 @@ s14:
                 ' The message is split at a fixed offset: 0–136 on the first line, then the rest
                 ' from 138. The space at 137 is skipped, so editing the text means recomputing
                 ' these offsets.
-                ev.Graphics.DrawString(samples.ToString.Substring(0, 137), New Font("Tahoma", 9, FontStyle.Regular), printColor, myspace1, yy)
+                ev.Graphics.DrawString(samples.Substring(0, 137), New Font("Tahoma", 9, FontStyle.Regular), printColor, myspace1, yy)
                 yy = yy + 16
-                ev.Graphics.DrawString(samples.ToString.Substring(138), New Font("Tahoma", 9, FontStyle.Regular), printColor, myspace1, yy)
+                ev.Graphics.DrawString(samples.Substring(138), New Font("Tahoma", 9, FontStyle.Regular), printColor, myspace1, yy)
             Else
                 yy = yy + 32
                 ev.Graphics.DrawString("Online Contact Details update:", New Font("Tahoma", 8, FontStyle.Bold), printColor, myspace1, yy)
