@@ -21,7 +21,7 @@ Partial Module modGlob
     Public Function updatesid(ByVal mobile, ByVal mail, ByVal name, ByVal regno) As String
         ' Stays empty when neither lookup finds exactly one match.
         Dim sid As Object = ""
-        Dim tableName, targetCol, srcCol, regSql, studSql, mailTargetCol, mailSrcCol, mailRegSql, mailStudSql
+        Dim targetCol, srcCol, regSql, studSql, mailTargetCol, mailSrcCol, mailRegSql, mailStudSql
         If mobile <> "" Then
             connectMasterDatabase()
             sqlMaster = New SqlCommand("select studid from studentid where candidatemobile=@mobile and candidatename = @name", conMaster)
@@ -32,8 +32,7 @@ Partial Module modGlob
             dsMaster.Clear()
             ' Reset drops the earlier tables, so Tables(0) below is this query's result.
             dsMaster.Reset()
-            tableName = "studentid"
-            daMaster.Fill(dsMaster, tableName)
+            daMaster.Fill(dsMaster, "studentid")
             ' Zero or several matches leave everything unchanged for this branch.
             If dsMaster.Tables(0).Rows.Count = 1 Then
                 sid = dsMaster.Tables(0).Rows(0)(0)
