@@ -303,7 +303,7 @@ Public Class SupportRaise
     End Sub
 
     Private Sub cmdBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBrowse.Click
-        On Error GoTo Err_Renamed
+        On Error GoTo Open_Error
         With OpenFileDialog1
             .Title = "Browsing for an Image File"
             .Filter = "Image files only |*.jpg|*.bmp|*.gif"
@@ -328,9 +328,8 @@ Public Class SupportRaise
             cmdBrowse.Focus()
         End If
         Exit Sub
-Err_Renamed:
-        ' Style 48 shows the exclamation icon.
-        If Err.Number <> 0 Then MsgBox("Error:" & Err.Number & " - " & Err.Description, 48, "Open")
+Open_Error:
+        If Err.Number <> 0 Then MsgBox("Error:" & Err.Number & " - " & Err.Description, MsgBoxStyle.Exclamation, "Open")
     End Sub
 
     Private Sub cmdProceed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
