@@ -194,8 +194,7 @@ Public Class SupportRaise
             ' ticket.
             If ds.Tables(0).Rows.Count > 0 Then
 
-                ' The value is read as text and converted implicitly to Long.
-                TicketNo = ds.Tables(0).Rows(0).Item(0).ToString
+                TicketNo = ds.Tables(0).Rows(0).Item(0)
                 lblTNo.Text = "Your Ticket No: " & TicketNo
                 lblTNo.Visible = True
                 ' Rows with an empty or null mail address are excluded, so a raiser without an
@@ -349,7 +348,7 @@ Open_Error:
         Dim ftpRequest2 As FtpWebRequest = Nothing
         Dim ftpStream As Stream = Nothing
         FTPServer = My.Settings.SupportFtpServer & "/SupportFiles/Support/" & TicketNo
-        Dim FTPRequest As Object = CType(FtpWebRequest.Create(FTPServer), FtpWebRequest)
+        Dim FTPRequest As Object = FtpWebRequest.Create(FTPServer)
         FTPRequest.Credentials = New NetworkCredential(My.Settings.SupportFtpUser, My.Settings.SupportFtpPassword)
         FTPRequest.Method = WebRequestMethods.Ftp.ListDirectory
         Try
@@ -375,7 +374,7 @@ Open_Error:
         Dim strNewFile As String
         Dim newFTPRequest2 As Object
         strNewFile = My.Settings.SupportFtpServer & "/SupportFiles/Support/" & TicketNo
-        newFTPRequest2 = CType(FtpWebRequest.Create(strNewFile), FtpWebRequest)
+        newFTPRequest2 = FtpWebRequest.Create(strNewFile)
         newFTPRequest2.Credentials = New NetworkCredential(My.Settings.SupportFtpUser, My.Settings.SupportFtpPassword)
         newFTPRequest2.Method = WebRequestMethods.Ftp.ListDirectory
         Try
