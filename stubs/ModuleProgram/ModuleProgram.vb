@@ -1,5 +1,6 @@
 ' Stand-in for the module programs the home screen starts (NAVsovereign.exe, times.exe,
-' Examinations2012.exe, feedback.exe): other programs of the larger product that cannot be had
+' Examinations2012.exe, feedback.exe) and the updater starts (also as NAVSovereign.exe and
+' Examination.exe): other programs of the larger product that cannot be had
 ' here. It shows which module it stands in for (its own file name) and the arguments it was given.
 Imports System.Drawing
 Imports System.IO
