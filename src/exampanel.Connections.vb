@@ -13,7 +13,6 @@ Imports CrystalDecisions.CrystalReports.Engine
 Imports System.Web.UI
 
 Partial Public Class exampanel
-    Inherits System.Windows.Forms.Form
 
     Private eerrormessage As Object
     Public CN2 As Object = My.Settings.CentralDb

@@ -3,7 +3,6 @@ Imports System.Data.Odbc
 Imports System.Data
 
 Partial Public Class exampanel
-    Inherits System.Windows.Forms.Form
 
     Dim passPhrase = My.Settings.ResultPassPhrase, saltValue = My.Settings.ResultSaltValue, hashAlgorithm = My.Settings.ResultHashAlgorithm, passwordIterations = My.Settings.ResultPasswordIterations, initVector = My.Settings.ResultInitVector, keySize = My.Settings.ResultKeySize
 

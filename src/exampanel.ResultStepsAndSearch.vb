@@ -1,6 +1,5 @@
 Imports System.Data.OleDb
 Partial Public Class exampanel
-    Inherits System.Windows.Forms.Form
 
     Private strFilename As Object
 

@@ -1,6 +1,5 @@
 Imports System.Data.SqlClient
 Partial Public Class exampanel
-    Inherits System.Windows.Forms.Form
 
     Public Sub Excel2Local64()
         Dim frBotStock As New System.Windows.Forms.Form

@@ -1,7 +1,6 @@
 Imports System.Data.SqlClient
 Imports System.Data.OleDb
 Partial Public Class exampanel
-    Inherits System.Windows.Forms.Form
 
     Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
 

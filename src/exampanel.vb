@@ -5,7 +5,6 @@ Imports System.Security.Cryptography
 Imports System.Text
 Imports System.Convert
 Partial Public Class exampanel
-    Inherits System.Windows.Forms.Form
 
     Friend WithEvents Panel10 As System.Windows.Forms.Panel
     Friend WithEvents Button3 As System.Windows.Forms.Button
