@@ -29,7 +29,6 @@ Partial Public Class exampanel
     Public Function webcode1(ByVal eno As Object) As Object
         Dim n1, n2, n3, n4, n5, n6, n7, n8, n9, cwcode14, cwcode15, cwcode16, cwcode17, s1, s2, s3, s4, s5, s6, s7 As Object
 
-        eno = eno
         n3 = Str(9 - Val(Mid$(eno, 1, 1)))
         n6 = Str(9 - Val(Mid$(eno, 2, 1)))
         n7 = Str(9 - Val(Mid$(eno, 3, 1)))

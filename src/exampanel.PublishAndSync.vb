@@ -78,7 +78,7 @@ Partial Public Class exampanel
         Catch ex As Exception
             ' Only the first 150 characters of the error are shown, so long provider messages fit
             ' in the box.
-            MsgBox("Error in Publishing" & Strings.Left(ex.Message.ToString, 150))
+            MsgBox("Error in Publishing" & Strings.Left(ex.Message, 150))
             frm.Close()
             Exit Sub
         End Try
@@ -199,7 +199,7 @@ Partial Public Class exampanel
 
             frm.Close()
         Catch ex As Exception
-            MsgBox("Error in Sending Mail" & Strings.Left(ex.Message.ToString, 150))
+            MsgBox("Error in Sending Mail" & Strings.Left(ex.Message, 150))
             frm.Close()
             Exit Sub
 
@@ -316,7 +316,7 @@ Partial Public Class exampanel
             Application.DoEvents()
             frm.Close()
         Catch ex As Exception
-            MsgBox("Error in Sending SMS" & Strings.Left(ex.Message.ToString, 150))
+            MsgBox("Error in Sending SMS" & Strings.Left(ex.Message, 150))
             frm.Close()
             Exit Sub
         End Try
@@ -334,7 +334,7 @@ Partial Public Class exampanel
             command2.CommandTimeout = 2400
             command2.ExecuteNonQuery()
         Catch ex As Exception
-            MsgBox("Error in Syncing Local Tables" & Strings.Left(ex.Message.ToString, 150))
+            MsgBox("Error in Syncing Local Tables" & Strings.Left(ex.Message, 150))
         End Try
         connect2.Close()
     End Sub
@@ -534,7 +534,7 @@ Partial Public Class exampanel
                 ' action.
                 Excel2Local64()
             Catch ex As Exception
-                MsgBox("Error preparing Excel data to move to solrenor_azure." & Strings.Left(ex.Message.ToString, 150))
+                MsgBox("Error preparing Excel data to move to solrenor_azure." & Strings.Left(ex.Message, 150))
                 Exit Sub
             End Try
         End If

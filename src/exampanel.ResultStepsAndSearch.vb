@@ -93,7 +93,7 @@ Partial Public Class exampanel
         Catch ex As Exception
             ' The message is cut to at most 150 characters. Math.Min keeps Substring in range for
             ' shorter text: a 40-character message gives Substring(0, 40).
-            MsgBox("Error in step 4 of 7 " & ex.Message.ToString.Substring(0, Math.Min(150, ex.Message.Length)))
+            MsgBox("Error in step 4 of 7 " & ex.Message.Substring(0, Math.Min(150, ex.Message.Length)))
             myForm.Close()
         End Try
         ' Called after the Try block, so step 5 starts even when step 4 fails. Each step chains
@@ -175,7 +175,7 @@ Partial Public Class exampanel
             End If
             myForm.Close()
         Catch ex As Exception
-            MsgBox("Error in step 5 of 7 " & ex.Message.ToString.Substring(0, Math.Min(150, ex.Message.Length)))
+            MsgBox("Error in step 5 of 7 " & ex.Message.Substring(0, Math.Min(150, ex.Message.Length)))
             myForm.Close()
         End Try
         scholsfill()
@@ -252,7 +252,7 @@ Partial Public Class exampanel
             End If
             myForm.Close()
         Catch ex As Exception
-            MsgBox("Error in step 6 of 7 " & ex.Message.ToString.Substring(0, Math.Min(150, ex.Message.Length)))
+            MsgBox("Error in step 6 of 7 " & ex.Message.Substring(0, Math.Min(150, ex.Message.Length)))
             myForm.Close()
         End Try
         headfootfill()
@@ -314,7 +314,7 @@ Partial Public Class exampanel
             ' The cursor is reset only when step 7 succeeds.
             Cursor = Cursors.Default
         Catch ex As Exception
-            MsgBox("Error in step 7 of 7 " & ex.Message.ToString.Substring(0, Math.Min(150, ex.Message.Length)))
+            MsgBox("Error in step 7 of 7 " & ex.Message.Substring(0, Math.Min(150, ex.Message.Length)))
             myForm.Close()
         End Try
         ' After the last step, the grid shows how many TestTest rows remain.

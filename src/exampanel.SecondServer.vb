@@ -77,7 +77,7 @@ Partial Public Class exampanel
             frBotStock.Close()
         Catch ex As Exception
             ' Math.Min caps the message at 150 characters without throwing on shorter messages.
-            MsgBox("Error in Moving Excel Data to Local " & ex.Message.ToString.Substring(0, Math.Min(150, ex.Message.Length)))
+            MsgBox("Error in Moving Excel Data to Local " & ex.Message.Substring(0, Math.Min(150, ex.Message.Length)))
             frBotStock.Close()
             Exit Sub
         End Try
@@ -161,7 +161,7 @@ Partial Public Class exampanel
             pcmd115.CommandText = "testresultnewupt"
             pcmd115.Connection = pcon115
 
-            Dim ppartest = New SqlParameter("@testdate", SqlDbType.[VarChar])
+            Dim ppartest = New SqlParameter("@testdate", SqlDbType.VarChar)
             pcmd115.Parameters.Clear()
             pcmd115.Parameters.Add(ppartest)
             ' Convert.ToDateTime parses ctest.Text with the current culture. Button8 starts the
@@ -175,7 +175,7 @@ Partial Public Class exampanel
             MsgBox("Completed Moving the Data to solrenor_azure.")
             Me.Cursor = Cursors.Default
         Catch ex As Exception
-            MsgBox("Error in moving data to solrenor_azure" & ex.Message.ToString.Substring(0, Math.Min(150, ex.Message.Length)))
+            MsgBox("Error in moving data to solrenor_azure" & ex.Message.Substring(0, Math.Min(150, ex.Message.Length)))
             frBotStock.Close()
         End Try
     End Sub
@@ -208,7 +208,7 @@ Module GlobalCls
             dda.Fill(dt)
 
         Catch ex As Exception
-            MsgBox("Error in " & ProcName & " " & Strings.Left(ex.Message.ToString, 150))
+            MsgBox("Error in " & ProcName & " " & Strings.Left(ex.Message, 150))
         Finally
             ssqlCon.Close()
             ssqlCon.Dispose()

@@ -307,7 +307,7 @@ Partial Public Class exampanel
 
             form1.Close()
         Catch ex As Exception
-            MsgBox("Error in step 1 of 7 " & Strings.Left(ex.Message.ToString, 150))
+            MsgBox("Error in step 1 of 7 " & Strings.Left(ex.Message, 150))
             form1.Close()
             Exit Sub
         End Try
@@ -393,7 +393,7 @@ Partial Public Class exampanel
             Application.DoEvents()
             form1.Close()
         Catch ex As Exception
-            MsgBox("Error in step 2 of 7 " & Strings.Left(ex.Message.ToString, 150))
+            MsgBox("Error in step 2 of 7 " & Strings.Left(ex.Message, 150))
             form1.Close()
         End Try
         Deleteexisting()
@@ -463,7 +463,7 @@ Partial Public Class exampanel
             Application.DoEvents()
             form1.Close()
         Catch ex As Exception
-            MsgBox("Error in step 3 of 7 " & Strings.Left(ex.Message.ToString, 150))
+            MsgBox("Error in step 3 of 7 " & Strings.Left(ex.Message, 150))
             form1.Close()
         End Try
         ' Runs after the try block completes and also after a caught exception.
