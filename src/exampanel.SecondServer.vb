@@ -2,8 +2,8 @@ Imports System.Data.SqlClient
 Partial Public Class exampanel
 
     Public Sub Excel2Local64()
-        Dim frBotStock As New System.Windows.Forms.Form
-        With frBotStock
+        Dim progressForm As New System.Windows.Forms.Form
+        With progressForm
             .Size = New System.Drawing.Size(500, 500)
             .Location = New Point(600, 100)
             .Name = "Sample2"
@@ -15,24 +15,24 @@ Partial Public Class exampanel
             ' running.
             .ControlBox = False
         End With
-        Dim str1 As New Label
-        str1.AutoSize = False
-        str1.Location = New Point(500, 400)
-        str1.Size = New System.Drawing.Size(500, 100)
+        Dim message As New Label
+        message.AutoSize = False
+        message.Location = New Point(500, 400)
+        message.Size = New System.Drawing.Size(500, 100)
 
         Dim MyLabelFont As String = "Microsoft Sans Serif"
         Dim MyLabelSize As Integer = 10
 
         Dim MyFont As New System.Drawing.Font(MyLabelFont, MyLabelSize, FontStyle.Bold)
-        str1.Font = MyFont
+        message.Font = MyFont
         Dim btnClose As New Button
         btnClose.Text = "Close"
         AddHandler btnClose.Click, AddressOf closebtn_Click
-        str1.Text = "Moving Excel Data to solrenor_azure"
-        frBotStock.Controls.Add(str1)
-        frBotStock.Show()
-        str1.Refresh()
-        frBotStock.Refresh()
+        message.Text = "Moving Excel Data to solrenor_azure"
+        progressForm.Controls.Add(message)
+        progressForm.Show()
+        message.Refresh()
+        progressForm.Refresh()
         ' DoEvents lets the label paint before the long synchronous SQL calls block the UI thread.
         System.Windows.Forms.Application.DoEvents()
         Try
@@ -43,18 +43,18 @@ Partial Public Class exampanel
             eerrormessage = "" : If InStr(strFilename, ".xlsx", CompareMethod.Text) > 0 Then tempsqlL("INSERT INTO TestTest64 select *  FROM OpenDataSource( 'Microsoft.ACE.OLEDB.12.0', 'Data Source=" & Replace(strFilename, "'", "''") & ";User ID=Admin;Password=;Extended properties=Excel 12.0 Xml')...Sheet1$", "sh1") Else tempsqlL("INSERT INTO [TestTest64] SELECT * FROM OpenDataSource( 'Microsoft.Jet.OLEDB.4.0', 'Data Source=" & Replace(strFilename, "'", "''") & ";User ID=Admin;Password=;Extended properties=Excel 8.0')...Sheet1$", "sh1")
             ' eerrormessage is cleared just before the import, so a non-empty value here ends the
             ' run before verification and upload.
-            If eerrormessage <> "" Then MsgBox("Terminating the Process due to " & eerrormessage) : eerrormessage = "" : frBotStock.Close() : Exit Sub
-            str1.Text = "Excel Data is moved to Local"
-            str1.Refresh()
-            frBotStock.Refresh()
+            If eerrormessage <> "" Then MsgBox("Terminating the Process due to " & eerrormessage) : eerrormessage = "" : progressForm.Close() : Exit Sub
+            message.Text = "Excel Data is moved to Local"
+            message.Refresh()
+            progressForm.Refresh()
             System.Windows.Forms.Application.DoEvents()
-            frBotStock.Close()
+            progressForm.Close()
 
             ' ErrInvalid is emptied before the check, so the count below reflects only this run.
             tempsqlL("TRUNCATE TABLE  ErrInvalid", "E1")
-            str1.Text = "Verifying Data ...."
-            str1.Refresh()
-            frBotStock.Refresh()
+            message.Text = "Verifying Data ...."
+            message.Refresh()
+            progressForm.Refresh()
             System.Windows.Forms.Application.DoEvents()
 
             Dim ccon3 As New SqlConnection(CN3)
@@ -65,20 +65,20 @@ Partial Public Class exampanel
             ccon3.Open()
             ccmd3.ExecuteNonQuery()
             ccon3.Close()
-            str1.Text = "verification Completed. "
-            str1.Refresh()
-            frBotStock.Refresh()
+            message.Text = "verification Completed. "
+            message.Refresh()
+            progressForm.Refresh()
             System.Windows.Forms.Application.DoEvents()
 
             tempsqlL("Select count(*) from ErrInvalid ", "s1")
             ' Invalid registration numbers are removed from TestTest64 before any upload, and
             ' Button5 is shown so they can be seen.
             If dsMasterL.Tables(0).Rows(0).Item(0) > 0 Then tempsqlL("DELETE FROM TestTest64 where regno in (Select regno from ErrInvalid)", "E2") : Button5.Visible = True
-            frBotStock.Close()
+            progressForm.Close()
         Catch ex As Exception
             ' Math.Min caps the message at 150 characters without throwing on shorter messages.
             MsgBox("Error in Moving Excel Data to Local " & ex.Message.Substring(0, Math.Min(150, ex.Message.Length)))
-            frBotStock.Close()
+            progressForm.Close()
             Exit Sub
         End Try
 
@@ -89,8 +89,8 @@ Partial Public Class exampanel
     End Sub
 
     Public Sub Local2sovereign()
-        Dim frBotStock As New System.Windows.Forms.Form
-        With frBotStock
+        Dim progressForm As New System.Windows.Forms.Form
+        With progressForm
             .Size = New System.Drawing.Size(500, 500)
             .Location = New Point(600, 100)
             .Name = "Sample2"
@@ -100,24 +100,24 @@ Partial Public Class exampanel
             .Opacity = 0.5
             .ControlBox = False
         End With
-        Dim str1 As New Label
-        str1.AutoSize = False
-        str1.Location = New Point(10, 400)
-        str1.Size = New System.Drawing.Size(500, 600)
+        Dim message As New Label
+        message.AutoSize = False
+        message.Location = New Point(10, 400)
+        message.Size = New System.Drawing.Size(500, 600)
 
         Dim MyLabelFont As String = "Microsoft Sans Serif"
         Dim MyLabelSize As Integer = 10
 
         Dim MyFont As New System.Drawing.Font(MyLabelFont, MyLabelSize, FontStyle.Bold)
-        str1.Font = MyFont
+        message.Font = MyFont
         Dim btnClose As New Button
         btnClose.Text = "Close"
         AddHandler btnClose.Click, AddressOf closebtn_Click
-        str1.Text = "Initiating data move to solrenor_azure"
-        frBotStock.Controls.Add(str1)
-        frBotStock.Show()
-        str1.Refresh()
-        frBotStock.Refresh()
+        message.Text = "Initiating data move to solrenor_azure"
+        progressForm.Controls.Add(message)
+        progressForm.Show()
+        message.Refresh()
+        progressForm.Refresh()
         System.Windows.Forms.Application.DoEvents()
         Try
 
@@ -137,23 +137,23 @@ Partial Public Class exampanel
                 ' must match the column order and count of the destination testtest.
                 tempsqlL("INSERT INTO [solrenor165.database.example].[solrenor_azure].[dbo].[testtest] SELECT " & fields & " FROM [TestTest64v] WHERE RANK>" & rec1 & " AND RANK<=" & rec2, "xx")
 
-                If eerrormessage <> "" Then MsgBox("Terminating the Process due to " & eerrormessage) : eerrormessage = "" : frBotStock.Close() : Exit Sub
+                If eerrormessage <> "" Then MsgBox("Terminating the Process due to " & eerrormessage) : eerrormessage = "" : progressForm.Close() : Exit Sub
 
                 rec1 = rec2
                 rec2 = rec2 + 100
                 ' rec1 can end up above reccount1 (for example "400 of 250"), because the last
                 ' passes run past the last rank.
-                str1.Text = "Moving Data to Central Server (Approx. 0-500 records./Min.). Records copied so far .... " & rec1.ToString & " of " & reccount1
-                str1.Refresh()
-                frBotStock.Refresh()
+                message.Text = "Moving Data to Central Server (Approx. 0-500 records./Min.). Records copied so far .... " & rec1.ToString & " of " & reccount1
+                message.Refresh()
+                progressForm.Refresh()
                 System.Windows.Forms.Application.DoEvents()
             Loop
 
-            str1.Text = "Completed moving data to solrenor_azure "
-            str1.Refresh()
-            frBotStock.Refresh()
+            message.Text = "Completed moving data to solrenor_azure "
+            message.Refresh()
+            progressForm.Refresh()
             System.Windows.Forms.Application.DoEvents()
-            frBotStock.Close()
+            progressForm.Close()
 
             Dim pcon115 As New SqlConnection(CN5)
             Dim pcmd115 As New SqlCommand
@@ -176,7 +176,7 @@ Partial Public Class exampanel
             Me.Cursor = Cursors.Default
         Catch ex As Exception
             MsgBox("Error in moving data to solrenor_azure" & ex.Message.Substring(0, Math.Min(150, ex.Message.Length)))
-            frBotStock.Close()
+            progressForm.Close()
         End Try
     End Sub
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
