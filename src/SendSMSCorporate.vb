@@ -797,7 +797,7 @@ Public Class SendSMSCorporate
                     Clear_gbRegNoSearch()
                     ' The date lists were cleared just before, so repeated Go clicks do not
                     ' duplicate dates.
-                    dt1 = GlobalCls.Function1("sp_SMSCorp_RNoGetTestdates")
+                    dt1 = GlobalCls.ProcedureTable("sp_SMSCorp_RNoGetTestdates")
                     If dt1.Rows.Count > 0 Then
                         For i As Integer = 0 To dt1.Rows.Count - 1
                             ' Only the first ten characters of each value are listed, and these

@@ -195,7 +195,7 @@ Module GlobalCls
     ''' A failure is shown to the user, and the empty or partly filled table is returned. Each call
     ''' also replaces the shared module-level command, connection and adapter.
     ''' </summary>
-    Public Function Function1(ByVal ProcName) As DataTable
+    Public Function ProcedureTable(ByVal ProcName) As DataTable
 
         Dim dt As New DataTable
         ssqlCon = New SqlConnection(ConStr)
