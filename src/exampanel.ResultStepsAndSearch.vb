@@ -326,7 +326,7 @@ Partial Public Class exampanel
     End Sub
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim DS As New DataSet
-        Dim OleDB As New OleDbConnection
+        Dim xlconn As New OleDbConnection
         Dim DataAdapter As New OleDbDataAdapter
         Dim Builder As New OleDbCommandBuilder
         Dim OLECmd As New OleDbCommand
@@ -336,9 +336,9 @@ Partial Public Class exampanel
         ' mixed-type columns as text. Any other name, including ".xls", falls to Jet 4.0 with
         ' HDR=Yes, which takes the first row as column names.
         If InStr(strFilename, ".xlsx", CompareMethod.Text) > 0 Then
-            OleDB.ConnectionString = "Provider=Microsoft.ACE.OLEDB." & "12.0;Data Source=" & strFilename & ";Extended Properties=" & """Excel 12.0;IMEX=1"";"
+            xlconn.ConnectionString = "Provider=Microsoft.ACE.OLEDB." & "12.0;Data Source=" & strFilename & ";Extended Properties=" & """Excel 12.0;IMEX=1"";"
         Else
-            OleDB.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;" &
+            xlconn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;" &
                                 "Data Source=" & strFilename & ";" &
                                 "Extended Properties=" & Chr(34) &
                                 "Excel 8.0;HDR=Yes" & Chr(34)
@@ -346,11 +346,11 @@ Partial Public Class exampanel
 
         If Trim(searchtext.Text) <> "" Then
             Try
-                OleDB.Open()
+                xlconn.Open()
                 ' The sheet is addressed as the ctest text plus "$". The sort column is the header
                 ' of the grid's current cell. With no current cell, CurrentCell is Nothing, and
                 ' the exception is caught below as a failed search.
-                OLECmd = New OleDbCommand("SELECT * FROM [" & Trim(ctest.Text) & "$]  WHERE  [regno] like ? or [name] like ? or  [status] like ? or  [regno] like ? or [remark] like ?  or [reattemptrecognised] like ? order by [" & DataGridView1.Columns(DataGridView1.CurrentCell.ColumnIndex).HeaderText & "]", OleDB)
+                OLECmd = New OleDbCommand("SELECT * FROM [" & Trim(ctest.Text) & "$]  WHERE  [regno] like ? or [name] like ? or  [status] like ? or  [regno] like ? or [remark] like ?  or [reattemptrecognised] like ? order by [" & DataGridView1.Columns(DataGridView1.CurrentCell.ColumnIndex).HeaderText & "]", xlconn)
                 ' Wrapping the text in "%" makes each LIKE a substring match. For example, "ali"
                 ' becomes "%ali%".
                 Dim pattern As String = "%" & Trim(searchtext.Text) & "%"
@@ -373,13 +373,13 @@ Partial Public Class exampanel
                 ' One message covers both a failed query and a workbook that cannot be read
                 ' because it is open elsewhere.
                 MessageBox.Show(" Can not search the value or sheet is opened.")
-                OleDB.Close()
+                xlconn.Close()
                 Exit Sub
             End Try
         Else
             Try
-                OleDB.Open()
-                OLECmd = New OleDbCommand("SELECT * FROM [" & Trim(ctest.Text) & "$]", OleDB)
+                xlconn.Open()
+                OLECmd = New OleDbCommand("SELECT * FROM [" & Trim(ctest.Text) & "$]", xlconn)
                 DataAdapter.SelectCommand = OLECmd
                 ds1.Clear()
                 DataAdapter.Fill(ds1, "s1")
@@ -388,7 +388,7 @@ Partial Public Class exampanel
                 Label3.Text = "Displaying " & ds1.Tables("s1").Rows.Count & " records."
             Catch ex As Exception
                 MessageBox.Show(" Can not open the sheet.")
-                OleDB.Close()
+                xlconn.Close()
                 Exit Sub
             End Try
         End If
