@@ -14,7 +14,7 @@ Imports System.Web.UI
 
 Partial Public Class exampanel
 
-    Private eerrormessage As Object
+    Private errormessage As Object
     Public CN2 As Object = My.Settings.CentralDb
     Public CN3 As Object = My.Settings.LocalCentralDb
     Public CN4 As Object = My.Settings.solrenor_azure
@@ -138,7 +138,7 @@ Partial Public Class exampanel
             daMaster.Fill(dsMaster, tn)
         Catch ee As Exception
             ' Only the first 250 characters of the exception text are kept.
-            eerrormessage = "Error :- " & ee.ToString.Substring(0, 250)
+            errormessage = "Error :- " & ee.ToString.Substring(0, 250)
 
         End Try
     End Sub
@@ -168,14 +168,14 @@ Partial Public Class exampanel
             dsMasterL.Reset()
             daMasterL.Fill(dsMasterL, tn)
         Catch ee As Exception
-            ' These two known failures are shown to the user in a message box, and eerrormessage
+            ' These two known failures are shown to the user in a message box, and errormessage
             ' is not set for them.
             If InStr(ee.ToString, "Invalid object name") > 0 Then
                 MsgBox("The required Table or view is not found. Can not Proceed.")
             ElseIf InStr(ee.ToString, "Cannot open database") > 0 Then
                 MsgBox("The required Database is not found. Can not proceed.")
             Else
-                eerrormessage = "Error :- " & ee.ToString.Substring(0, 250)
+                errormessage = "Error :- " & ee.ToString.Substring(0, 250)
             End If
         End Try
     End Sub
@@ -202,7 +202,7 @@ Partial Public Class exampanel
             dsMaster2.Reset()
             daMaster2.Fill(dsMaster2, tn)
         Catch ee As Exception
-            eerrormessage = "Error :- " & ee.ToString.Substring(0, 250)
+            errormessage = "Error :- " & ee.ToString.Substring(0, 250)
 
         End Try
     End Sub
@@ -231,7 +231,7 @@ Partial Public Class exampanel
             dsMaster164.Reset()
             daMaster164.Fill(dsMaster164, tn)
         Catch ee As Exception
-            eerrormessage = "Error :- " & ee.ToString.Substring(0, 250)
+            errormessage = "Error :- " & ee.ToString.Substring(0, 250)
 
         End Try
     End Sub

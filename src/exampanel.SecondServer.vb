@@ -40,10 +40,10 @@ Partial Public Class exampanel
             ' Single quotes in the file name are doubled because the path is placed inside a T-SQL
             ' string literal. Files named .xlsx go through the ACE provider and all others through
             ' Jet, and both read Sheet1$.
-            eerrormessage = "" : If InStr(strFilename, ".xlsx", CompareMethod.Text) > 0 Then tempsqlL("INSERT INTO TestTest64 select *  FROM OpenDataSource( 'Microsoft.ACE.OLEDB.12.0', 'Data Source=" & Replace(strFilename, "'", "''") & ";User ID=Admin;Password=;Extended properties=Excel 12.0 Xml')...Sheet1$", "sh1") Else tempsqlL("INSERT INTO [TestTest64] SELECT * FROM OpenDataSource( 'Microsoft.Jet.OLEDB.4.0', 'Data Source=" & Replace(strFilename, "'", "''") & ";User ID=Admin;Password=;Extended properties=Excel 8.0')...Sheet1$", "sh1")
-            ' eerrormessage is cleared just before the import, so a non-empty value here ends the
+            errormessage = "" : If InStr(strFilename, ".xlsx", CompareMethod.Text) > 0 Then tempsqlL("INSERT INTO TestTest64 select *  FROM OpenDataSource( 'Microsoft.ACE.OLEDB.12.0', 'Data Source=" & Replace(strFilename, "'", "''") & ";User ID=Admin;Password=;Extended properties=Excel 12.0 Xml')...Sheet1$", "sh1") Else tempsqlL("INSERT INTO [TestTest64] SELECT * FROM OpenDataSource( 'Microsoft.Jet.OLEDB.4.0', 'Data Source=" & Replace(strFilename, "'", "''") & ";User ID=Admin;Password=;Extended properties=Excel 8.0')...Sheet1$", "sh1")
+            ' errormessage is cleared just before the import, so a non-empty value here ends the
             ' run before verification and upload.
-            If eerrormessage <> "" Then MsgBox("Terminating the Process due to " & eerrormessage) : eerrormessage = "" : progressForm.Close() : Exit Sub
+            If errormessage <> "" Then MsgBox("Terminating the Process due to " & errormessage) : errormessage = "" : progressForm.Close() : Exit Sub
             message.Text = "Excel Data is moved to Local"
             message.Refresh()
             progressForm.Refresh()
@@ -82,7 +82,7 @@ Partial Public Class exampanel
             Exit Sub
         End Try
 
-        ' This runs only after the Try block finished. The early Exit Sub on eerrormessage and an
+        ' This runs only after the Try block finished. The early Exit Sub on errormessage and an
         ' exception caught above both skip the upload.
         Local2sovereign()
 
@@ -131,13 +131,13 @@ Partial Public Class exampanel
             ' passes cover 1-100, 101-200, 201-300 and 301-400, and the loop stops when rec1
             ' reaches 400, past 250 + 100.
             Do While rec1 <= reccount1 + 100
-                eerrormessage = ""
+                errormessage = ""
 
                 ' The target gets no column list, so the values in fields land by position and
                 ' must match the column order and count of the destination testtest.
                 tempsqlL("INSERT INTO [solrenor165.database.example].[solrenor_azure].[dbo].[testtest] SELECT " & fields & " FROM [TestTest64v] WHERE RANK>" & rec1 & " AND RANK<=" & rec2, "xx")
 
-                If eerrormessage <> "" Then MsgBox("Terminating the Process due to " & eerrormessage) : eerrormessage = "" : progressForm.Close() : Exit Sub
+                If errormessage <> "" Then MsgBox("Terminating the Process due to " & errormessage) : errormessage = "" : progressForm.Close() : Exit Sub
 
                 rec1 = rec2
                 rec2 = rec2 + 100

@@ -249,7 +249,7 @@ Partial Public Class exampanel
         Try
             ' The staging table is emptied first so that it holds only this file's rows.
             tempsqlL("TRUNCATE TABLE TestTest", "tr1")
-            eerrormessage = ""
+            errormessage = ""
             If InStr(strFilename, ".xlsx", CompareMethod.Text) > 0 Then
                 ' Single quotes in the path are doubled so the file name stays inside the SQL
                 ' string literal.
@@ -258,11 +258,11 @@ Partial Public Class exampanel
                 tempsqlL("INSERT INTO [TestTest] SELECT * FROM OpenDataSource( 'Microsoft.Jet.OLEDB.4.0', 'Data Source=" & Replace(strFilename, "'", "''") & ";User ID=Admin;Password=;Extended properties=Excel 8.0')...Sheet1$", "sh1")
             End If
 
-            ' eerrormessage is cleared before the insert. If it is non-empty afterwards, the
+            ' errormessage is cleared before the insert. If it is non-empty afterwards, the
             ' method returns before Local2Public, so no later step runs.
-            If eerrormessage <> "" Then
-                MsgBox("Terminating the Process due to " & eerrormessage)
-                eerrormessage = ""
+            If errormessage <> "" Then
+                MsgBox("Terminating the Process due to " & errormessage)
+                errormessage = ""
                 form1.Close()
                 Exit Sub
             End If
@@ -367,14 +367,14 @@ Partial Public Class exampanel
             ' Rows are copied in windows of 100 by RANK: (0,100], (100,200], and so on. For
             ' example, ct = 250 runs windows up to RANK 400, and the last window selects no rows.
             While lr < ct + 100
-                eerrormessage = ""
+                errormessage = ""
                 ' Columns are named explicitly, so the view's RANK column is not copied.
                 tempsqlL("INSERT INTO [centraldb.example].[solrenor_azure].[dbo].[testtest] SELECT " & strv & " FROM [TestTestv] WHERE RANK>" & lr & " AND RANK<=" & ur, "xx")
                 ' A batch error ends the whole chain, including step 3. Batches already copied
                 ' stay on the central server.
-                If eerrormessage <> "" Then
-                    MsgBox("Terminating the Process due to " & eerrormessage)
-                    eerrormessage = ""
+                If errormessage <> "" Then
+                    MsgBox("Terminating the Process due to " & errormessage)
+                    errormessage = ""
                     form1.Close()
                     Exit Sub
                 End If
