@@ -8,7 +8,7 @@ Imports System.Net
 ''' named after that row's TID and stores their FTP URLs on the row.
 ''' </summary>
 Public Class TutorialUpload
-    Dim FileName, FileName1, FoundFile, DestPath As String
+    Dim FileName, FileName1, DestPath As String
     Dim DestPathVideo, Str, LogBy As String
     Dim TID As Long
     Dim PublishedOn As Date
@@ -54,10 +54,9 @@ Public Class TutorialUpload
             ds = New DataSet
             da = New SqlClient.SqlDataAdapter(Str, sqlCon)
             da.SelectCommand.Parameters.AddWithValue("@PublishedBy", LogBy)
-            da.Fill(ds, "SupportT")
+            da.Fill(ds, "TutorialT")
             If ds.Tables(0).Rows.Count > 0 Then
-                ' Relies on implicit conversion of the text to Long.
-                TID = ds.Tables(0).Rows(0).Item(0).ToString
+                TID = ds.Tables(0).Rows(0).Item(0)
             End If
             PB1.Visible = True
             ' The uploads run on the UI thread, so the form does not respond until they finish.
@@ -195,8 +194,7 @@ Public Class TutorialUpload
             End If
         End Try
         ' FileName holds only the name without its folder; the file is read from the path chosen.
-        FoundFile = FileName
-        DestPath = My.Settings.TutorialFtpServer & "/Tutorial/PDF/" & TID & "/" & FoundFile
+        DestPath = My.Settings.TutorialFtpServer & "/Tutorial/PDF/" & TID & "/" & FileName
         toUploadFTP = DirectCast(FtpWebRequest.Create(DestPath), Net.FtpWebRequest)
         toUploadFTP.Credentials = New NetworkCredential(My.Settings.TutorialFtpUser, My.Settings.TutorialFtpPassword)
         toUploadFTP.Method = Net.WebRequestMethods.Ftp.UploadFile
@@ -210,15 +208,15 @@ Public Class TutorialUpload
         ' MiB; 0.5 MiB or less gives 0 and falls to the single write.
         If Convert.ToInt16(LoadingByte.Length / 1048576) > 0 Then
 
-            For index9 As Integer = 0 To Convert.ToInt16(LoadingByte.Length / 1048576) - 1
+            For chunk As Integer = 0 To Convert.ToInt16(LoadingByte.Length / 1048576) - 1
 
-                If index9 = Convert.ToInt16(LoadingByte.Length / 1048576) - 1 Then
+                If chunk = Convert.ToInt16(LoadingByte.Length / 1048576) - 1 Then
 
-                    toUpload.Write(LoadingByte, index9 * 1024 * 1024, LoadingByte.Length - (index9 * 1024 * 1024))
+                    toUpload.Write(LoadingByte, chunk * 1024 * 1024, LoadingByte.Length - (chunk * 1024 * 1024))
 
                 Else
 
-                    toUpload.Write(LoadingByte, index9 * 1024 * 1024, 1048576)
+                    toUpload.Write(LoadingByte, chunk * 1024 * 1024, 1048576)
 
                 End If
 
@@ -409,8 +407,7 @@ Open_Error:
                 End Try
             End If
         End Try
-        FoundFile = FileName1
-        DestPathVideo = My.Settings.TutorialFtpServer & "/Tutorial/Video/" & TID & "/" & FoundFile
+        DestPathVideo = My.Settings.TutorialFtpServer & "/Tutorial/Video/" & TID & "/" & FileName1
         toUploadFTP = DirectCast(FtpWebRequest.Create(DestPathVideo), Net.FtpWebRequest)
         toUploadFTP.Credentials = New NetworkCredential(My.Settings.TutorialFtpUser, My.Settings.TutorialFtpPassword)
         toUploadFTP.Method = Net.WebRequestMethods.Ftp.UploadFile
@@ -418,15 +415,15 @@ Open_Error:
         toUpload = toUploadFTP.GetRequestStream()
         If Convert.ToInt16(LoadingByte.Length / 1048576) > 0 Then
 
-            For index9 As Integer = 0 To Convert.ToInt16(LoadingByte.Length / 1048576) - 1
+            For chunk As Integer = 0 To Convert.ToInt16(LoadingByte.Length / 1048576) - 1
 
-                If index9 = Convert.ToInt16(LoadingByte.Length / 1048576) - 1 Then
+                If chunk = Convert.ToInt16(LoadingByte.Length / 1048576) - 1 Then
 
-                    toUpload.Write(LoadingByte, index9 * 1024 * 1024, LoadingByte.Length - (index9 * 1024 * 1024))
+                    toUpload.Write(LoadingByte, chunk * 1024 * 1024, LoadingByte.Length - (chunk * 1024 * 1024))
 
                 Else
 
-                    toUpload.Write(LoadingByte, index9 * 1024 * 1024, 1048576)
+                    toUpload.Write(LoadingByte, chunk * 1024 * 1024, 1048576)
 
                 End If
 
