@@ -14,7 +14,7 @@ Public Class ControlPanel
         Dim Con As New OleDbConnection(sqlstr)
         Dim DS As New DataSet
         Dim DA As New OleDbDataAdapter("Select * from security where userid=? and rights='SOV'", sqlstr)
-        DA.SelectCommand.Parameters.AddWithValue("?", Convert.ToString(uname))
+        DA.SelectCommand.Parameters.AddWithValue("?", uname)
         Dim CB As New OleDbCommandBuilder(DA)
         Dim cmd As String
         DS.Clear()
@@ -39,7 +39,7 @@ Public Class ControlPanel
         Dim DA As New SqlDataAdapter
         Dim cmd1 As SqlCommand
         DA = New SqlDataAdapter("Select * from security where userid=@userid and rights='ATP'", sqlstr)
-        DA.SelectCommand.Parameters.AddWithValue("@userid", Convert.ToString(uname))
+        DA.SelectCommand.Parameters.AddWithValue("@userid", uname)
         cmd1 = New SqlCommand
         cmd1 = DA.SelectCommand
         DS.Clear()
@@ -172,7 +172,7 @@ Public Class ControlPanel
         ' An empty lastdate means no 'Pdcdue' row has ever been queued, so every cheque dated up
         ' to nine days from today is picked, including overdue ones.
         If IsDBNull(lastdate) OrElse lastdate.ToString = "" Then
-            DA = New OleDbDataAdapter("select 'Dear Parent, your ward ('+ Enrollmentno + '-' + candidatename + ') payment of Rs.'+  convert(varchar(10),insamount) + '(PDC ' +   instrumentno  + ' drawn from ' + left(drawnfrom,20) + ') is due on '+ convert(varchar(10),insdated,120) + '.For your info' as mesg, candidatemobile,insdated from instrfollow2 where insdated<='" & Convert.ToDateTime(DateAdd(DateInterval.Day, 9, Today())).ToString("yyyy-MM-dd") & "'", sqlstr)
+            DA = New OleDbDataAdapter("select 'Dear Parent, your ward ('+ Enrollmentno + '-' + candidatename + ') payment of Rs.'+  convert(varchar(10),insamount) + '(PDC ' +   instrumentno  + ' drawn from ' + left(drawnfrom,20) + ') is due on '+ convert(varchar(10),insdated,120) + '.For your info' as mesg, candidatemobile,insdated from instrfollow2 where insdated<='" & DateAdd(DateInterval.Day, 9, Today()).ToString("yyyy-MM-dd") & "'", sqlstr)
         Else
             ' Later runs pick only cheques dated after the latest one already queued and up to
             ' nine days from now. If the last queued cheque is dated day 5 and today is day 3,

@@ -73,7 +73,7 @@ Public Class DisplayNews
 
         panel1 = New Panel
         panel1.Location = New System.Drawing.Point(20, 43)
-        panel1.Size = (New System.Drawing.Point(280, 480))
+        panel1.Size = New System.Drawing.Point(280, 480)
 
 
         If ds.Tables(0).Rows.Count > 0 Then

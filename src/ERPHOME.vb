@@ -669,7 +669,7 @@ Public Class ERPHOME
                         ' The failed row is taken back out of the table, so the next Update does
                         ' not send it again.
                         dsrClient.RejectChanges()
-                        MsgBox(ex.Message.ToString + "-" + If(ex.InnerException Is Nothing, "", ex.InnerException.ToString))
+                        MsgBox(ex.Message + "-" + If(ex.InnerException Is Nothing, "", ex.InnerException.ToString))
                     End Try
                 Next
             End If

@@ -207,7 +207,7 @@ Public Class TutorialViewAll
                         ftpStream.Close()
                         ftpStream.Dispose()
                     End If
-                    MsgBox("Exception Occured while downloading to a Local Drive: " & ex.Message.ToString())
+                    MsgBox("Exception Occured while downloading to a Local Drive: " & ex.Message)
                 End Try
             Else
                 MsgBox("PDF File is not available to be downloaded.")
@@ -292,7 +292,7 @@ Public Class TutorialViewAll
                     ftpStream.Close()
                     ftpStream.Dispose()
                 End If
-                MsgBox("Exception Occured in main method: " & ex.Message.ToString())
+                MsgBox("Exception Occured in main method: " & ex.Message)
             End Try
         Else
             MsgBox("The Video File is not available to be downloaded.")
@@ -400,7 +400,7 @@ Public Class TutorialViewAll
                         TID = CLng(ds.Tables(0).Rows(i).Item(1))
                     Else
                         ' -1 marks a row with no TID and ends up in the link text.
-                        TID = CLng("-1")
+                        TID = -1
                     End If
 
                     If Not IsDBNull(ds.Tables(0).Rows(i).Item(2)) And ds.Tables(0).Rows(i).Item(2).ToString <> "" Then
@@ -436,7 +436,7 @@ Public Class TutorialViewAll
                         LnkDownload.Size = New System.Drawing.Point(90, 15) : LnkYouTube.Size = New System.Drawing.Point(52, 15) : LnkPDF.Size = New System.Drawing.Point(82, 15)
 
                         TopicTxt.Font = Bold2
-                        TopicTxt.Text = TID & ":" & Topic & vbCrLf & "Module:" & Modul & "(" & Format(CDate(PublishedOn), "dd-MMM-yyy HH:mm:ss") & ")"
+                        TopicTxt.Text = TID & ":" & Topic & vbCrLf & "Module:" & Modul & "(" & Format(PublishedOn, "dd-MMM-yyy HH:mm:ss") & ")"
 
                         TopicTxt.Multiline = True
                         TmpLab.Text = "@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@" : TmpLab.ForeColor = Color.Red
@@ -464,7 +464,7 @@ Public Class TutorialViewAll
                         LnkDownload.Size = New System.Drawing.Point(90, 15) : LnkYouTube.Size = New System.Drawing.Point(52, 15) : LnkPDF.Size = New System.Drawing.Point(82, 15)
 
                         TopicTxt.Font = Bold2
-                        TopicTxt.Text = TID & ":" & Topic & vbCrLf & "Module:" & Modul & " (" & Format(CDate(PublishedOn), "dd-MMM-yyy HH:mm:ss") & ")"
+                        TopicTxt.Text = TID & ":" & Topic & vbCrLf & "Module:" & Modul & " (" & Format(PublishedOn, "dd-MMM-yyy HH:mm:ss") & ")"
                         TopicTxt.Multiline = True
                         TmpLab.Text = "@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@" : TmpLab.ForeColor = Color.Red
                         ' Row k sits 70 pixels below row k-1. The box is at y = 70k, the links at

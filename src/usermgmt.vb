@@ -111,7 +111,7 @@ Public Class Usermgmt
         ev.Graphics.DrawString("15." + Space(4) + "Request Date", printFont, TextBrush, pos, y)
         ' This is the date the page is rendered, so a form printed again later shows the later
         ' date.
-        ev.Graphics.DrawString(Convert.ToDateTime(Today()).ToString("dd MMM yyyy"), printFont, TextBrush, tpos, y)
+        ev.Graphics.DrawString(Today().ToString("dd MMM yyyy"), printFont, TextBrush, tpos, y)
         y = y + 32
         ev.Graphics.DrawString("16." + Space(4) + "Modules", printFont, TextBrush, pos, y)
         ' The empty test keeps the list free of a leading comma. For example, admissions plus
