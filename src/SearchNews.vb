@@ -72,12 +72,12 @@ Public Class SearchNews
                 textbox1.Font = Bold1
                 textbox1.ForeColor = System.Drawing.Color.White
                 txthidden = New TextBox
-                txthidden.Text = Format(PubOn, "dd-MMM-yyyy") & Chr(13) + Chr(10) & subj.ToUpper
+                txthidden.Text = Format(PubOn, "dd-MMM-yyyy") & vbCrLf & subj.ToUpper
                 txthidden.Visible = False
                 LNK = New LinkLabel()
                 ' The click handler splits this text on the last "...", so this order of
                 ' description, dots, then date and subject must stay in step with it.
-                LNK.Text = Descript & "..." & Chr(13) + Chr(10) & txthidden.Text
+                LNK.Text = Descript & "..." & vbCrLf & txthidden.Text
                 LNK.Size = New System.Drawing.Size(400, 35)
                 If i = 0 Then
                     LNK.Location = New Point(0, 35)
@@ -88,7 +88,7 @@ Public Class SearchNews
                 End If
                 LNK.Parent = Me
                 AddHandler LNK.LinkClicked, AddressOf lnk_LinkClicked
-                textbox1.Text = Format(PubOn, "dd-MMM-yyyy") & Chr(13) + Chr(10) & Mid(subj.ToUpper, 1, 30)
+                textbox1.Text = Format(PubOn, "dd-MMM-yyyy") & vbCrLf & Mid(subj.ToUpper, 1, 30)
                 textbox1.TextAlign = HorizontalAlignment.Left
                 textbox1.Controls.Add(LNK)
                 panel1.AutoScroll = True
@@ -122,7 +122,7 @@ Public Class SearchNews
         tmpSubj.Text = Mid(lk.Text, lk.Text.LastIndexOf("...") + 4, Len(lk.Text))
         ' Mid up to the zero-based dot index takes exactly the description; dots at index 5 give
         ' its first 5 characters.
-        Tbx_Show.Text = tmpSubj.Text & Chr(13) + Chr(10) & Chr(13) + Chr(10) & Mid(lk.Text, 1, lk.Text.LastIndexOf("..."))
+        Tbx_Show.Text = tmpSubj.Text & vbCrLf & vbCrLf & Mid(lk.Text, 1, lk.Text.LastIndexOf("..."))
         Dim Fm As New Form
         Fm.Show()
         Fm.Height = 600
