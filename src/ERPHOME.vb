@@ -10,7 +10,7 @@ Imports System.ComponentModel
 Imports System.IO
 Imports System.IO.Compression
 Public Class ERPHOME
-    Dim xx = 0
+    Dim criticalUpdate = 0
     Public CritUpdt, NoncritUpdt
 
     'central database connection goes here
@@ -456,7 +456,7 @@ Public Class ERPHOME
 
                 Else
                     'critical update
-                    xx = 1
+                    criticalUpdate = 1
                     updater.TopLevel = True
                     updater.Show()
                     updater.gpcritical.Visible = True
@@ -863,6 +863,6 @@ Public Class ERPHOME
     End Sub
 
     Private Sub ERPHOME_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
-        If xx = 1 Then Me.Visible = False
+        If criticalUpdate = 1 Then Me.Visible = False
     End Sub
 End Class
