@@ -1,7 +1,6 @@
 Imports System.Data.SqlClient
 
 Partial Public Class SendSMSTmp
-    Inherits Form
 
 #Region " Generate ENo Sep Message"
     ''' <summary>

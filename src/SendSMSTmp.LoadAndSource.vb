@@ -2,7 +2,6 @@ Imports System.Data.Sql
 Imports System.Data.SqlClient
 
 Partial Public Class SendSMSTmp
-    Inherits System.Windows.Forms.Form
 
     Dim resultTemp As Integer
     Dim message, DistinctMobile, DistinctC1, DistinctC2 As String

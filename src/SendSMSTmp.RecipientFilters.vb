@@ -1,7 +1,6 @@
 Imports System.Data.SqlClient
 Imports SendWhatsAppDLL
 Partial Public Class SendSMSTmp
-    Inherits System.Windows.Forms.Form
 
     Private Sub cmdSubmitYrs_Click(sender As Object, e As EventArgs) Handles cmdSubmitYrs.Click
         BCSearch = False

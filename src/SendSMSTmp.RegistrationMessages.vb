@@ -1,6 +1,5 @@
 Imports System.Data.SqlClient
 Partial Public Class SendSMSTmp
-    Inherits Form
 
     ''' <summary>
     ''' Builds the candidate list from the test date, centre and preference filters and fills the

@@ -5,7 +5,6 @@ Imports InstantSendSMSC
 Imports InstantSendEmail
 
 Partial Public Class SendSMSTmp
-    Inherits System.Windows.Forms.Form
 
     Private Sub cmdSendSMS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSendSMS.Click
         ' Reset on every click so numbers and the count from a previous run do not carry over.

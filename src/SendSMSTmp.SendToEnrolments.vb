@@ -1,7 +1,6 @@
 Imports System.Data.SqlClient
 
 Partial Public Class SendSMSTmp
-    Inherits System.Windows.Forms.Form
 
     ''' <summary>
     ''' Picks enrolment numbers by batch or by centre, programme and year. It looks up each

@@ -15,7 +15,6 @@ Imports SendSMS_Transactional.SendSMS
 Imports SendWhatsAppDLL.Whatsapp
 Imports System.Net.Mime
 Partial Public Class SendSMSTmp
-    Inherits System.Windows.Forms.Form
 
     ''' <summary>
     ''' Queues one SMS per selected mobile of each registered candidate who matches the chosen test

@@ -6,7 +6,6 @@ Imports System
 #Disable Warning BC42105 ' Function doesn't return a value on all code paths
 
 Partial Public Class SendSMSTmp
-    Inherits System.Windows.Forms.Form
 
     ''' <summary>
     ''' Each template change clears ConstMsg, the key selection and the dependent groups before the

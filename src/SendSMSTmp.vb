@@ -16,7 +16,6 @@ Imports InstantSendEmail
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class SendSMSTmp
-    Inherits System.Windows.Forms.Form
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
