@@ -707,7 +707,7 @@ Partial Public Class SendSMSTmp
                 End If
                 ' 6 is the Yes answer given on the first row. Every later row passes with 0, which
                 ' is set at the end of each row, so the user is asked only once.
-                If MsgCNT = 6 Or MsgCNT = 0 Then
+                If MsgCNT = vbYes Or MsgCNT = 0 Then
                     ProgressBar2.Visible = True
                     cmd = New SqlCommand
                     ' A number is used only when its check box is ticked and it is exactly 10

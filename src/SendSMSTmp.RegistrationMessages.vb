@@ -612,7 +612,7 @@ Partial Public Class SendSMSTmp
                 ' MsgBox returns 6 for Yes and 7 for No. MsgCNT is set to 0 after the first
                 ' student so the rest go through without asking. A No on the first student leaves
                 ' the method before anything is queued or debited.
-                If MsgCNT = 6 Or MsgCNT = 0 Then
+                If MsgCNT = vbYes Or MsgCNT = 0 Then
                     ProgressBar2.Visible = True
                     cmd = New SqlCommand
                     ' A number is queued only when its checkbox is ticked and the number is

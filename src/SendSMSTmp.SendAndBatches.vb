@@ -209,7 +209,7 @@ Partial Public Class SendSMSTmp
 
                         ' Reached with 6 after Yes on the first row, and with 0 on every later
                         ' row. Only No on the first row leads to the Else branch.
-                        If MsgCNT = 6 Or MsgCNT = 0 Then
+                        If MsgCNT = vbYes Or MsgCNT = 0 Then
                             ProgressBar2.Visible = True
                             If optRNo.Checked = True Or optENo.Checked = True Or optRNoS.Checked = True Or optENoS.Checked = True Then
                                 ' The check boxes do not change during the loop, so this stops on

@@ -162,7 +162,7 @@ Partial Public Class SendSMSTmp
                     ' nothing queued.
                     MsgCNT = MsgBox("Your Message: " + msg + vbCrLf + "If this SMS Content is correct then click 'Yes' Button else 'No' Button", vbYesNo)
                 End If
-                If MsgCNT = 6 Or MsgCNT = 0 Then
+                If MsgCNT = vbYes Or MsgCNT = 0 Then
                     ProgressBar2.Visible = True
                     cmd = New SqlCommand
                     ' Only numbers exactly 10 characters long are queued. Blank numbers and other

@@ -190,7 +190,7 @@ Partial Public Class SendSMSTmp
                 If MsgCNT = 1 Then
                     MsgCNT = MsgBox("Your Message: " & msg & vbNewLine & "If this SMS Content is correct then click 'Yes' Button else 'No' Button", MsgBoxStyle.YesNo)
                 End If
-                If MsgCNT = 6 Or MsgCNT = 0 Then
+                If MsgCNT = vbYes Or MsgCNT = 0 Then
                     ProgressBar2.Visible = True
 
                     cmd = New SqlCommand

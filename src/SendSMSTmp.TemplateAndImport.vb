@@ -105,8 +105,8 @@ Partial Public Class SendSMSTmp
         If optExcel.Checked Then
             Dim intResult As Integer
             intResult = MsgBox("Please make sure that your Excel Sheet contains Message to be sent in the 'Message' Column.", MsgBoxStyle.OkCancel)
-            ' MsgBox returns 1 for OK. Cancel leaves the file name unchanged.
-            If intResult = 1 Then
+            ' Cancel leaves the file name unchanged.
+            If intResult = vbOK Then
                 With OpenFileDialog1
                     .Title = "Browsing for an Excel File"
                     .Filter = "All Excel Files|*.xls;*.xlsx"

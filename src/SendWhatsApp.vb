@@ -232,8 +232,8 @@ Public Class SendWhatsApp
         lblImport.Visible = False
         lblImportCnt.Visible = False
         Dim i As Integer = MsgBox("Please make sure that your Excel should exactly match with the downloaded template.", MsgBoxStyle.OkCancel)
-        ' MsgBox returns 1 for OK. Cancel leaves the current file name in place.
-        If i = 1 Then
+        ' Cancel leaves the current file name in place.
+        If i = vbOK Then
             With OpenFileDialog1
                 .Title = "Browsing for an Excel File"
                 .Filter = "All Excel Files|*.xls;*.xlsx"
