@@ -113,8 +113,8 @@ Partial Public Class SendSMSTmp
         lblImport.Visible = True : lblImportCnt.Visible = True
     End Sub
     Private Sub SendSMSTmp_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim mobileList, mobArr() As String
-        Dim message As String = ""
+        Dim centreList, centreCodes() As String
+        Dim centreFilter As String = ""
         Dim finalSQL As String
         Dim dtr1 As SqlDataReader
         ' MachineType records the OS bitness as "64" or "32".
@@ -136,21 +136,21 @@ Partial Public Class SendSMSTmp
             ' list of centre codes.
             txtCC.Text = dsMaster2.Tables("scentre").Rows(0).Item(2)
             If txtCC.Text <> "*" Then
-                mobileList = txtCC.Text
+                centreList = txtCC.Text
                 ' Split does not trim, so each piece must match a code exactly. "01, 03" yields "
                 ' 03", which matches no centre.
-                mobArr = mobileList.Split(",")
+                centreCodes = centreList.Split(",")
                 ' x is the form-level field, not a local, so the loop overwrites it. For "01,03"
                 ' the filter becomes studycentrecode='01' OR studycentrecode='03'. An empty list
                 ' gives a single '' comparison.
-                For x = 0 To UBound(mobArr)
+                For x = 0 To UBound(centreCodes)
                     If x = 0 Then
-                        message = "studycentrecode='" & Replace(mobArr(x), "'", "''") & "'"
+                        centreFilter = "studycentrecode='" & Replace(centreCodes(x), "'", "''") & "'"
                     Else
-                        message = message & " OR studycentrecode='" & Replace(mobArr(x), "'", "''") & "'"
+                        centreFilter = centreFilter & " OR studycentrecode='" & Replace(centreCodes(x), "'", "''") & "'"
                     End If
                 Next
-                finalSQL = "select studycentrecode+'-'+ShortName As CentCode from studycentres where (" & message & ")"
+                finalSQL = "select studycentrecode+'-'+ShortName As CentCode from studycentres where (" & centreFilter & ")"
             Else
                 ' "*" lists every centre except these five codes.
                 finalSQL = "select studycentrecode+'-'+ShortName As CentCode from studycentres where (studycentrecode<>'00' and studycentrecode<>'06'and studycentrecode<>'08' and studycentrecode<>'09' and studycentrecode<>'99')"
