@@ -639,7 +639,7 @@ Partial Public Class SendSMSTmp
                         ' insert has run. If ExecuteNonQuery throws, no debit is written for that
                         ' number. The remark holds the mobile number, which links each debit to
                         ' its recipient.
-                        tempsql("Insert into smscredits(centrecode,credits,pdate,creditby,remark) values('" & Replace(CStr(DEFAULTRCCODE), "'", "''") & "',-1,getdate(),'" & Replace(CStr(uname), "'", "''") & "','" & Replace(CMob, "'", "''") & "')", "tr")
+                        tempsql("Insert into smscredits(centrecode,credits,pdate,creditby,remark) values('" & Replace(DEFAULTRCCODE, "'", "''") & "',-1,getdate(),'" & Replace(uname, "'", "''") & "','" & Replace(CMob, "'", "''") & "')", "tr")
                     End If
                     If chkFM.Checked = True And FMob <> "" And Len(FMob) = 10 Then
                         cmd = New SqlCommand("sp_SR_InsertSendSMS_TemplateSMS", sqlCon1)
@@ -652,7 +652,7 @@ Partial Public Class SendSMSTmp
                         cmd.Connection = sqlCon2
                         cmd.ExecuteNonQuery()
                         SMSCnt += 1
-                        tempsql("Insert into smscredits(centrecode,credits,pdate,creditby,remark) values('" & Replace(CStr(DEFAULTRCCODE), "'", "''") & "',-1,getdate(),'" & Replace(CStr(uname), "'", "''") & "','" & Replace(FMob, "'", "''") & "')", "tr")
+                        tempsql("Insert into smscredits(centrecode,credits,pdate,creditby,remark) values('" & Replace(DEFAULTRCCODE, "'", "''") & "',-1,getdate(),'" & Replace(uname, "'", "''") & "','" & Replace(FMob, "'", "''") & "')", "tr")
                     End If
                     If chkMM.Checked = True And MMob <> "" And Len(MMob) = 10 Then
                         cmd = New SqlCommand("sp_SR_InsertSendSMS_TemplateSMS", sqlCon1)
@@ -665,7 +665,7 @@ Partial Public Class SendSMSTmp
                         cmd.Connection = sqlCon2
                         cmd.ExecuteNonQuery()
                         SMSCnt += 1
-                        tempsql("Insert into smscredits(centrecode,credits,pdate,creditby,remark) values('" & Replace(CStr(DEFAULTRCCODE), "'", "''") & "',-1,getdate(),'" & Replace(CStr(uname), "'", "''") & "','" & Replace(MMob, "'", "''") & "')", "tr")
+                        tempsql("Insert into smscredits(centrecode,credits,pdate,creditby,remark) values('" & Replace(DEFAULTRCCODE, "'", "''") & "',-1,getdate(),'" & Replace(uname, "'", "''") & "','" & Replace(MMob, "'", "''") & "')", "tr")
                     End If
                     ProgressBar2.PerformStep()
                     MsgCNT = 0

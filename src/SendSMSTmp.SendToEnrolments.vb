@@ -105,7 +105,7 @@ Partial Public Class SendSMSTmp
             ProgressBar2.Value = 1
             ' The loop counter is the form field i, the same one used by the batch loop above,
             ' which has finished by this point.
-            For Me.i = 0 To dss.Tables(0).Rows.Count - 1
+            For i = 0 To dss.Tables(0).Rows.Count - 1
                 ENo = dss.Tables(0).Rows(i).Item(0)
                 stt1 = "Select SID from Enrollments Where EnrollmentNo=@eno  And IsNull(EnrollmentNo,'')!='' "
                 dss1 = New DataSet
