@@ -77,7 +77,7 @@ Public Class SendWhatsApp
                 Exit Sub
             End If
             Dim dtImport As New DataTable
-            Using daClientt As New OleDbDataAdapter(Convert.ToString("SELECT *  FROM [") & sheet1 & "]", conClientt)
+            Using daClientt As New OleDbDataAdapter("SELECT *  FROM [" & sheet1 & "]", conClientt)
                 daClientt.Fill(dtImport)
                 ' Each row is stamped with the logged-in user name. No column mappings are set, so
                 ' SqlBulkCopy maps columns by position. The sheet columns, followed by this added
@@ -131,8 +131,7 @@ Public Class SendWhatsApp
         Try
             sqlCon.Open()
             ds = New DataSet
-            Dim Rate_Type = "TemplateName"
-            da = New SqlDataAdapter("sp_Sov_GetWhatsAppTemplate '" & Rate_Type & "'", sqlCon)
+            da = New SqlDataAdapter("sp_Sov_GetWhatsAppTemplate 'TemplateName'", sqlCon)
             da.Fill(ds, "Templates")
             ' The first column of each row becomes a combo item. If the query fails, the list
             ' stays empty.
