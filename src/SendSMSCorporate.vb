@@ -382,7 +382,7 @@ Public Class SendSMSCorporate
         End If
     End Sub
 
-    Private Sub SendSMSTmp_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+    Private Sub SendSMSCorporate_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         ERPHOME.formback("ControlPanel", Me, e)
     End Sub
 
