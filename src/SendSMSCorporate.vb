@@ -307,7 +307,7 @@ Public Class SendSMSCorporate
         If CntPC > 0 Then
             cmd.Parameters.AddWithValue("@ProgCode", TPc)
         End If
-        cmd.Parameters.AddWithValue("@SMSMSg", txtMsg.Text.ToString)
+        cmd.Parameters.AddWithValue("@SMSMSg", txtMsg.Text)
         cmd.Parameters.AddWithValue("@MsgSentBy", Logby)
         cmd.Parameters.AddWithValue("@ScheduledOn", dtScheduledOn.Value)
         ' An unticked Promotional box is sent as Transactional. The search panels appear only
@@ -350,7 +350,7 @@ Public Class SendSMSCorporate
                 End If
             End If
         Catch ex As Exception
-            MsgBox("Exc:" & ex.Message.ToString)
+            MsgBox("Exc:" & ex.Message)
         Finally
             sqlCon1.Close()
             sqlCon1.Dispose()
@@ -430,7 +430,7 @@ Public Class SendSMSCorporate
         End If
         ' Logby tags every staged and queued row. cmdSendSMS_Click selects rows by this name, so
         ' it must match the name used when staging.
-        Logby = Login.UsernameTextBox.Text.ToString
+        Logby = Login.UsernameTextBox.Text
         lblCnt.Text = "0"
         LoadCentreCodes()
         gbMsg.Visible = True
@@ -444,7 +444,7 @@ Public Class SendSMSCorporate
     Private Sub LoadCentreCodes()
         ' The first five characters of the login name are the user id sent to the procedure. A
         ' shorter name throws here, before the Try.
-        Dim User As String = Login.UsernameTextBox.Text.ToString.Substring(0, 5)
+        Dim User As String = Login.UsernameTextBox.Text.Substring(0, 5)
         myConnect = New SqlClient.SqlConnection(My.Settings.erp_db)
 
         com1 = New SqlClient.SqlCommand("sp_SMSCorp_GetCentCode", myConnect)
@@ -478,7 +478,7 @@ Public Class SendSMSCorporate
                 Exit Sub
             End If
         Catch ex As Exception
-            MsgBox("Exc:" & ex.Message.ToString)
+            MsgBox("Exc:" & ex.Message)
         Finally
             myConnect.Close()
             myConnect.Dispose()
@@ -809,7 +809,7 @@ Public Class SendSMSCorporate
                     End If
                     lblTotalTD.Text = "Total: " & chkTD.Items.Count.ToString
                 ElseIf optRNo.Checked = True Or optENo.Checked = True Then
-                    If ((Not String.IsNullOrEmpty(txtMsg.Text.ToString)) And (chkTransactional.Checked = True Or chkPromotional.Checked = True)) Then
+                    If ((Not String.IsNullOrEmpty(txtMsg.Text)) And (chkTransactional.Checked = True Or chkPromotional.Checked = True)) Then
                         MoveMsgFromSendSMSCorpTmpToSendSMSCorp()
                     Else
                         MsgBox("Please enter your message and select your message type")
@@ -849,7 +849,7 @@ Public Class SendSMSCorporate
         If optENo.Checked = True Then
             cmd.Parameters.AddWithValue("@DataType", "Enrollment")
         End If
-        cmd.Parameters.AddWithValue("@SMSMSg", txtMsg.Text.ToString)
+        cmd.Parameters.AddWithValue("@SMSMSg", txtMsg.Text)
         cmd.Parameters.AddWithValue("@MsgSentBy", Logby)
         cmd.Parameters.AddWithValue("@ScheduledOn", dtScheduledOn.Value)
         If chkPromotional.Checked = True Then
@@ -876,7 +876,7 @@ Public Class SendSMSCorporate
                 End If
             End If
         Catch ex As Exception
-            MsgBox("Exc: " & ex.Message.ToString)
+            MsgBox("Exc: " & ex.Message)
         Finally
             cn.Close()
             cn.Dispose()
@@ -988,7 +988,7 @@ Public Class SendSMSCorporate
         BatchCodes = ""
 
 
-        If Not cmbSC.Text.ToString = "" Then
+        If Not cmbSC.Text = "" Then
             If BCCnt > 0 And lstBC.CheckedItems.Count > 0 Then
 
                 ' "All" is sent instead of a list when the All box is ticked. With no batch
@@ -1007,7 +1007,7 @@ Public Class SendSMSCorporate
                     Next
                 End If
             End If
-            CC = cmbSC.Text.ToString.Substring(0, cmbSC.Text.ToString.IndexOf("-"))
+            CC = cmbSC.Text.Substring(0, cmbSC.Text.IndexOf("-"))
             ' Case "2" is sent only from this batch-wise path; cases "1" and "3" come from
             ' cmdENoSubmitYrs_Click.
             ENoSearch2("2", CC, BatchCodes)
@@ -1028,7 +1028,7 @@ Public Class SendSMSCorporate
         If BatchCodes <> "" Then
             cmd.Parameters.AddWithValue("@BatchCode", BC)
         End If
-        cmd.Parameters.AddWithValue("@SMSMSg", txtMsg.Text.ToString)
+        cmd.Parameters.AddWithValue("@SMSMSg", txtMsg.Text)
         cmd.Parameters.AddWithValue("@MsgSentBy", Logby)
         cmd.Parameters.AddWithValue("@ScheduledOn", dtScheduledOn.Value)
         If chkPromotional.Checked = True Then
@@ -1056,7 +1056,7 @@ Public Class SendSMSCorporate
                 End If
             End If
         Catch ex As Exception
-            MsgBox("Exc:" & ex.Message.ToString)
+            MsgBox("Exc:" & ex.Message)
         Finally
             sqlCon1.Close()
             sqlCon1.Dispose()
@@ -1100,10 +1100,10 @@ Public Class SendSMSCorporate
             Call ENoSearch1("3", "", "", "")
         Else
             If (cmbStCen.Text <> "") Then
-                CC = cmbStCen.Text.ToString.Substring(0, cmbStCen.Text.ToString.IndexOf("-"))
+                CC = cmbStCen.Text.Substring(0, cmbStCen.Text.IndexOf("-"))
                 If cmbCPgm.Text <> "" Then
                     ' Program entries also need a hyphen; only the code before it is sent.
-                    PC = cmbCPgm.Text.ToString.Substring(0, cmbCPgm.Text.ToString.IndexOf("-"))
+                    PC = cmbCPgm.Text.Substring(0, cmbCPgm.Text.IndexOf("-"))
                 Else
                     PC = ""
                 End If
@@ -1111,7 +1111,7 @@ Public Class SendSMSCorporate
                 ' Years go as typed, at most three characters (MaxLength 3), and are not checked
                 ' for digits.
                 If txtYrs.Text <> "" Then
-                    Yrs = txtYrs.Text.ToString
+                    Yrs = txtYrs.Text
                 Else
                     Yrs = ""
                 End If
@@ -1147,7 +1147,7 @@ Public Class SendSMSCorporate
             End If
 
         End If
-        cmd.Parameters.AddWithValue("@SMSMSg", txtMsg.Text.ToString)
+        cmd.Parameters.AddWithValue("@SMSMSg", txtMsg.Text)
         cmd.Parameters.AddWithValue("@MsgSentBy", Logby)
         cmd.Parameters.AddWithValue("@ScheduledOn", dtScheduledOn.Value)
         If chkPromotional.Checked = True Then
@@ -1173,7 +1173,7 @@ Public Class SendSMSCorporate
                 End If
             End If
         Catch ex As Exception
-            MsgBox("Exc:" & ex.Message.ToString)
+            MsgBox("Exc:" & ex.Message)
         Finally
             sqlCon1.Close()
             sqlCon1.Dispose()
@@ -1369,7 +1369,7 @@ Public Class SendSMSCorporate
                 End If
             End If
         Catch ex As Exception
-            MsgBox("Exc:" & ex.Message.ToString)
+            MsgBox("Exc:" & ex.Message)
         Finally
             cmd.Dispose()
             cn.Close()

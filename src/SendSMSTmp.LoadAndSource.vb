@@ -130,7 +130,7 @@ Partial Public Class SendSMSTmp
         lblImportCnt.Visible = False : lblImport.Visible = False
         ' The security lookup uses only the first five characters of the login name, with quotes
         ' doubled. The next line reads the result from dsMaster2 under the table name "scentre".
-        m1.tempsql("Select * from security where userid='" & Replace(Login.UsernameTextBox.Text.ToString.Substring(0, 5), "'", "''") & "' and rights='SMS'", "scentre")
+        m1.tempsql("Select * from security where userid='" & Replace(Login.UsernameTextBox.Text.Substring(0, 5), "'", "''") & "' and rights='SMS'", "scentre")
         If dsMaster2.Tables("scentre").Rows.Count > 0 Then
             ' Column 2 of the security row holds either "*" for every centre or a comma-separated
             ' list of centre codes.
@@ -191,13 +191,13 @@ Partial Public Class SendSMSTmp
         ' And does not short-circuit, so Substring(0, 5) runs even when credit is positive. A
         ' login name shorter than five characters throws here and at the other Substring calls.
         ' Me.Close does not stop this handler, so the lines below still run after the message.
-        If Val(Trim(tcr.Text)) <= 0 And Login.UsernameTextBox.Text.ToString.Substring(0, 5) <> "14044" Then
+        If Val(Trim(tcr.Text)) <= 0 And Login.UsernameTextBox.Text.Substring(0, 5) <> "14044" Then
             MsgBox("Sorry! No credits available. Please contact Ixretor Team.") : Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
         End If
         lblCnt.Text = "0"
 
         ' This user prefix skips the zero-credit stop above and is also shown as the user name.
-        If Login.UsernameTextBox.Text.ToString.Substring(0, 5) = "14044" Then
+        If Login.UsernameTextBox.Text.Substring(0, 5) = "14044" Then
             tuser.Text = "14044"
         End If
     End Sub

@@ -321,7 +321,7 @@ Partial Public Class SendSMSTmp
                 End If
             End If
         Catch ex As Exception
-            MsgBox("Exception: " + ex.Message.ToString)
+            MsgBox("Exception: " + ex.Message)
         Finally
             cmd.Dispose()
         End Try

@@ -36,7 +36,7 @@ Partial Public Class SendSMSTmp
                 ConstCnt = 0
                 ' TemplateID is the text after the first underscore, e.g. "Fees_12" gives "12".
                 ' With no underscore IndexOf returns -1, so the whole name is used.
-                TemplateID = cmbTemp.Text.ToString.Substring(cmbTemp.Text.ToString.IndexOf("_") + 1)
+                TemplateID = cmbTemp.Text.Substring(cmbTemp.Text.IndexOf("_") + 1)
                 ' If the procedure returns several rows, the last one sets ConstMsg and the label.
                 While dr.Read
                     ConstMsg = dr(0)
@@ -53,7 +53,7 @@ Partial Public Class SendSMSTmp
 
                 End While
                 If ConstMsg <> "" Then
-                    MsgBox("Template Message: " + ConstMsg.ToString)
+                    MsgBox("Template Message: " + ConstMsg)
                 End If
             Catch ex As Exception
             Finally

@@ -85,7 +85,7 @@ Public Class SendWhatsApp
                 Dim dc = New DataColumn("SovUserid", GetType(String))
                 dtImport.Columns.Add(dc)
                 For Each row As DataRow In dtImport.Rows
-                    row.SetField("SovUserid", Login.UsernameTextBox.Text.ToString)
+                    row.SetField("SovUserid", Login.UsernameTextBox.Text)
                 Next
             End Using
             conClientt.Close()
@@ -100,7 +100,7 @@ Public Class SendWhatsApp
                     Try
                         sqlBC.WriteToServer(dtImport)
                     Catch ex As Exception
-                        MsgBox("Exc: " + ex.Message.ToString()) : Exit Sub
+                        MsgBox("Exc: " + ex.Message) : Exit Sub
                     Finally
                         cn.Close()
                     End Try
@@ -288,7 +288,7 @@ Public Class SendWhatsApp
                 End If
             End If
         Catch ex As Exception
-            MsgBox("Exc: " + ex.Message.ToString())
+            MsgBox("Exc: " + ex.Message)
         Finally
             sqlCon.Close()
             sqlCon.Dispose()
